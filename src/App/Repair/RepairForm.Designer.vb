@@ -1,0 +1,160 @@
+Namespace App.Repair
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class RepairForm
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.MyPanel3 = New App.Panels2.DoubleBufferedPanel()
+        Me.MyPanel5 = New App.Panels2.DoubleBufferedPanel()
+        Me.CrystalButton1 = New dg.ActionButton()
+        Me.Splitter1 = New System.Windows.Forms.Splitter()
+        Me.MyPanel4 = New App.Panels2.DoubleBufferedPanel()
+        Me.CheckBox2 = New System.Windows.Forms.CheckBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.MyPanel2 = New App.Panels2.DoubleBufferedPanel()
+        Me.MyPanel1 = New App.Panels2.DoubleBufferedPanel()
+        Me.MyPanel3.SuspendLayout()
+        Me.MyPanel5.SuspendLayout()
+        Me.MyPanel4.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'MyPanel3
+        '
+        Me.MyPanel3.Controls.Add(Me.MyPanel5)
+        Me.MyPanel3.Controls.Add(Me.MyPanel4)
+        Me.MyPanel3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.MyPanel3.Location = New System.Drawing.Point(73, 0)
+        Me.MyPanel3.Name = eh.StringTable.GetString(21404)
+        Me.MyPanel3.Size = New System.Drawing.Size(405, 311)
+        Me.MyPanel3.TabIndex = 54
+        '
+        'MyPanel5
+        '
+        Me.MyPanel5.Controls.Add(Me.CrystalButton1)
+        Me.MyPanel5.Controls.Add(Me.Splitter1)
+        Me.MyPanel5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.MyPanel5.Location = New System.Drawing.Point(0, 133)
+        Me.MyPanel5.Name = eh.StringTable.GetString(26304)
+        Me.MyPanel5.Size = New System.Drawing.Size(405, 178)
+        Me.MyPanel5.TabIndex = 52
+        '
+        'CrystalButton1
+        '
+        Me.CrystalButton1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.CrystalButton1.BackColor = System.Drawing.Color.Transparent
+        Me.CrystalButton1.SetColor(System.Drawing.Color.MediumAquamarine)
+        Me.CrystalButton1.SetCaption(eh.StringTable.GetString(26324))
+        Me.CrystalButton1.SetRadius(192)
+        Me.CrystalButton1.SetBorderWidth(255)
+        Me.CrystalButton1.SetShadow(255)
+        Me.CrystalButton1.SetBorderColor(System.Drawing.Color.Black)
+        Me.CrystalButton1.Font = New System.Drawing.Font(eh.StringTable.GetString(7218), 15.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.CrystalButton1.Location = New System.Drawing.Point(265, 120)
+        Me.CrystalButton1.Margin = New System.Windows.Forms.Padding(5, 6, 5, 6)
+        Me.CrystalButton1.Name = eh.StringTable.GetString(7614)
+        Me.CrystalButton1.Size = New System.Drawing.Size(138, 40)
+        Me.CrystalButton1.TabIndex = 5
+        '
+        'Splitter1
+        '
+        Me.Splitter1.BackColor = System.Drawing.Color.FromArgb(242, 242, 242)
+        Me.Splitter1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Splitter1.Enabled = False
+        Me.Splitter1.Location = New System.Drawing.Point(0, 0)
+        Me.Splitter1.Name = eh.StringTable.GetString(26336)
+        Me.Splitter1.Size = New System.Drawing.Size(405, 3)
+        Me.Splitter1.TabIndex = 0
+        Me.Splitter1.TabStop = False
+        '
+        'MyPanel4
+        '
+        Me.MyPanel4.Controls.Add(Me.CheckBox2)
+        Me.MyPanel4.Controls.Add(Me.Label1)
+        Me.MyPanel4.Dock = System.Windows.Forms.DockStyle.Top
+        Me.MyPanel4.Location = New System.Drawing.Point(0, 0)
+        Me.MyPanel4.Name = eh.StringTable.GetString(21458)
+        Me.MyPanel4.Size = New System.Drawing.Size(405, 133)
+        Me.MyPanel4.TabIndex = 51
+        '
+        'CheckBox2
+        '
+        Me.CheckBox2.AutoSize = True
+        Me.CheckBox2.BackColor = System.Drawing.Color.Transparent
+        Me.CheckBox2.Checked = True
+        Me.CheckBox2.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.CheckBox2.Location = New System.Drawing.Point(3, 47)
+        Me.CheckBox2.Name = eh.StringTable.GetString(26358)
+        Me.CheckBox2.Size = New System.Drawing.Size(156, 16)
+        Me.CheckBox2.TabIndex = 46
+        Me.CheckBox2.Text = eh.StringTable.GetString(26380)
+        Me.CheckBox2.UseVisualStyleBackColor = False
+        '
+        'Label1
+        '
+        Me.Label1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Label1.Location = New System.Drawing.Point(0, 98)
+        Me.Label1.Name = eh.StringTable.GetString(3012)
+        Me.Label1.Size = New System.Drawing.Size(405, 35)
+        Me.Label1.TabIndex = 47
+        Me.Label1.Text = eh.StringTable.GetString(26406)
+        '
+        'MyPanel2
+        '
+        Me.MyPanel2.Dock = System.Windows.Forms.DockStyle.Right
+        Me.MyPanel2.Location = New System.Drawing.Point(478, 0)
+        Me.MyPanel2.Name = eh.StringTable.GetString(25976)
+        Me.MyPanel2.Size = New System.Drawing.Size(73, 311)
+        Me.MyPanel2.TabIndex = 53
+        '
+        'MyPanel1
+        '
+        Me.MyPanel1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.MyPanel1.Location = New System.Drawing.Point(0, 0)
+        Me.MyPanel1.Name = eh.StringTable.GetString(16768)
+        Me.MyPanel1.Size = New System.Drawing.Size(73, 311)
+        Me.MyPanel1.TabIndex = 52
+        '
+        'RepairForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(252, 252, 252)
+        Me.ClientSize = New System.Drawing.Size(551, 311)
+        Me.Controls.Add(Me.MyPanel3)
+        Me.Controls.Add(Me.MyPanel2)
+        Me.Controls.Add(Me.MyPanel1)
+        Me.Name = eh.StringTable.GetString(26528)
+        Me.Text = eh.StringTable.GetString(26528)
+        Me.MyPanel3.ResumeLayout(False)
+        Me.MyPanel5.ResumeLayout(False)
+        Me.MyPanel4.ResumeLayout(False)
+        Me.MyPanel4.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents MyPanel3 As App.Panels2.DoubleBufferedPanel
+    Friend WithEvents MyPanel5 As App.Panels2.DoubleBufferedPanel
+    Friend WithEvents CrystalButton1 As dg.ActionButton
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents MyPanel4 As App.Panels2.DoubleBufferedPanel
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents MyPanel2 As App.Panels2.DoubleBufferedPanel
+    Friend WithEvents MyPanel1 As App.Panels2.DoubleBufferedPanel
+End Class
+End Namespace

@@ -1,0 +1,99 @@
+Imports Models
+Imports Messages
+Imports Reporting
+Imports DataAccess3
+
+Namespace EntryDialogs
+Partial Friend Class EntryForm
+    Private shuj As Object = New AuditRecord
+    Public Sub New(ByVal shuju As AuditRecord)
+        InitializeComponent()
+        shuj = shuju
+    End Sub
+
+
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.Close()
+    End Sub
+
+    Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
+        NameField.Text = CType(shuj, AuditRecord).Name
+        AddressField.Text = CType(shuj, AuditRecord).Code
+        TextBox1.Text = CStr(CType(shuj, AuditRecord).Height)
+        ReferenceField.Text = CStr(CType(shuj, AuditRecord).Height)
+        ReferenceField.Focus()
+    End Sub
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Dim s As Double
+        Dim f As String
+        Dim mdshuju As AuditRecord
+        Dim jl As Double
+        Dim charuA As WelcomeDialog
+        Dim kz As Boolean
+        Dim charua1 As WelcomeDialog
+        s = ReportQueries.GetScalarValue()
+        f = ""
+        ' Positive means the amount went down. For example, stored 100 and entered 80 gives 20,
+        ' and 20 is what SaveAmount receives. Val reads an empty field as 0, so a blank entry
+        ' counts as reducing the whole amount.
+        jl = CType(shuj, AuditRecord).Height - Val(ReferenceField.Text)
+        If jl = 0 Then
+            ReportGateway.ExecuteCommandText(CType(shuj, AuditRecord).Id.ToString())
+            If CodeField.Text = "" Then
+                ' The "unchanged" prefix is added only when no reason was typed.
+                f = Label6.Text.ToString().Trim("："c) & "无变化"
+            End If
+        ElseIf jl > 0 Then
+            ReportGateway.SaveAmount(CType(shuj, AuditRecord).Height - Val(ReferenceField.Text), CType(shuj, AuditRecord).Id)
+            f = Label6.Text.ToString().Trim("："c) & "减少"
+        ElseIf jl < 0 Then
+            charuA = New WelcomeDialog("增加会员款", "提交")
+            charuA.ShowDialog()
+            Exit Sub
+        End If
+        mdshuju = New AuditRecord
+        ' Formatting to a date-only string and parsing it back drops the time of day.
+        mdshuju.CreatedOn = CDate(Format(DateTimePicker1.Value, "yyyy-MM-dd"))
+        mdshuju.Name = NameField.Text
+        mdshuju.Code = AddressField.Text
+        mdshuju.Width = s
+        mdshuju.Height = Val(ReferenceField.Text)
+        ' Weight is the scalar read above plus the new amount, e.g. 50 + 80 = 130.
+        mdshuju.Weight = mdshuju.Width + mdshuju.Height
+        mdshuju.Remark = ""
+        mdshuju.Description = "记录修改"
+        mdshuju.Status = f & "记录被修改了：" & CType(shuj, AuditRecord).Status & "原因:" & CodeField.Text
+        kz = ReportQueries.SaveRecord(mdshuju)
+        If kz Then
+            charua1 = New WelcomeDialog("保存成功", "提交")
+            charua1.ShowDialog()
+        End If
+        ' The dialog returns OK whether or not SaveRecord succeeded.
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+    Private Sub TextBox_mc(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
+   Handles ReferenceField.KeyPress
+        Dim keyAsc As Integer
+        keyAsc = Asc(e.KeyChar)
+        ' Enter moves focus on. Only digits, backspace and the period are let through.
+        Select Case keyAsc
+            Case 13
+                SendKeys.Send("{TAB}")
+                e.Handled = True
+            Case 48 To 57
+                e.Handled = False
+            Case 8
+                e.Handled = False
+            Case 46
+                e.Handled = False
+            Case Else
+                e.Handled = True
+        End Select
+
+    End Sub
+
+End Class
+End Namespace

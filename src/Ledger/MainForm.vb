@@ -1,0 +1,218 @@
+Imports System.ComponentModel
+Imports System.IO
+Imports MySql.Data.MySqlClient
+Imports ad
+Imports ap
+Imports App.Licensing
+Imports Data
+Imports eh
+Imports Reports
+
+Namespace Ledger
+<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Friend Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Public Session As [Object], SessionRecord As [Object], IsDataLoaded As [Boolean]
+    Public CachedState As [Object], CachedRecord As [Object], IsCacheLoaded As [Boolean]
+    Public ConfigValue As [Object], ConfigRecord As [Object], IsConfigLoaded As [Boolean]
+    Public SettingsValue As [Object], SettingsRecord As [Object], IsSettingsLoaded As [Boolean]
+    Dim _isInitialized As [Boolean] = False, _isClosing As Boolean = False
+    Dim _dataSet As [Object] = New LicenseRecord
+    Dim _reportBuilder As [Object] = New DeviceInfo
+    Dim _isWorkerSucceeded As Boolean = False
+    Dim _isBusy As [Boolean] = False
+    Dim _connectionInfo As [Object] = New DatabaseConnector(ea.lj.ConnectionKind.MySql), _pendingTask As Object
+
+    Friend WithEvents _menuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents _toolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents _statusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents _naviBar As BS.NavigationBar.NaviBar
+    Friend WithEvents _splitter As di.SplitterControl
+    Friend WithEvents _tabControl As i.ExtendedTabControl
+    Friend WithEvents _timer1 As System.Windows.Forms.Timer
+    Friend WithEvents _statusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents _naviBand1 As BS.NavigationBar.NaviBand
+    Friend WithEvents _systemSettingsMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _helpMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _toolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents _flowLayoutPanel As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents _imageButton1 As Controls2.ImageButton
+    Friend WithEvents _imageButton2 As Controls2.ImageButton
+    Friend WithEvents _statusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents _backgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents _clockTimer As System.Windows.Forms.Timer
+    Friend WithEvents _backgroundWorker2 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents _aboutMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _purchaseMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _changePasswordMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _toolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents _updateMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _imageButton3 As Controls2.ImageButton
+    Friend WithEvents _imageButton4 As Controls2.ImageButton
+    Friend WithEvents _helpProvider As System.Windows.Forms.HelpProvider
+    Friend WithEvents _ledgerMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _incomeCategoryMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _expenseCategoryMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _toolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents _cashIncomeEntryMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _cashExpenseEntryMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _cashJournalMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _toolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents _receivableEntryMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _payableEntryMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _receivablePayableJournalMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _toolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents _toolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents _toolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents _toolStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents _databaseMaintenanceMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _backupTimer As System.Windows.Forms.Timer
+
+    ''' <summary>
+    ''' RunStartup runs before InitializeComponent, so it must not touch any control field; they are
+    ''' all still Nothing at that point.
+    ''' </summary>
+    Public Sub New()
+        RunStartup()
+        InitializeComponent()
+    End Sub
+
+    Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Dim settingValue As [String]
+        Dim isBackupEnabled As Boolean
+        Dim backupFile As [String], dumpCommand As [String]
+        Dim currentDate As System.DateTime
+        Dim dayOffset As Integer
+        Dim oldDate As System.DateTime
+
+        End
+
+        settingValue = ""
+        settingValue = ConnectionConfig.ReadIniValue(Application.StartupPath & StringTable.GetString(3710), StringTable.GetString(3736), StringTable.GetString(3752), "")
+        isBackupEnabled = Not settingValue = 0
+
+        If isBackupEnabled Then
+            Me.Hide()
+
+            ' Month and day are not zero-padded, so month 3, day 5 adds "35" to the year in the
+            ' file name.
+            backupFile = Application.StartupPath & StringTable.GetString(3770) & System.DateTime.Now.Year.ToString & System.DateTime.Now.Month.ToString & System.DateTime.Now.Day.ToString & StringTable.GetString(3798)
+            dumpCommand = Application.StartupPath & StringTable.GetString(3810)
+
+            Try
+                ' Today's file is deleted first so the new dump does not land on an older one; a
+                ' failed delete is ignored.
+                System.IO.File.Delete(backupFile)
+            Catch ex As System.Exception
+            End Try
+
+            Try
+                ' A failed dump is swallowed, so closing goes on without a backup and without any
+                ' message.
+                ConnectionConfig.BackupDatabase(dumpCommand, backupFile)
+            Catch ex As System.Exception
+            End Try
+
+            ' Tries the names for each day from 30 to 40 days back, eleven files in all; a backup
+            ' from any other day is left alone.
+            dayOffset = 30
+            While dayOffset <= 40
+                currentDate = System.DateTime.Now
+                oldDate = currentDate.AddDays(-dayOffset)
+
+                backupFile = Application.StartupPath & StringTable.GetString(3770) & oldDate.Year.ToString & oldDate.Month.ToString & oldDate.Day.ToString & StringTable.GetString(3798)
+                Try
+                    System.IO.File.Delete(backupFile)
+                Catch ex As System.Exception
+                End Try
+                dayOffset += 1
+            End While
+        End If
+
+        _backupTimer.Enabled = True
+    End Sub
+
+    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        If Not IsDataLoaded Then
+            Session = New WeeklyReportForm
+            ' The weekly report page is created only once; later loads reactivate the same page.
+            SessionRecord = _tabControl.Pages.AddForm(Session)
+            IsDataLoaded = True
+        Else
+            _tabControl.Pages.Activate(CType(SessionRecord, k.PageDescriptor))
+        End If
+
+        _clockTimer.Enabled = True
+        ' Shows the time at once instead of waiting for the first clock tick.
+        _statusLabel.Text = StringTable.GetString(3850) & ConnectionConfig.ServerTime.ToString()
+        ' The connection string must be set before the worker starts, because Connect runs on the
+        ' worker.
+        CType(_connectionInfo, DatabaseConnector).MySqlStore.ConnectionString = ConnectionConfig.ConnectionString
+        _clockTimer.Enabled = True
+
+        _backgroundWorker1.WorkerReportsProgress = True
+        _backgroundWorker1.WorkerSupportsCancellation = True
+        ' RunWorkerAsync throws if the worker is still busy, hence the guard.
+        If Not _backgroundWorker1.IsBusy Then
+            _backgroundWorker1.RunWorkerAsync()
+        End If
+    End Sub
+
+    Private Sub DrawTabArrow(ByVal sender As [Object], ByVal e As i.ExtendedTabControl.PageSettings)
+        ' Points 1 and 2 must exist in the array; for Position 50 they become (48,2) and (52,0).
+        DirectCast(e.Points, System.Drawing.Point())(1) = New System.Drawing.Point(e.Position - 2, 2)
+        DirectCast(e.Points, System.Drawing.Point())(2) = New System.Drawing.Point(e.Position + 2, 0)
+    End Sub
+
+    Private Sub HandleClockTick(ByVal sender As [Object], ByVal e As [EventArgs])
+        ' The shown time is a local count up from the last server time, one second per tick, so it
+        ' matches real time only with a one-second interval.
+        ConnectionConfig.ServerTime = ConnectionConfig.ServerTime.AddSeconds(1)
+        _statusLabel.Text = StringTable.GetString(3850) & ConnectionConfig.ServerTime.ToString()
+    End Sub
+
+    Private Function TryReadLastBackupDate(ByRef value As [DateTime], ByVal connection As MySqlConnection) As Boolean
+        Dim result As Boolean
+        Dim command As MySqlCommand
+        Dim reader As MySqlDataReader
+        Try
+            Dim sql As [String] = StringTable.GetString(3864)
+            command = New MySqlCommand(sql, connection)
+            reader = command.ExecuteReader()
+            If reader.Read() Then
+                ' Column 0 of the first row must be a date and time; with no row or on any error,
+                ' value keeps its old contents and the function returns False.
+                value = reader.GetDateTime(0)
+                reader.Close()
+                result = True
+            Else
+                result = False
+            End If
+        Catch ex As System.Exception
+            result = False
+        End Try
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' Runs on the worker thread, so it must not touch controls. Every exception is swallowed, so
+    ''' the worker always completes without an error.
+    ''' </summary>
+    Private Sub HandleBackgroundWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+        Try
+            _isWorkerSucceeded = CType(_connectionInfo, DatabaseConnector).Connect()
+
+            If _isWorkerSucceeded Then
+                ' The result is ignored; if the read fails, ServerTime keeps the value it had
+                ' before.
+                TryReadLastBackupDate(ConnectionConfig.ServerTime, CType(_connectionInfo, DatabaseConnector).MySqlStore)
+                _dataSet = ConnectionConfig.LoadDataSet(ConnectionConfig.DatabaseName, CType(_connectionInfo, DatabaseConnector).MySqlStore)
+            End If
+
+        Catch ex As System.Exception
+        End Try
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,73 @@
+Namespace OleDbAccess
+Friend Class OleDbConnector
+    Public Connection As System.Data.OleDb.OleDbConnection
+    Private sourcePath As String
+    Private sourceTable As String
+    Private connectionString As String
+
+    Public Sub ConfigureSource(ByVal path As String, ByVal Table As String)
+        sourcePath = path
+        sourceTable = Table
+        connectionString = "Excel 8.0;HDR=YES;IMEX=1';Data Source=" & sourcePath & "';Extended Properties=;" & sourceTable & ""
+    End Sub
+
+    Public Function TryOpen() As Boolean
+        ' Each call replaces Connection with a new object, even if opening then fails. The
+        ' previous object is not closed here.
+        Connection = New System.Data.OleDb.OleDbConnection(connectionString)
+
+        Try
+            Connection.Open()
+            Return True
+        Catch ex As Exception
+            ' Any failure while opening ends up here as False. Connection still holds the unopened
+            ' object, so use IsOpen rather than a non-Nothing check.
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Builds the string from these arguments and ignores the stored settings. A later TryOpen
+    ''' still uses what ConfigureSource stored.
+    ''' </summary>
+    Public Function TryOpenWith(ByVal path As String, ByVal sheetname As String) As Boolean
+        Dim connectText As String = ""
+        connectText = "Excel 8.0;HDR=YES;IMEX=1';Data Source=" & path & "';Extended Properties=;" & sheetname & ""
+
+        Connection = New System.Data.OleDb.OleDbConnection(connectText)
+
+        Try
+            Connection.Open()
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' True only when an open connection was actually closed. Nothing or any state other than Open
+    ''' gives False.
+    ''' </summary>
+    Public Function TryClose() As Boolean
+        If Connection IsNot Nothing Then
+            If Connection.State = ConnectionState.Open Then
+                Connection.Close()
+                Return True
+            End If
+            Return False
+        End If
+        Return False
+    End Function
+
+    Public Function IsOpen() As Boolean
+        If Connection IsNot Nothing Then
+            If Connection.State = ConnectionState.Open Then
+                Return True
+            End If
+            Return False
+        End If
+        Return False
+    End Function
+
+End Class
+End Namespace

@@ -1,0 +1,234 @@
+Namespace PageBrowser
+''' <summary>
+''' Shows the b002 code tree. Each level adds four characters to its parent's id, so a level-n node
+''' (root at 0) has a 4n-character id.
+''' </summary>
+Friend Class PageBrowserForm
+
+    Private Sub PageBrowserForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        LoadTree()
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds the tree under a root "全部" from ids of length 4, 8, 12 and 16. Longer ids are not
+    ''' shown. For example "0001" holds "00010003", which holds "000100030002".
+    ''' </summary>
+    Private Sub LoadTree()
+        Dim rootNode As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode
+        Dim Treenode1 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode
+        Dim Treenode2 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode
+        Dim Treenode3 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode
+        Dim Treenode4 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode
+        Dim dt1 As DataTable = New DataTable
+        Dim d2 As DataView = New DataView
+        Dim d3 As DataView = New DataView
+        Dim d4 As DataView = New DataView
+        Dim i As Integer
+        Dim m As Integer
+        Dim n As Integer
+        Dim k As Integer
+
+        TreeView1.Nodes.Clear()
+        rootNode = TreeView1.Nodes.Add("", "全部")
+        dt1 = DirectCast(DataAccess2.RecordGateway.ReadTable("select * from b002 where length(id)=4 order by id"), DataTable)
+        Dim dtAll As DataTable = New DataTable
+        dtAll = DirectCast(DataAccess2.RecordGateway.ReadTable("select * from b002"), DataTable)
+        d2.Table = dtAll
+        ' Each level needs its own view. Changing a view's RowFilter would replace the rows that
+        ' the enclosing loop is still indexing.
+        d3.Table = dtAll
+        d4.Table = dtAll
+
+        For i = 0 To dt1.Rows.Count - 1
+            ' DoEvents lets input handlers run while the tree is only partly built.
+            My.Application.DoEvents()
+            Treenode1 = rootNode.Nodes.Add(CStr(dt1.Rows(i)(0)), CStr(dt1.Rows(i)(1)))
+            ' A child starts with the parent id and is exactly four characters longer. Parent
+            ' "0001" matches "00010002" but not "000100020001".
+            d2.RowFilter = "id like '" & dt1.Rows(i)(0) & "%' and len(id)=" & (dt1.Rows(i)(0).ToString.Length + 4)
+            For m = 0 To d2.Count - 1
+                My.Application.DoEvents()
+                Treenode2 = Treenode1.Nodes.Add(d2(m)(0).ToString, d2(m)(1).ToString)
+                d3.RowFilter = "id like '" & d2(m)(0) & "%' and len(id)=" & (d2(m)(0).ToString.Length + 4)
+                For n = 0 To d3.Count - 1
+                    My.Application.DoEvents()
+                    Treenode3 = Treenode2.Nodes.Add(d3(n)(0).ToString, d3(n)(1).ToString)
+                    d4.RowFilter = "id like '" & d3(n)(0) & "%' and len(id)=" & (d3(n)(0).ToString.Length + 4)
+                    For k = 0 To d4.Count - 1
+                        My.Application.DoEvents()
+                        Treenode4 = Treenode3.Nodes.Add(d4(k)(0).ToString, d4(k)(1).ToString)
+                    Next
+                Next
+            Next
+        Next
+        TreeView1.Nodes(0).Expand()
+    End Sub
+
+    ''' <summary>
+    ''' Level 0 clears the boxes. Levels 1–4 show the parent and the selected row's id, xh, mc and
+    ''' bz. Rows(0) requires the node's id to still exist in b002.
+    ''' </summary>
+    Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
+        Dim dt2 As DataTable = New DataTable
+        Dim g As Integer = TreeView1.SelectedNode.Level
+        Dim a3 As Boolean = (g = 0)
+        If a3 = True Then
+            CodeBox.Text = ""
+            NameBox.Text = ""
+            PageNoBox.Text = ""
+            RemarkBox.Text = ""
+            CountBox.Text = ""
+            PageTitleBox.Text = ""
+            ToolStripButton2.Enabled = False
+        Else
+            a3 = (g >= 1 AndAlso g <= 4)
+            If a3 = True Then
+                CodeBox.Text = TreeView1.SelectedNode.Parent.Name
+                NameBox.Text = TreeView1.SelectedNode.Parent.Text
+                dt2 = DirectCast(DataAccess2.RecordGateway.ReadTable("select * from b002 where id='" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "'"), DataTable)
+                PageNoBox.Text = dt2.Rows(0)("id").ToString
+                RemarkBox.Text = dt2.Rows(0)("xh").ToString
+                CountBox.Text = dt2.Rows(0)("mc").ToString
+                PageTitleBox.Text = dt2.Rows(0)("bz").ToString
+                ' ToolStripButton2 runs the delete handler, so only leaf entries can be removed.
+                Dim hasChildren As Boolean = (TreeView1.SelectedNode.Nodes.Count > 0)
+                If hasChildren = True Then
+                    ToolStripButton2.Enabled = False
+                Else
+                    ToolStripButton2.Enabled = True
+                End If
+            End If
+        End If
+        ' New codes under a level-4 node would be five levels deep, past what LoadTree shows.
+        Dim r1 As Boolean = (TreeView1.SelectedNode.Level > 3)
+        If r1 = True Then
+            ToolStripButton1.Enabled = False
+        Else
+            ToolStripButton1.Enabled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Proposes the next free code under the selected node and clears the text boxes. Any exception
+    ''' is swallowed.
+    ''' </summary>
+    Private Sub ToolStripButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+        Dim dt As DataTable
+        Dim isRoot As Boolean
+        Dim hasRows As Boolean
+        Dim zeros As String
+        Dim last As Integer
+        Dim i As Integer
+        Try
+            Dim newCode As String = ""
+            dt = New DataTable
+            isRoot = (TreeView1.SelectedNode.Level = 0)
+            If isRoot = True Then
+                dt = DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where length(id)=4 order by id desc"), DataTable)
+            Else
+                ' "____" matches exactly four more characters, so only direct children are read.
+                dt = DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where id like '" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "____' order by id desc"), DataTable)
+            End If
+            hasRows = (dt.Rows.Count > 0)
+            If hasRows = True Then
+                zeros = ""
+                ' The format mask is as long as the highest id, which keeps leading zeros.
+                ' "00010007" becomes 10007 + 1, written as "00010008".
+                last = dt.Rows(0)("id").ToString.Length - 1
+                For i = 0 To last
+                    zeros = zeros & "0"
+                Next
+                newCode = Format(Val(dt.Rows(0)("id")) + 1, zeros)
+            Else
+                ' With no children, the first code is the parent id plus "0001". At the root the
+                ' name is "", so the code is "0001".
+                newCode = TreeView1.SelectedNode.Name & "0001"
+            End If
+            CodeBox.Text = TreeView1.SelectedNode.Name
+            NameBox.Text = TreeView1.SelectedNode.Text
+            PageNoBox.Text = newCode
+            PageTitleBox.Text = ""
+            CountBox.Text = ""
+            CountBox.Focus()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Deletes a level 1–4 entry unless y_bb2 holds its id. The root is never deleted. Errors are
+    ''' swallowed.
+    ''' </summary>
+    Private Sub ToolStripButton2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+        Dim g As Integer
+        Dim e1 As Boolean
+        Dim q As Boolean
+        Dim dialog As Messages.WelcomeDialog
+        Try
+            Dim dt As DataTable = New DataTable
+            g = TreeView1.SelectedNode.Level
+            e1 = (g = 0)
+            If e1 = False Then
+                e1 = (g >= 1 AndAlso g <= 4)
+                If e1 = True Then
+                    dt = DirectCast(DataAccess2.RecordGateway.ReadTable("select id from y_bb2 where id='" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "'"), DataTable)
+                    q = (dt.Rows.Count > 0)
+                    If q = True Then
+                        dialog = New Messages.WelcomeDialog("该编号已有交易记录，不能删除！", "提示")
+                        dialog.ShowDialog()
+                    Else
+                        ' The database row is removed before the tree node.
+                        DataAccess2.RecordGateway.RemoveRecord(TreeView1.SelectedNode.Name)
+                        TreeView1.SelectedNode.Remove()
+                    End If
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim s As Boolean = (CountBox.Text = "")
+        If s = True Then
+            Dim dialog1 As Messages.WelcomeDialog = New Messages.WelcomeDialog("名称不能为空！", "提示")
+            dialog1.ShowDialog()
+            CountBox.Focus()
+            Exit Sub
+        End If
+        Dim e1 As Boolean = (PageNoBox.Text = "")
+        If e1 = True Then
+            Dim dialog2 As Messages.WelcomeDialog = New Messages.WelcomeDialog("编号不能为空！", "提示")
+            dialog2.ShowDialog()
+            Exit Sub
+        End If
+        ' An existing id goes to InsertRecord and renames the selected node. A new id goes to
+        ' SaveRecord and is added as a child of the selected node.
+        Dim ggg As Boolean = (DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where id='" & Replace(PageNoBox.Text, "'", "''") & "'"), DataTable).Rows.Count > 0)
+        If ggg = True Then
+            Dim rec1 As Records.Record = New Records.Record
+            rec1.Title = CountBox.Text
+            rec1.Note = PageTitleBox.Text
+            rec1.Code = ""
+            rec1.Name = PageNoBox.Text
+            DataAccess2.RecordGateway.InsertRecord(rec1)
+            TreeView1.SelectedNode.Name = PageNoBox.Text
+            TreeView1.SelectedNode.Text = CountBox.Text
+        Else
+            Dim rec2 As Records.Record = New Records.Record
+            rec2.Title = CountBox.Text
+            rec2.Note = PageTitleBox.Text
+            rec2.Code = ""
+            rec2.Name = PageNoBox.Text
+            DataAccess2.RecordGateway.SaveRecord(rec2)
+            Dim newNode As System.Windows.Forms.TreeNode = TreeView1.SelectedNode.Nodes.Add(PageNoBox.Text, CountBox.Text)
+        End If
+        ' Proposes the next code under the selected node. PerformClick does nothing while that
+        ' button is disabled.
+        Dim b1 As Boolean = CheckBox1.Checked
+        If b1 = True Then
+            ToolStripButton1.PerformClick()
+        End If
+    End Sub
+
+End Class
+End Namespace

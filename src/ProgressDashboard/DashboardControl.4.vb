@@ -1,0 +1,121 @@
+Imports System.Drawing.Drawing2D
+Imports System.Drawing.Text
+
+Namespace ProgressDashboard
+Partial Class DashboardControl
+    Inherits System.Windows.Forms.UserControl
+
+    Public Event ProgressState As DeferredAction
+
+    Private Sub HandleImportClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Step back three positions, never below 1; for example, 5 becomes 2 and 2 becomes 1.
+        _currentPosition = CInt(IIf(_currentPosition - 3 >= 1, _currentPosition - 3, 1))
+        backgroundWorker.WorkerReportsProgress = True
+        backgroundWorker.WorkerSupportsCancellation = True
+        ' RunWorkerAsync throws while a load is running, so a new load starts only when the worker
+        ' is idle.
+        If Not backgroundWorker.IsBusy Then
+            Timer1.Enabled = False
+            ProgressIndicator1.Start()
+            Panel5.Visible = True
+            backgroundWorker.RunWorkerAsync()
+        End If
+    End Sub
+
+    Private Sub HandleCancelClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Step forward three positions, never past _currentPage; with 10 pages, 9 becomes 10.
+        _currentPosition = CInt(IIf(_currentPosition + 3 > _currentPage, _currentPage, _currentPosition + 3))
+        backgroundWorker.WorkerReportsProgress = True
+        backgroundWorker.WorkerSupportsCancellation = True
+        If Not backgroundWorker.IsBusy Then
+            Timer1.Enabled = False
+            ProgressIndicator1.Start()
+            Panel5.Visible = True
+            backgroundWorker.RunWorkerAsync()
+        End If
+    End Sub
+
+    Private Sub HandleLoadStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Timer1.Enabled = False
+        ProgressIndicator1.Stop()
+        Panel5.Visible = False
+    End Sub
+
+    Private Sub LayoutPanels(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Center the spinner panel over the grid; a 400-wide grid and a 100-wide panel give Left
+        ' 150.
+        Panel5.Left = CInt((DataGridView1.Width - Panel5.Width) / 2)
+        Panel5.Top = CInt((DataGridView1.Height - Panel5.Height) / 2 + DataGridView1.Top)
+        Panel1.Refresh()
+        Panel2.Refresh()
+    End Sub
+
+    Private Sub PaintBackground2(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+        Dim g As Graphics = e.Graphics
+        Dim borderPen As New Pen(_activeColor, 1.0F)
+        ' One pixel smaller so the right and bottom border lines stay inside the panel.
+        Dim rect As New Rectangle(0, 0, Panel5.Width - 1, Panel5.Height - 1)
+        Dim gradientBrush As New LinearGradientBrush(rect, TopGradientRightColor, TopGradientLeftColor, LinearGradientMode.Horizontal)
+        With g
+            .Clear(Color.FromArgb(250, 250, 250))
+            .CompositingMode = CompositingMode.SourceOver
+            .CompositingQuality = CompositingQuality.HighQuality
+            .InterpolationMode = InterpolationMode.HighQualityBicubic
+            .PixelOffsetMode = PixelOffsetMode.HighSpeed
+            .SmoothingMode = SmoothingMode.HighQuality
+            .TextRenderingHint = TextRenderingHint.ClearTypeGridFit
+            .FillRectangle(gradientBrush, rect)
+            .DrawRectangle(borderPen, rect)
+        End With
+        gradientBrush.Dispose()
+        borderPen.Dispose()
+    End Sub
+
+    Private Sub RunImportWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+
+        ' This runs on the worker thread, so the query runs here, but binding is marshalled to the
+        ' UI thread through Invoke, which waits until BindTable has finished.
+        Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {ReadTable("" & CStr(_dataSourcePath) & "" & TableName & "" & CStr(_keyColumn))})
+
+    End Sub
+
+    Private Sub HandleWorkCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        ' BindTable has already finished through the blocking Invoke, so RowCount reflects the new
+        ' data.
+        Label7.Text = "" & DataGridView1.RowCount.ToString()
+        RaiseEvent ProgressState()
+        Timer1.Enabled = True
+    End Sub
+
+    Public Function ReadTable(ByVal sql As String) As System.Data.DataTable
+        Dim tableName As String
+        ' _connection must hold an OleDbConnection, or CType throws here.
+        Dim sqlConnection As System.Data.OleDb.OleDbConnection = CType(_connection, System.Data.OleDb.OleDbConnection)
+        tableName = "result"
+
+        Return FillTable(sql, tableName, sqlConnection)
+
+    End Function
+
+    Public Function FillTable(ByVal sql As String, ByVal tableName As String, ByVal sqlConnection As System.Data.OleDb.OleDbConnection) As System.Data.DataTable
+        Dim sqlDataAdapter As System.Data.OleDb.OleDbDataAdapter = New System.Data.OleDb.OleDbDataAdapter()
+        Dim fullSQL As String = sql
+        Dim oleDbCommand As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(fullSQL, sqlConnection)
+        Dim resultDataSet As System.Data.DataSet = New System.Data.DataSet()
+        Dim resultTable As System.Data.DataTable = New System.Data.DataTable()
+
+        Try
+            sqlDataAdapter.SelectCommand = oleDbCommand
+
+            sqlDataAdapter.Fill(resultDataSet, tableName)
+            resultTable = resultDataSet.Tables(tableName)
+            Return resultTable
+        Catch ex As Exception
+            ' Any failure returns the empty table created above, so callers get zero rows instead
+            ' of an exception.
+            Return resultTable
+        End Try
+
+    End Function
+End Class
+End Namespace

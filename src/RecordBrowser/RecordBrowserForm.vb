@@ -1,0 +1,157 @@
+Namespace RecordBrowser
+Partial Class RecordBrowserForm
+    ''' <summary>
+    ''' 载入主窗体事件
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub Loadwin1(sender As Object, e As System.EventArgs) Handles MyBase.Load
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        reflash_TreeView() '刷新类别树
+        show_Total()
+        Me.SearchBox.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' 刷新类别树
+    ''' </summary>
+    ''' <remarks></remarks>
+    Private Sub reflash_TreeView()
+        Dim N_Root As New TreeNode
+        Dim N_Father As New TreeNode
+        Dim N_Child As New TreeNode
+        Dim N_net As New TreeNode
+        Dim N_Leaf As New TreeNode
+        Dim DT As New DataTable
+        Dim DV1 As New DataView
+        Dim DV2 As New DataView
+        Dim DV3 As New DataView
+        ' Clearing first keeps a refresh from adding a second copy of the tree.
+        Me.TreeView1.Nodes.Clear()  '构建之前清空树
+        N_Root = Me.TreeView1.Nodes.Add("", eh.StringTable.pjp(21986))
+        DT = Reporting.ReportQueries.RunQuery(eh.StringTable.pjp(21998))
+        Dim DT_All As New DataTable
+        DT_All = Reporting.ReportQueries.RunQuery(eh.StringTable.pjp(24878))
+        ' Each level gets its own view over the same table. Changing a RowFilter re-filters that
+        ' view, so reusing DV1 inside its own loop would change the rows L2 walks over.
+        DV1.Table = DT_All
+        DV2.Table = DT_All
+        DV3.Table = DT_All
+        For L1 = 0 To DT.Rows.Count - 1
+            ' DoEvents lets queued input, including AfterSelect, run while the tree is only partly
+            ' built.
+            My.Application.DoEvents()
+            N_Father = N_Root.Nodes.Add(CStr(DT.Rows(L1)(0)), CStr(DT.Rows(L1)(1))) '创建一级节点
+            ' The filter ends with the parent code's length plus 4. For a two-character code that
+            ' is 6.
+            DV1.RowFilter = eh.StringTable.pjp(22294) & DT.Rows(L1)(0) & eh.StringTable.pjp(22320) & (DT.Rows(L1)(0).ToString.Length + 4)
+            For L2 = 0 To DV1.Count - 1
+                My.Application.DoEvents()
+                N_Child = N_Father.Nodes.Add(DV1(L2)(0).ToString, DV1(L2)(1).ToString) '创建一个子节点
+                DV2.RowFilter = eh.StringTable.pjp(22294) & DV1(L2)(0) & eh.StringTable.pjp(22320) & (DV1(L2)(0).ToString.Length + 4)
+                For L3 = 0 To DV2.Count - 1
+                    My.Application.DoEvents()
+                    N_net = N_Child.Nodes.Add(DV2(L3)(0).ToString, DV2(L3)(1).ToString) '创建一个第二个子节点
+                    DV3.RowFilter = eh.StringTable.pjp(22294) & DV2(L3)(0) & eh.StringTable.pjp(22320) & (DV2(L3)(0).ToString.Length + 4)
+                    For L4 = 0 To DV3.Count - 1
+                        My.Application.DoEvents()
+                        N_Leaf = N_net.Nodes.Add(DV3(L4)(0).ToString, DV3(L4)(1).ToString)
+                    Next
+                Next
+            Next
+        Next
+        Me.TreeView1.Nodes(0).Expand()
+    End Sub
+
+    Private Sub show_Total()
+        Me.NameBox.Text = CStr(Reporting.ReportQueries.GetScalarValue())
+    End Sub
+
+    Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
+        Dim DT As New DataTable
+        Dim N_Level As Integer = Me.TreeView1.SelectedNode.Level
+        ' Level 0 is the root added with an empty key, so it has no row to look up.
+        If N_Level = 0 Then
+            Me.PathBox.Text = ""
+            Me.KeywordBox.Text = ""
+        ElseIf N_Level >= 1 AndAlso N_Level <= 4 Then
+            DT = Reporting.ReportQueries.RunQuery(eh.StringTable.pjp(22362) & Me.TreeView1.SelectedNode.Name & eh.StringTable.pjp(6766))
+            ' Rows(0) requires the query to return a row for the selected node's key.
+            Me.PathBox.Text = DT.Rows(0)(eh.StringTable.pjp(21540)).ToString
+            Me.KeywordBox.Text = DT.Rows(0)(eh.StringTable.pjp(21552)).ToString
+        End If
+    End Sub
+
+    Private Sub ToolStripButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+        Dim frm As New TreeBrowser.TreeBrowserForm
+        frm.ShowDialog()
+        ' The tree is rebuilt after the modal dialog returns, so it reflects the database at that
+        ' point.
+        reflash_TreeView()
+    End Sub
+
+    '添加信息
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If Me.KeywordBox.Text = "" Then
+            Dim Msg1 As New Messages.WelcomeDialog(eh.StringTable.pjp(22596), eh.StringTable.pjp(4044))
+            Msg1.ShowDialog()
+        ElseIf Val(Me.SearchBox.Text) = 0 Then
+            Dim Msg2 As New Messages.WelcomeDialog(eh.StringTable.pjp(22618), eh.StringTable.pjp(4044))
+            Msg2.ShowDialog()
+            Me.SearchBox.Focus()
+        Else
+            Dim MY_part_s As New Models.AuditRecord
+            MY_part_s.CreatedOn = CDate(Format(Me.DateTimePicker1.Value, eh.StringTable.pjp(3940)))
+            MY_part_s.Name = Me.PathBox.Text
+            MY_part_s.Code = Me.KeywordBox.Text
+            ' Width is read back from NameBox, which show_Total fills. The balance is therefore
+            ' only as current as the last show_Total call.
+            MY_part_s.Width = Val(Me.NameBox.Text)
+            ' Height stores the amount negated, so the entry is saved as an expense. Weight is the
+            ' new balance: with NameBox showing 500 and an amount of 120, Height is -120 and
+            ' Weight is 380.
+            MY_part_s.Height = -1 * Val(Me.SearchBox.Text)
+            MY_part_s.Weight = MY_part_s.Width + MY_part_s.Height
+            MY_part_s.Remark = ""
+            MY_part_s.Description = eh.StringTable.pjp(2880)
+            MY_part_s.Status = Me.FilterBox.Text
+            If Reporting.ReportQueries.SaveRecord(MY_part_s) Then
+                If Not Me.CheckBox1.Checked Then
+                    Dim xg_tr As New ExitDialogs.ExitConfirmationForm(eh.StringTable.pjp(22636), eh.StringTable.pjp(7242))
+                    If xg_tr.ShowDialog() = DialogResult.No Then
+                        Me.Close()
+                    End If
+                    show_Total()
+                Else
+                    show_Total()
+                    Dim Msg3 As New Messages.WelcomeDialog(eh.StringTable.pjp(22880), eh.StringTable.pjp(4044))
+                    Msg3.ShowDialog()
+                End If
+            End If
+            ' This runs whether or not SaveRecord returned True.
+            Me.SearchBox.Text = ""
+        End If
+    End Sub
+    'Button1_Click-结束——————————————————————————————
+
+    Private Sub SearchBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles SearchBox.KeyPress
+        ' Digits, backspace and "." pass. Repeated points are not blocked, and Val("1.2.3") reads
+        ' 1.2.
+        Select Case Asc(e.KeyChar)
+            Case 13 ' 回车
+                SendKeys.Send(eh.StringTable.pjp(22668))
+                e.Handled = True
+            Case 48 To 57 ' “0”到“9”数字
+                e.Handled = False
+            Case 8 ' 退格
+                e.Handled = False
+            Case 46 ' “.” 小数点
+                e.Handled = False
+            Case Else '禁止其他按键
+                e.Handled = True
+        End Select
+    End Sub
+    'SearchBox_KeyPress-结束——————————————————————————————
+End Class
+End Namespace

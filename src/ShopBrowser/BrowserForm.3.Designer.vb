@@ -1,0 +1,6 @@
+Namespace ShopBrowser
+Partial Class BrowserForm
+    Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace
