@@ -6,24 +6,24 @@ Partial Class MainForm
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents NaviBar1 As BS.NavigationBar.NaviBar
-    Friend WithEvents MtSplitter1 As di.SplitterControl
+    Friend WithEvents Splitter1 As di.SplitterControl
     Friend WithEvents TabControl1 As i.ExtendedTabControl
-    Friend WithEvents RefreshTimer As System.Windows.Forms.Timer
-    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents StatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents NaviBand1 As BS.NavigationBar.NaviBand
-    Friend WithEvents 系统设置ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents 帮助ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SystemSettingsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
     Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents BsImgButton1 As Controls2.ImageButton
-    Friend WithEvents BsImgButton2 As Controls2.ImageButton
-    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents DataWorker As System.ComponentModel.BackgroundWorker
-    Friend WithEvents PollTimer As System.Windows.Forms.Timer
-    Friend WithEvents SyncWorker As System.ComponentModel.BackgroundWorker
-    Friend WithEvents 关于ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents 购买续费ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents 修改密码ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HintToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents ImgButton1 As Controls2.ImageButton
+    Friend WithEvents ImgButton2 As Controls2.ImageButton
+    Friend WithEvents StatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Worker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents Worker2 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents AboutMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PurchaseRenewalMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChangePasswordMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 End Class
 End Namespace

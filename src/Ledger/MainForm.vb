@@ -24,50 +24,6 @@ Partial Friend Class MainForm
     Dim _isBusy As [Boolean] = False
     Dim _connectionInfo As [Object] = New DatabaseConnector(ea.lj.ConnectionKind.MySql), _pendingTask As Object
 
-    Friend WithEvents _menuStrip As System.Windows.Forms.MenuStrip
-    Friend WithEvents _toolStrip As System.Windows.Forms.ToolStrip
-    Friend WithEvents _statusStrip As System.Windows.Forms.StatusStrip
-    Friend WithEvents _naviBar As BS.NavigationBar.NaviBar
-    Friend WithEvents _splitter As di.SplitterControl
-    Friend WithEvents _tabControl As i.ExtendedTabControl
-    Friend WithEvents _timer1 As System.Windows.Forms.Timer
-    Friend WithEvents _statusLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents _naviBand1 As BS.NavigationBar.NaviBand
-    Friend WithEvents _systemSettingsMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _helpMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _toolStripButton1 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _flowLayoutPanel As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents _imageButton1 As Controls2.ImageButton
-    Friend WithEvents _imageButton2 As Controls2.ImageButton
-    Friend WithEvents _statusLabel2 As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents _backgroundWorker1 As System.ComponentModel.BackgroundWorker
-    Friend WithEvents _clockTimer As System.Windows.Forms.Timer
-    Friend WithEvents _backgroundWorker2 As System.ComponentModel.BackgroundWorker
-    Friend WithEvents _aboutMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _purchaseMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _changePasswordMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _toolTip As System.Windows.Forms.ToolTip
-    Friend WithEvents _updateMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _imageButton3 As Controls2.ImageButton
-    Friend WithEvents _imageButton4 As Controls2.ImageButton
-    Friend WithEvents _helpProvider As System.Windows.Forms.HelpProvider
-    Friend WithEvents _ledgerMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _incomeCategoryMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _expenseCategoryMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _toolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _cashIncomeEntryMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _cashExpenseEntryMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _cashJournalMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _toolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _receivableEntryMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _payableEntryMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _receivablePayableJournalMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _toolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _toolStripButton2 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _toolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _toolStripButton3 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _databaseMaintenanceMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _backupTimer As System.Windows.Forms.Timer
 
     ''' <summary>
     ''' RunStartup runs before InitializeComponent, so it must not touch any control field; they are
@@ -86,18 +42,14 @@ Partial Friend Class MainForm
         Dim dayOffset As Integer
         Dim oldDate As System.DateTime
 
-        End
-
         settingValue = ""
         settingValue = ConnectionConfig.ReadIniValue(Application.StartupPath & StringTable.GetString(3710), StringTable.GetString(3736), StringTable.GetString(3752), "")
-        isBackupEnabled = Not settingValue = 0
+        isBackupEnabled = Val(settingValue) <> 0
 
         If isBackupEnabled Then
             Me.Hide()
 
-            ' Month and day are not zero-padded, so month 3, day 5 adds "35" to the year in the
-            ' file name.
-            backupFile = Application.StartupPath & StringTable.GetString(3770) & System.DateTime.Now.Year.ToString & System.DateTime.Now.Month.ToString & System.DateTime.Now.Day.ToString & StringTable.GetString(3798)
+            backupFile = Application.StartupPath & StringTable.GetString(3770) & System.DateTime.Now.Year.ToString & System.DateTime.Now.ToString("MMdd") & StringTable.GetString(3798)
             dumpCommand = Application.StartupPath & StringTable.GetString(3810)
 
             Try
@@ -121,7 +73,7 @@ Partial Friend Class MainForm
                 currentDate = System.DateTime.Now
                 oldDate = currentDate.AddDays(-dayOffset)
 
-                backupFile = Application.StartupPath & StringTable.GetString(3770) & oldDate.Year.ToString & oldDate.Month.ToString & oldDate.Day.ToString & StringTable.GetString(3798)
+                backupFile = Application.StartupPath & StringTable.GetString(3770) & oldDate.ToString("yyyyMMdd") & StringTable.GetString(3798)
                 Try
                     System.IO.File.Delete(backupFile)
                 Catch ex As System.Exception
@@ -130,46 +82,46 @@ Partial Friend Class MainForm
             End While
         End If
 
-        _backupTimer.Enabled = True
+        Timer3.Enabled = True
     End Sub
 
     Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not IsDataLoaded Then
             Session = New WeeklyReportForm
             ' The weekly report page is created only once; later loads reactivate the same page.
-            SessionRecord = _tabControl.Pages.AddForm(Session)
+            SessionRecord = TabControl1.Pages.AddForm(Session)
             IsDataLoaded = True
         Else
-            _tabControl.Pages.Activate(CType(SessionRecord, k.PageDescriptor))
+            TabControl1.Pages.Activate(CType(SessionRecord, k.PageDescriptor))
         End If
 
-        _clockTimer.Enabled = True
+        Timer1.Enabled = True
         ' Shows the time at once instead of waiting for the first clock tick.
-        _statusLabel.Text = StringTable.GetString(3850) & ConnectionConfig.ServerTime.ToString()
+        StatusLabel1.Text = StringTable.GetString(3850) & ConnectionConfig.ServerTime.ToString()
         ' The connection string must be set before the worker starts, because Connect runs on the
         ' worker.
         CType(_connectionInfo, DatabaseConnector).MySqlStore.ConnectionString = ConnectionConfig.ConnectionString
-        _clockTimer.Enabled = True
+        Timer1.Enabled = True
 
-        _backgroundWorker1.WorkerReportsProgress = True
-        _backgroundWorker1.WorkerSupportsCancellation = True
+        Worker1.WorkerReportsProgress = True
+        Worker1.WorkerSupportsCancellation = True
         ' RunWorkerAsync throws if the worker is still busy, hence the guard.
-        If Not _backgroundWorker1.IsBusy Then
-            _backgroundWorker1.RunWorkerAsync()
+        If Not Worker1.IsBusy Then
+            Worker1.RunWorkerAsync()
         End If
     End Sub
 
-    Private Sub DrawTabArrow(ByVal sender As [Object], ByVal e As i.ExtendedTabControl.PageSettings)
+    Private Sub DrawTabArrow(ByVal sender As [Object], ByVal e As i.ExtendedTabControl.PageSettings) Handles TabControl1.DrawTab
         ' Points 1 and 2 must exist in the array; for Position 50 they become (48,2) and (52,0).
         DirectCast(e.Points, System.Drawing.Point())(1) = New System.Drawing.Point(e.Position - 2, 2)
         DirectCast(e.Points, System.Drawing.Point())(2) = New System.Drawing.Point(e.Position + 2, 0)
     End Sub
 
-    Private Sub HandleClockTick(ByVal sender As [Object], ByVal e As [EventArgs])
+    Private Sub HandleClockTick(ByVal sender As [Object], ByVal e As [EventArgs]) Handles Timer1.Tick
         ' The shown time is a local count up from the last server time, one second per tick, so it
         ' matches real time only with a one-second interval.
         ConnectionConfig.ServerTime = ConnectionConfig.ServerTime.AddSeconds(1)
-        _statusLabel.Text = StringTable.GetString(3850) & ConnectionConfig.ServerTime.ToString()
+        StatusLabel1.Text = StringTable.GetString(3850) & ConnectionConfig.ServerTime.ToString()
     End Sub
 
     Private Function TryReadLastBackupDate(ByRef value As [DateTime], ByVal connection As MySqlConnection) As Boolean
@@ -199,15 +151,15 @@ Partial Friend Class MainForm
     ''' Runs on the worker thread, so it must not touch controls. Every exception is swallowed, so
     ''' the worker always completes without an error.
     ''' </summary>
-    Private Sub HandleBackgroundWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+    Private Sub HandleBackgroundWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles Worker1.DoWork
         Try
-            _isWorkerSucceeded = CType(_connectionInfo, DatabaseConnector).Connect()
+            _isWorkerSucceeded = CType(_connectionInfo, DatabaseConnector).TryConnectSql()
 
             If _isWorkerSucceeded Then
                 ' The result is ignored; if the read fails, ServerTime keeps the value it had
                 ' before.
-                TryReadLastBackupDate(ConnectionConfig.ServerTime, CType(_connectionInfo, DatabaseConnector).MySqlStore)
-                _dataSet = ConnectionConfig.LoadDataSet(ConnectionConfig.DatabaseName, CType(_connectionInfo, DatabaseConnector).MySqlStore)
+                TryReadLastBackupDate(ConnectionConfig.ServerTime, CType(_connectionInfo, DatabaseConnector).GetMySqlConnection())
+                _dataSet = ConnectionConfig.LoadDataSet(ConnectionConfig.DatabaseName, CType(_connectionInfo, DatabaseConnector).GetMySqlConnection())
             End If
 
         Catch ex As System.Exception

@@ -8,7 +8,7 @@ Friend Class OleDbConnector
     Public Sub ConfigureSource(ByVal path As String, ByVal Table As String)
         sourcePath = path
         sourceTable = Table
-        connectionString = "Excel 8.0;HDR=YES;IMEX=1';Data Source=" & sourcePath & "';Extended Properties=;" & sourceTable & ""
+        connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sourcePath & ";Jet OLEDB:Database Password=" & sourceTable
     End Sub
 
     Public Function TryOpen() As Boolean
@@ -32,7 +32,7 @@ Friend Class OleDbConnector
     ''' </summary>
     Public Function TryOpenWith(ByVal path As String, ByVal sheetname As String) As Boolean
         Dim connectText As String = ""
-        connectText = "Excel 8.0;HDR=YES;IMEX=1';Data Source=" & path & "';Extended Properties=;" & sheetname & ""
+        connectText = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path & ";Jet OLEDB:Database Password=" & sheetname
 
         Connection = New System.Data.OleDb.OleDbConnection(connectText)
 

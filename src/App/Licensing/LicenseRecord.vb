@@ -1,8 +1,8 @@
 Namespace App.Licensing
 Partial Friend Class LicenseRecord
-    Public Shared FormLabels As Object
-    Public Shared HeaderLabels As Object
-    Public Shared FooterLabels As Object
+    Public Shared FormLabels As String()
+    Public Shared HeaderLabels As String()
+    Public Shared FooterLabels As String()
     ''' <summary>
     ''' 唯一
     ''' </summary>

@@ -51,6 +51,18 @@ Namespace DataAccess.MySql
         ''' </summary>
         Dim ConnectText As Object = ""
 
+        ''' <summary>
+        ''' 数据库链接字符串（TryOpen 使用）
+        ''' </summary>
+        Public Property ConnectionString As String
+            Get
+                Return CStr(ConnectText)
+            End Get
+            Set(ByVal value As String)
+                ConnectText = value
+            End Set
+        End Property
+
 #End Region
 
 #End Region

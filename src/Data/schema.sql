@@ -1,0 +1,3 @@
+-- The local data file's tables, applied when the file is new: the tables and columns that the
+-- program's literal SQL names.
+CREATE TABLE 收支明细 (ID INTEGER PRIMARY KEY AUTOINCREMENT, Time DATETIME, Project TEXT, Items TEXT, 收入 REAL, 支出 REAL, 收入合计 REAL, 支出合计 REAL, 标准收入描述 TEXT, 标准支出描述 TEXT, 入账金额 REAL);
