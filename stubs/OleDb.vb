@@ -94,10 +94,10 @@ Namespace System.Data.OleDb
             Me.Connection = connection
         End Sub
 
-        ''' <summary>Access date literals #yyyy-M-d# or #yyyy/M/d# (with a time or not) as SQLite text.</summary>
+        ''' <summary>Access date literals #yyyy-M-d# or #yyyy/M/d# (with a time or not) as the text dates are stored as.</summary>
         Friend Shared Function Translate(ByVal sql As String) As String
             Return Regex.Replace(sql, "#(\d{4}[-/]\d{1,2}[-/]\d{1,2}(?: \d{1,2}:\d{1,2}(?::\d{1,2})?)?)#",
-                Function(m) "'" & Date.Parse(m.Groups(1).Value.Replace("/"c, "-"c), Globalization.CultureInfo.InvariantCulture).ToString(If(m.Groups(1).Value.Contains(":"), "yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd")) & "'")
+                Function(m) "'" & Date.Parse(m.Groups(1).Value.Replace("/"c, "-"c), Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd HH:mm:ss") & "'")
         End Function
 
         Friend Function CreateSqliteCommand() As SqliteCommand

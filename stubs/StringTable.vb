@@ -3,7 +3,7 @@
 Namespace eh
     Friend Class StringTable
         Public Shared Function pjp(ByVal id As Integer) As String
-            Return "[" & id & "]"
+            Return "S" & id
         End Function
 
         Public Shared Function GetString(ByVal id As Integer) As String

@@ -1,12 +1,37 @@
-''' <summary>Points the program's data connector at a new data file in a folder of its own.</summary>
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Friend Module TestData
+    Public DataFile As String
+
+    ''' <summary>Points the program's data connector at a new data file in a folder of its own.</summary>
     Public Function OpenNewDataFile() As String
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "ledger-tests-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(folder)
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "schema.sql"), IO.Path.Combine(folder, "schema.sql"))
-        Dim file As String = IO.Path.Combine(folder, "account.db")
+        DataFile = IO.Path.Combine(folder, "account.db")
         ad.ConnectionConfig.Connector.CheckConnectionState()
-        Assert.True(ad.ConnectionConfig.Connector.TryConnectWith(file, "<DB_PASSWORD>"))
-        Return file
+        Assert.True(ad.ConnectionConfig.Connector.TryConnectWith(DataFile, "<DB_PASSWORD>"))
+        Return DataFile
     End Function
+
+    ''' <summary>Runs SQL on the data file through a connection of the test's own.</summary>
+    Public Sub Execute(ByVal sql As String, ParamArray values As Object())
+        Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & DataFile), command As New Mono.Data.Sqlite.SqliteCommand(sql, connection)
+            connection.Open()
+            For Each value As Object In values
+                command.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter With {.Value = value})
+            Next
+            command.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>Runs the message loop until the condition holds, failing after five seconds.</summary>
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean))
+        Dim deadline As Date = Date.Now.AddSeconds(5)
+        While Not condition()
+            Assert.True(Date.Now < deadline, "timed out")
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
 End Module

@@ -1,3 +1,5 @@
 -- The local data file's tables, applied when the file is new: the tables and columns that the
 -- program's literal SQL names.
-CREATE TABLE 收支明细 (ID INTEGER PRIMARY KEY AUTOINCREMENT, Time DATETIME, Project TEXT, Items TEXT, 收入 REAL, 支出 REAL, 收入合计 REAL, 支出合计 REAL, 标准收入描述 TEXT, 标准支出描述 TEXT, 入账金额 REAL);
+CREATE TABLE 收支明细 (ID INTEGER PRIMARY KEY AUTOINCREMENT, Time DATETIME, Project TEXT, Items TEXT, 收入 REAL, 支出 REAL, 收入合计 REAL, 支出合计 TEXT, 标准收入描述 TEXT, 标准支出描述 TEXT, 入账金额 REAL GENERATED ALWAYS AS (支出) VIRTUAL);
+CREATE TABLE AccountTable (AID INTEGER PRIMARY KEY AUTOINCREMENT, RecordKind TEXT, Settlement TEXT, AccountAppropriationsMoney REAL, AccountAppropriationsWithMoney REAL, AccountAppropriationsText TEXT, AccountAppropriationsNote TEXT, PayType TEXT, RecordTime DATETIME, Remark TEXT, AccountPayLabel TEXT, AccountEnterprise TEXT);
+CREATE TABLE PayTable (Label TEXT, EntID TEXT, Text TEXT);

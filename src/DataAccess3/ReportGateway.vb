@@ -126,7 +126,7 @@ Friend Class ReportGateway
         Dim paras() As OleDbParameter
 
         sq = "insert into 收支明细 ([Time],[Project],[Items],[收入],[支出],[收入合计],[支出合计],[标准收入描述],[标准支出描述]) values (?,?,?,?,?,?,?,?,?);"
-        paras = New OleDbParameter() {New OleDbParameter("Time", OleDbType.VarChar), New OleDbParameter("Project", OleDbType.VarChar), New OleDbParameter("Items", OleDbType.VarChar), New OleDbParameter("收入", OleDbType.Decimal), New OleDbParameter("支出", OleDbType.Decimal), New OleDbParameter("收入合计", OleDbType.Decimal), New OleDbParameter("支出合计", OleDbType.Decimal), New OleDbParameter("标准收入描述", OleDbType.VarChar), New OleDbParameter("标准支出描述", OleDbType.VarChar)}
+        paras = New OleDbParameter() {New OleDbParameter("Time", OleDbType.VarChar), New OleDbParameter("Project", OleDbType.VarChar), New OleDbParameter("Items", OleDbType.VarChar), New OleDbParameter("收入", OleDbType.Decimal), New OleDbParameter("支出", OleDbType.Decimal), New OleDbParameter("收入合计", OleDbType.Decimal), New OleDbParameter("支出合计", OleDbType.VarChar), New OleDbParameter("标准收入描述", OleDbType.VarChar), New OleDbParameter("标准支出描述", OleDbType.VarChar)}
         con = ConnectionConfig.Connector.GetOleDbConnection()
         comm = New OleDbCommand(sq, con)
         If paras IsNot Nothing Then
@@ -153,8 +153,8 @@ Friend Class ReportGateway
         Dim con As OleDbConnection
         Dim paras() As OleDbParameter
 
-        sq = "update 收支明细 set [Time] = ?,[Project]=?,[Items] =?,[收入] = ?,[支出]=?,[收入合计]=?,[支出合计]=?,[标准收入描述]=?,[标准支出描述]=? where [ID ]=? "
-        paras = New OleDbParameter() {New OleDbParameter("Time", OleDbType.VarChar), New OleDbParameter("Project", OleDbType.VarChar), New OleDbParameter("Items", OleDbType.VarChar), New OleDbParameter("收入", OleDbType.Decimal), New OleDbParameter("支出", OleDbType.Decimal), New OleDbParameter("收入合计", OleDbType.Decimal), New OleDbParameter("支出合计", OleDbType.Decimal), New OleDbParameter("标准收入描述", OleDbType.VarChar), New OleDbParameter("标准支出描述", OleDbType.VarChar)}
+        sq = "update 收支明细 set [Time] = ?,[Project]=?,[Items] =?,[收入] = ?,[支出]=?,[收入合计]=?,[支出合计]=?,[标准收入描述]=?,[标准支出描述]=? where [ID]=? "
+        paras = New OleDbParameter() {New OleDbParameter("Time", OleDbType.VarChar), New OleDbParameter("Project", OleDbType.VarChar), New OleDbParameter("Items", OleDbType.VarChar), New OleDbParameter("收入", OleDbType.Decimal), New OleDbParameter("支出", OleDbType.Decimal), New OleDbParameter("收入合计", OleDbType.Decimal), New OleDbParameter("支出合计", OleDbType.VarChar), New OleDbParameter("标准收入描述", OleDbType.VarChar), New OleDbParameter("标准支出描述", OleDbType.VarChar), New OleDbParameter("ID", OleDbType.VarChar)}
         con = ConnectionConfig.Connector.GetOleDbConnection()
         comm = New OleDbCommand(sq, con)
         If paras IsNot Nothing Then
@@ -169,6 +169,7 @@ Friend Class ReportGateway
         paras(6).Value = DirectCast(m, AuditRecord).Description
         paras(7).Value = DirectCast(m, AuditRecord).Remark
         paras(8).Value = DirectCast(m, AuditRecord).Status
+        paras(9).Value = DirectCast(m, AuditRecord).Id
         If comm.ExecuteNonQuery() > 0 Then
             Return True
         End If

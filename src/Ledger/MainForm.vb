@@ -111,6 +111,28 @@ Partial Friend Class MainForm
         End If
     End Sub
 
+    Private Sub OpenCashJournal(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CashFlowMenu.Click, ToolStripButton2.Click
+        ' Ui.RecordsForm clears IsConfigLoaded when it closes, so the next click opens a new page.
+        If Not IsConfigLoaded Then
+            ConfigValue = New Ui.RecordsForm
+            ConfigRecord = TabControl1.Pages.AddForm(ConfigValue)
+            IsConfigLoaded = True
+        Else
+            TabControl1.Pages.Activate(CType(ConfigRecord, k.PageDescriptor))
+        End If
+    End Sub
+
+    Private Sub OpenReceivablePayableJournal(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReceivablePayableFlowMenu.Click, ToolStripButton3.Click
+        ' LedgerViews.RecordsForm clears IsSettingsLoaded when it closes.
+        If Not IsSettingsLoaded Then
+            SettingsValue = New LedgerViews.RecordsForm
+            SettingsRecord = TabControl1.Pages.AddForm(SettingsValue)
+            IsSettingsLoaded = True
+        Else
+            TabControl1.Pages.Activate(CType(SettingsRecord, k.PageDescriptor))
+        End If
+    End Sub
+
     Private Sub DrawTabArrow(ByVal sender As [Object], ByVal e As i.ExtendedTabControl.PageSettings) Handles TabControl1.DrawTab
         ' Points 1 and 2 must exist in the array; for Position 50 they become (48,2) and (52,0).
         DirectCast(e.Points, System.Drawing.Point())(1) = New System.Drawing.Point(e.Position - 2, 2)

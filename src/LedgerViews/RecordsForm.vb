@@ -28,7 +28,7 @@ Friend Class RecordsForm
     End Sub
     Private Sub RecordsForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim time As DateTime
-        time = Format(Dtp1.Value, "yyyyMMdd")
+        time = Format(Dtp1.Value, "yyyy-MM-dd")
         ' The range spans the whole day, from 00:00:00 to 23:59:59.
         Dtp1.Value = time & " 00:00:00"
         Dtp2.Value = time & " 23:59:59"

@@ -7,7 +7,7 @@ Namespace ProgressDashboard
     Partial Friend Class DashboardControl
         Inherits UserControl
 
-        Private Sub PaintBackground(sender As Object, e As PaintEventArgs)
+        Private Sub PaintBackground(sender As Object, e As PaintEventArgs) Handles Panel2.Paint
             Dim paintGraphics As Graphics = e.Graphics
             Dim borderPen As New Pen(_borderColor, 1.0F)
             Dim area As New Rectangle(0, -1, Panel2.Width - 1, Panel2.Height)
@@ -105,12 +105,12 @@ Namespace ProgressDashboard
             End Set
         End Property
 
-        Private Sub BeginLoad(sender As Object, e As DoWorkEventArgs)
+        Private Sub BeginLoad(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
             _successCount = CInt(PageCount)
-            Me.Invoke(New EventHandler(AddressOf OnTableFilled), New Object() {FetchPage(DirectCast(_selectClause, String), DirectCast(_dataSourcePath, String), DirectCast(_displayData, String), _displayModel, _currentPosition, _successCount, _currentPage, _itemCount, DirectCast(_keyColumn, String))})
+            Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {FetchPage(DirectCast(_selectClause, String), DirectCast(_dataSourcePath, String), DirectCast(_displayData, String), _displayModel, _currentPosition, _successCount, _currentPage, _itemCount, DirectCast(_keyColumn, String)), EventArgs.Empty})
         End Sub
 
-        Private Sub OnLoadCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+        Private Sub OnLoadCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
             Dim currentText As String = _currentPosition.ToString()
             Dim pageCountText As String = _currentPage.ToString()
             Label4.Text = StringTable.pjp(34794) & currentText & StringTable.pjp(34812) & pageCountText
@@ -155,7 +155,7 @@ Namespace ProgressDashboard
             DataGridView1.DataSource = table
         End Sub
 
-        Private Sub OnRowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs)
+        Private Sub OnRowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
             Dim numbered As Boolean = _autoNumber
             If Not numbered Then
                 Return
@@ -167,7 +167,7 @@ Namespace ProgressDashboard
             Next
         End Sub
 
-        Private Sub OnRowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs)
+        Private Sub OnRowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
             Dim numbered As Boolean = _autoNumber
             If Not numbered Then
                 Return

@@ -32,23 +32,23 @@ Partial Friend Class DashboardControl
 
     End Function
 
-    Private Sub RaiseMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub RaiseMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
         RaiseEvent MouseDown(sender, e)
 
     End Sub
 
-    Private Sub RaiseMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub RaiseMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseUp
         ' Mouse-up is passed on as CompletedHandler, not as a mouse event.
         RaiseEvent CompletedHandler(sender, e)
     End Sub
 
-    Private Sub RaiseMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub RaiseMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
         ' Mouse-click is passed on as CancelledHandler.
         RaiseEvent CancelledHandler(sender, e)
 
     End Sub
 
-    Private Sub RaiseColumnAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnEventArgs)
+    Private Sub RaiseColumnAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnEventArgs) Handles DataGridView1.ColumnAdded
         RaiseEvent ColumnAdded(sender, e)
     End Sub
 
@@ -123,7 +123,7 @@ Partial Friend Class DashboardControl
         Timer1.Enabled = True
 
     End Sub
-    Private Sub HandleRecordChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleRecordChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         _currentPosition = _currentPosition + 1
         BackgroundWorker1.WorkerReportsProgress = True
@@ -136,7 +136,7 @@ Partial Friend Class DashboardControl
         End If
 
     End Sub
-    Private Sub HandleRowRemoved(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleRowRemoved(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
 
         _currentPosition = _currentPosition - 1
         BackgroundWorker1.WorkerReportsProgress = True
@@ -149,7 +149,7 @@ Partial Friend Class DashboardControl
         End If
 
     End Sub
-    Private Sub HandleCurrentChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleCurrentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button6.Click
 
         _currentPosition = 1
         BackgroundWorker1.WorkerReportsProgress = True
@@ -162,7 +162,7 @@ Partial Friend Class DashboardControl
         End If
 
     End Sub
-    Private Sub HandleFilterReset(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleFilterReset(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         ' Position takes the page counter, which ReloadData and SaveChanges set to 0.
         _currentPosition = _currentPage

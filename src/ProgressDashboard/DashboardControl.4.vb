@@ -7,41 +7,41 @@ Partial Class DashboardControl
 
     Public Event ProgressState As DeferredAction
 
-    Private Sub HandleImportClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleImportClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' Step back three positions, never below 1; for example, 5 becomes 2 and 2 becomes 1.
         _currentPosition = CInt(IIf(_currentPosition - 3 >= 1, _currentPosition - 3, 1))
-        backgroundWorker.WorkerReportsProgress = True
-        backgroundWorker.WorkerSupportsCancellation = True
+        BackgroundWorker1.WorkerReportsProgress = True
+        BackgroundWorker1.WorkerSupportsCancellation = True
         ' RunWorkerAsync throws while a load is running, so a new load starts only when the worker
         ' is idle.
-        If Not backgroundWorker.IsBusy Then
+        If Not BackgroundWorker1.IsBusy Then
             Timer1.Enabled = False
             ProgressIndicator1.Start()
             Panel5.Visible = True
-            backgroundWorker.RunWorkerAsync()
+            BackgroundWorker1.RunWorkerAsync()
         End If
     End Sub
 
-    Private Sub HandleCancelClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleCancelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' Step forward three positions, never past _currentPage; with 10 pages, 9 becomes 10.
         _currentPosition = CInt(IIf(_currentPosition + 3 > _currentPage, _currentPage, _currentPosition + 3))
-        backgroundWorker.WorkerReportsProgress = True
-        backgroundWorker.WorkerSupportsCancellation = True
-        If Not backgroundWorker.IsBusy Then
+        BackgroundWorker1.WorkerReportsProgress = True
+        BackgroundWorker1.WorkerSupportsCancellation = True
+        If Not BackgroundWorker1.IsBusy Then
             Timer1.Enabled = False
             ProgressIndicator1.Start()
             Panel5.Visible = True
-            backgroundWorker.RunWorkerAsync()
+            BackgroundWorker1.RunWorkerAsync()
         End If
     End Sub
 
-    Private Sub HandleLoadStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleLoadStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Timer1.Enabled = False
         ProgressIndicator1.Stop()
         Panel5.Visible = False
     End Sub
 
-    Private Sub LayoutPanels(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LayoutPanels(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Center the spinner panel over the grid; a 400-wide grid and a 100-wide panel give Left
         ' 150.
         Panel5.Left = CInt((DataGridView1.Width - Panel5.Width) / 2)
@@ -50,7 +50,7 @@ Partial Class DashboardControl
         Panel2.Refresh()
     End Sub
 
-    Private Sub PaintBackground2(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub PaintBackground2(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel5.Paint
         Dim g As Graphics = e.Graphics
         Dim borderPen As New Pen(_activeColor, 1.0F)
         ' One pixel smaller so the right and bottom border lines stay inside the panel.
@@ -71,15 +71,16 @@ Partial Class DashboardControl
         borderPen.Dispose()
     End Sub
 
-    Private Sub RunImportWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunImportWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
 
         ' This runs on the worker thread, so the query runs here, but binding is marshalled to the
-        ' UI thread through Invoke, which waits until BindTable has finished.
-        Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {ReadTable("" & CStr(_dataSourcePath) & "" & TableName & "" & CStr(_keyColumn))})
+        ' UI thread through Invoke, which waits until BindTable has finished; Mono's Invoke needs
+        ' both EventHandler arguments. The query is the select clause filtered by the where clause.
+        Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {ReadTable(CStr(_selectClause) & " WHERE " & CStr(_keyColumn)), EventArgs.Empty})
 
     End Sub
 
-    Private Sub HandleWorkCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub HandleWorkCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
         ' BindTable has already finished through the blocking Invoke, so RowCount reflects the new
         ' data.
         Label7.Text = "" & DataGridView1.RowCount.ToString()

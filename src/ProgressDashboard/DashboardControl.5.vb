@@ -8,4 +8,10 @@ Namespace ProgressDashboard
         Friend Delegate Sub DeferredAction()
 
     End Class
+
+    ''' <summary>The key order of a page: 0 ascending, as FetchPageTable tests.</summary>
+    Friend Enum DisplayModel
+        Ascending = 0
+        Descending = 1
+    End Enum
 End Namespace

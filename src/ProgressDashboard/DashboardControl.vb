@@ -263,7 +263,7 @@ Partial Friend Class DashboardControl
     ''' The size comes from Panel1 and the colours from the top-gradient properties, whatever the
     ''' sender is.
     ''' </summary>
-    Private Sub PaintGradientBar(sender As Object, e As PaintEventArgs)
+    Private Sub PaintGradientBar(sender As Object, e As PaintEventArgs) Handles Panel1.Paint
         Dim objImage As Drawing.Graphics = e.Graphics
 
         ' The top line colour is used for the border around the gradient.

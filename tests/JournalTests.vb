@@ -1,0 +1,53 @@
+Public Class JournalTests
+    Private Shared Sub AddAccountRecord(ByVal kind As String, ByVal day As Date)
+        Execute("insert into AccountTable (RecordKind, RecordTime, AccountPayLabel, AccountEnterprise) values (?, ?, 'L1', 'E1')", kind, day.ToString("yyyy-MM-dd HH:mm:ss"))
+    End Sub
+
+    <Fact>
+    Public Sub CashJournalShowsFiltersAndReopens()
+        OpenNewDataFile()
+        Dim main As Ledger.MainForm = Global.My.MyProject.Forms.MainForm
+        main.Show()
+        Dim firstDay As New Date(Date.Today.Year, Date.Today.Month, 1)
+        Execute("insert into PayTable values ('L1', 'E1', 'x')")
+        AddAccountRecord("收入", firstDay)
+        AddAccountRecord("支出", firstDay)
+        AddAccountRecord("收入", firstDay.AddMonths(-1))
+        main.CashFlowMenu.PerformClick()
+        Dim journal = DirectCast(main.ConfigValue, Ui.RecordsForm)
+        Dim grid = journal.BsDataGridView1.DataGridView1
+        WaitFor(Function() grid.RowCount = 2)
+        journal.收入记录ToolStripMenuItem.PerformClick()
+        journal.ToolStripButton1.PerformClick()
+        WaitFor(Function() grid.RowCount = 1)
+        Dim file As String = IO.Path.ChangeExtension(DataFile, ".xls")
+        Assert.True(Spreadsheets.SpreadsheetExporter.WriteGridToXls(grid, file))
+        Using stream As New IO.FileStream(file, IO.FileMode.Open)
+            Dim sheet = New NPOI.HSSF.UserModel.HSSFWorkbook(stream).GetSheetAt(0)
+            Assert.Equal("记录类型", sheet.GetRow(0).GetCell(1).StringCellValue)
+            Assert.Equal("收入", sheet.GetRow(1).GetCell(1).StringCellValue)
+            Assert.Null(sheet.GetRow(2))
+        End Using
+        journal.Close()
+        Assert.False(main.IsConfigLoaded)
+        main.ToolStripButton2.PerformClick()
+        Assert.NotSame(journal, main.ConfigValue)
+        Assert.True(main.IsConfigLoaded)
+    End Sub
+
+    <Fact>
+    Public Sub ReceivablePayableJournalOpensQueriesAndReopens()
+        OpenNewDataFile()
+        Dim main As Ledger.MainForm = Global.My.MyProject.Forms.MainForm
+        main.Show()
+        main.ReceivablePayableFlowMenu.PerformClick()
+        Dim journal = DirectCast(main.SettingsValue, LedgerViews.RecordsForm)
+        journal.支出记录ToolStripMenuItem.PerformClick()
+        journal.ToolStripButton1.PerformClick()
+        WaitFor(Function() Not journal.BsDataGridView1.BackgroundWorker2.IsBusy)
+        journal.Close()
+        Assert.False(main.IsSettingsLoaded)
+        main.ToolStripButton3.PerformClick()
+        Assert.NotSame(journal, main.SettingsValue)
+    End Sub
+End Class
