@@ -1,7 +1,8 @@
 ' Replacement for System.Data.OleDb and the Jet provider where they are missing (Mono): the calls
 ' the program makes, doing the work on an SQLite file through Mono.Data.Sqlite. The file is the
 ' connection string's Data Source; a new file gets schema.sql from beside it. Of Access SQL it
-' takes what SQLite reads otherwise: #date# literals; ? parameters bind by position, as in OleDb.
+' takes what SQLite reads otherwise: #date# literals and Access's Len(); ? parameters bind by
+' position, as in OleDb.
 Imports System.IO
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
@@ -16,6 +17,7 @@ Namespace System.Data.OleDb
         Implements IDisposable
         Public Property ConnectionString As String
         Friend Sqlite As SqliteConnection
+        Private Shared _lenRegistered As Boolean
 
         Public Sub New()
         End Sub
@@ -38,6 +40,8 @@ Namespace System.Data.OleDb
             Dim schema As String = Path.Combine(Path.GetDirectoryName(file), "schema.sql")
             Dim isNew As Boolean = Not System.IO.File.Exists(file)
             If isNew AndAlso Not System.IO.File.Exists(schema) Then Throw New FileNotFoundException("Could not find file.", file)
+            If Not _lenRegistered Then SqliteFunction.RegisterFunction(GetType(AccessLen))
+            _lenRegistered = True
             Sqlite = New SqliteConnection("Data Source=" & file)
             Sqlite.Open()
             If isNew Then
@@ -54,6 +58,15 @@ Namespace System.Data.OleDb
         Public Sub Dispose() Implements IDisposable.Dispose
             If Sqlite IsNot Nothing Then Sqlite.Dispose()
         End Sub
+    End Class
+
+    ''' <summary>Access's Len(text), which SQLite calls length().</summary>
+    <SqliteFunction(Name:="len", Arguments:=1, FuncType:=FunctionType.Scalar)>
+    Friend Class AccessLen
+        Inherits SqliteFunction
+        Public Overrides Function Invoke(ByVal args As Object()) As Object
+            Return If(IsDBNull(args(0)), DBNull.Value, CObj(CStr(args(0)).Length))
+        End Function
     End Class
 
     Friend Class OleDbParameter

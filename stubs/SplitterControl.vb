@@ -20,3 +20,43 @@ Namespace di
         End Sub
     End Class
 End Namespace
+
+Namespace BS.NavigationBar
+    ''' <summary>The same splitter under the navigation bar's names for its settings.</summary>
+    Friend Class MTSplitter
+        Inherits di.SplitterControl
+
+        Public Property SplitterBorderColor As Color
+            Get
+                Return GradientStartColor
+            End Get
+            Set(ByVal value As Color)
+                GradientStartColor = value
+            End Set
+        End Property
+        Public Property SplitterDarkColor As Color
+            Get
+                Return GradientEndColor
+            End Get
+            Set(ByVal value As Color)
+                GradientEndColor = value
+            End Set
+        End Property
+        Public Property SplitterLightColor As Color
+            Get
+                Return PressedColor
+            End Get
+            Set(ByVal value As Color)
+                PressedColor = value
+            End Set
+        End Property
+        Public Property SplitterPaintAngle As Single
+            Get
+                Return GradientAngle
+            End Get
+            Set(ByVal value As Single)
+                GradientAngle = value
+            End Set
+        End Property
+    End Class
+End Namespace

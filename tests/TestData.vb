@@ -35,3 +35,32 @@ Friend Module TestData
         End While
     End Sub
 End Module
+
+''' <summary>Answers the program's message and confirmation dialogs while a test waits on them.</summary>
+Friend Class DialogAnswers
+    Implements IDisposable
+    Public ReadOnly Shown As New List(Of String)
+    Private WithEvents _timer As New Timer With {.Interval = 20}
+    Private ReadOnly _confirm As DialogResult
+
+    Public Sub New(ByVal confirm As DialogResult)
+        _confirm = confirm
+        _timer.Start()
+    End Sub
+
+    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
+        For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If TypeOf form Is Messages.WelcomeDialog Then
+                Shown.Add(DirectCast(form, Messages.WelcomeDialog).Label1.Text)
+                form.DialogResult = DialogResult.OK
+            ElseIf TypeOf form Is ExitDialogs.ExitConfirmationForm Then
+                Shown.Add(DirectCast(form, ExitDialogs.ExitConfirmationForm).Label1.Text)
+                form.DialogResult = _confirm
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _timer.Dispose()
+    End Sub
+End Class

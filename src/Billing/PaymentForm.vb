@@ -164,9 +164,9 @@ Friend Class PaymentForm
     End Sub
 
     Private Sub ToolStripButton1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton1.Click
-        Dim browser As TreeBrowserForm
+        Dim browser As PageBrowser.PageBrowserForm
 
-        browser = New TreeBrowserForm
+        browser = New PageBrowser.PageBrowserForm
         browser.ShowDialog()
         ' Rebuilds the tree so changes made in the browser appear.
         Call Me.LoadTree()
@@ -204,7 +204,7 @@ Friend Class PaymentForm
         record.Description = StringTable.pjp(21866)
         record.Status = Me.NameBox.Text
 
-        If ReportQueries.SaveRecord(record) Then
+        If DataAccess3.ReportGateway.InsertRecord(record) Then
             Call Me.RefreshGrid()
             ' When checked (the default) the dialog stays open for further entries; otherwise it
             ' asks and closes on No.
@@ -244,7 +244,7 @@ Friend Class PaymentForm
     '付款
     Private Sub 付款ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 付款ToolStripMenuItem.Click
         Dim record As AuditRecord
-        Dim entry As EntryDialog
+        Dim entry As EntryDialogs.EntryForm
 
         record = New AuditRecord
         record.Name = Me.DataGridView1.Item(StringTable.pjp(21540), Me.DataGridView1.CurrentCellAddress.Y).Value.ToString
@@ -254,7 +254,7 @@ Friend Class PaymentForm
         ' A non-numeric id becomes 0 through Val.
         record.Id = CLng(Val(Me.DataGridView1.Item(StringTable.pjp(8486), Me.DataGridView1.CurrentCellAddress.Y).Value.ToString))
 
-        entry = New EntryDialog(record)
+        entry = New EntryDialogs.EntryForm(record)
         ' The grid is reloaded only when the payment is confirmed.
         If entry.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Call Me.RefreshGrid()

@@ -2,6 +2,20 @@ Namespace CustomTextBox
 Partial Friend Class ContextMenuTextBox
     Inherits TextBox
 
+    ''' <summary>
+    ''' What the box accepts; 1, any text, is the default. The designers also use Number for
+    ''' Numeric and Decimal or 小数 for DecimalNumber.
+    ''' </summary>
+    Public Enum TextKind
+        Text = 1
+        Numeric = 2
+        Number = 2
+        DecimalNumber = 3
+        [Decimal] = 3
+        小数 = 3
+        IPAddress = 4
+    End Enum
+
     Private m_promptEnabled As Boolean
     Private m_promptText As Object
     Private m_promptActive As Boolean

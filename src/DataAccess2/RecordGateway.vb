@@ -124,7 +124,7 @@ Class RecordGateway
 		Dim myparams As OleDbParameter()
 		Dim mycon As OleDbConnection
 		Dim mycommand As OleDbCommand
-		mysql = ""
+		mysql = "insert into b002 (id, mc, xh, bz) values (?, ?, ?, ?)"
 		myparams = New OleDbParameter() {New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar)}
 		mycon = ad.ConnectionConfig.djp.GetOleDbConnection()
 		mycommand = New OleDbCommand(mysql, mycon)
@@ -151,8 +151,8 @@ Class RecordGateway
 		Dim myparams As OleDbParameter()
 		Dim mycon As OleDbConnection
 		Dim mycommand As OleDbCommand
-		mysql = CType("" & CType(e, Records.Record).Name & "'", String)
-		myparams = New OleDbParameter() {New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar)}
+		mysql = "update b002 set id = ?, mc = ?, xh = ?, bz = ? where id = ?"
+		myparams = New OleDbParameter() {New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar)}
 		mycon = ad.ConnectionConfig.djp.GetOleDbConnection()
 		mycommand = New OleDbCommand(mysql, mycon)
 		If myparams IsNot Nothing Then
@@ -162,6 +162,7 @@ Class RecordGateway
 		myparams(1).Value = CType(e, Records.Record).Title
 		myparams(2).Value = CType(e, Records.Record).Code
 		myparams(3).Value = CType(e, Records.Record).Note
+		myparams(4).Value = CType(e, Records.Record).Name
 		If mycommand.ExecuteNonQuery() > 0 Then
 			Return True
 		End If
@@ -177,9 +178,10 @@ Class RecordGateway
 		Dim mysql As String
 		Dim mycon As OleDbConnection
 		Dim mycommand As OleDbCommand
-		mysql = CType("" & e & "'", String)
+		mysql = "delete from b002 where id = ?"
 		mycon = ad.ConnectionConfig.djp.GetOleDbConnection()
 		mycommand = New OleDbCommand(mysql, mycon)
+		mycommand.Parameters.AddWithValue("id", CStr(e))
 		If mycommand.ExecuteNonQuery() > 0 Then
 			Return True
 		End If

@@ -42,11 +42,11 @@ Partial Class DataFilterForm
         ' 增加TreeNode  
         e = TreeView1.Nodes.Add("", "当前账号文件夹")
         '查询数据库
-        as2 = ReportQueries.RunQuery("select * from tyje where len(id)=2")
+        as2 = DataAccess3.ReportGateway.LoadTable("select * from tyje where len(id)=2")
         lk2 = New DataTable
         ' The full table is loaded once, and the three views below filter it in memory for levels
         ' two to four.
-        lk2 = ReportQueries.RunQuery("select * from tyje")
+        lk2 = DataAccess3.ReportGateway.LoadTable("select * from tyje")
         lj.Table = lk2
         lk.Table = lk2
         ks.Table = lk2
@@ -90,7 +90,7 @@ Partial Class DataFilterForm
             If (1 <= level AndAlso level <= 4) Then
                 ' The node's Name holds its id. Single quotes are doubled so the id stays inside
                 ' the SQL literal.
-                aa = ReportQueries.RunQuery("select * from tyje where id='" & Me.TreeView1.SelectedNode.Name.Replace("'", "''") & "'")
+                aa = DataAccess3.ReportGateway.LoadTable("select * from tyje where id='" & Me.TreeView1.SelectedNode.Name.Replace("'", "''") & "'")
                 Me.Tbh.Text = aa.Rows(0)("tjename").ToString()
                 Me.Tmc.Text = aa.Rows(0)("mingxi").ToString()
             End If
@@ -105,7 +105,7 @@ Partial Class DataFilterForm
     End Sub
 
     Private Sub ShowTotal()
-        Me.Tyje.Text = CStr(ReportQueries.GetScalarValue())
+        Me.Tyje.Text = CStr(DataAccess3.ReportGateway.ReadTotal())
     End Sub
 
     '保存
@@ -130,7 +130,7 @@ Partial Class DataFilterForm
             jine.Remark = ""
             jine.Description = "支出"
             jine.Status = Me.Tbz.Text
-            If (ReportQueries.SaveRecord(jine)) Then
+            If (DataAccess3.ReportGateway.InsertRecord(jine)) Then
                 If (Me.CheckBox1.Checked = False) Then
                     Dim frm As New ExitConfirmationForm("保存成功，是否继续录入？", "确认")
                     If frm.ShowDialog() = System.Windows.Forms.DialogResult.No Then

@@ -33,7 +33,7 @@ Partial Friend Class EntryForm
         Dim charuA As WelcomeDialog
         Dim kz As Boolean
         Dim charua1 As WelcomeDialog
-        s = ReportQueries.GetScalarValue()
+        s = DataAccess3.ReportGateway.ReadTotal()
         f = ""
         ' Positive means the amount went down. For example, stored 100 and entered 80 gives 20,
         ' and 20 is what SaveAmount receives. Val reads an empty field as 0, so a blank entry
@@ -65,7 +65,7 @@ Partial Friend Class EntryForm
         mdshuju.Remark = ""
         mdshuju.Description = "记录修改"
         mdshuju.Status = f & "记录被修改了：" & CType(shuj, AuditRecord).Status & "原因:" & CodeField.Text
-        kz = ReportQueries.SaveRecord(mdshuju)
+        kz = DataAccess3.ReportGateway.InsertRecord(mdshuju)
         If kz Then
             charua1 = New WelcomeDialog("保存成功", "提交")
             charua1.ShowDialog()

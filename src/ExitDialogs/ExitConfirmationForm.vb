@@ -3,6 +3,12 @@ Friend Class ExitConfirmationForm
     Declare Function ReleaseCapture Lib "user32.dll" () As Boolean
     Declare Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
+    Public Sub New(ByVal message As String, ByVal caption As String)
+        InitializeComponent()
+        Label1.Text = message
+        Me.Text = caption
+    End Sub
+
     ''' <summary>
     ''' Paints the header as a gradient with a border and draws the form's Text as the title.
     ''' Changing Text changes the header.

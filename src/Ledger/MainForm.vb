@@ -133,6 +133,24 @@ Partial Friend Class MainForm
         End If
     End Sub
 
+    ' The income and expense item editors are one form (PageBrowserForm, twin of TreeBrowserForm).
+    Private Sub OpenItemEditor(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IncomeItemMenu.Click, ExpenseItemMenu.Click
+        Dim editor As New PageBrowser.PageBrowserForm
+        editor.ShowDialog()
+    End Sub
+
+    ' Cash income and expense entry are one form (DataFilterForm, twin of RecordBrowserForm).
+    Private Sub OpenCashEntry(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CashIncomeMenu.Click, CashExpenseMenu.Click, ImgButton2.Activated
+        Dim entry As New DataFilter.DataFilterForm
+        entry.ShowDialog()
+    End Sub
+
+    ' Receivable and payable entry are one form (Payments.PaymentForm, twin of Billing.PaymentForm).
+    Private Sub OpenReceivablePayableEntry(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReceivableMenu.Click, PayableMenu.Click
+        Dim entry As New Payments.PaymentForm
+        entry.ShowDialog()
+    End Sub
+
     Private Sub DrawTabArrow(ByVal sender As [Object], ByVal e As i.ExtendedTabControl.PageSettings) Handles TabControl1.DrawTab
         ' Points 1 and 2 must exist in the array; for Position 50 they become (48,2) and (52,0).
         DirectCast(e.Points, System.Drawing.Point())(1) = New System.Drawing.Point(e.Position - 2, 2)

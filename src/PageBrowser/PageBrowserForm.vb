@@ -31,7 +31,7 @@ Friend Class PageBrowserForm
 
         TreeView1.Nodes.Clear()
         rootNode = TreeView1.Nodes.Add("", "全部")
-        dt1 = DirectCast(DataAccess2.RecordGateway.ReadTable("select * from b002 where length(id)=4 order by id"), DataTable)
+        dt1 = DirectCast(DataAccess2.RecordGateway.ReadTable("select * from b002 where len(id)=4 order by id"), DataTable)
         Dim dtAll As DataTable = New DataTable
         dtAll = DirectCast(DataAccess2.RecordGateway.ReadTable("select * from b002"), DataTable)
         d2.Table = dtAll
@@ -125,7 +125,7 @@ Friend Class PageBrowserForm
             dt = New DataTable
             isRoot = (TreeView1.SelectedNode.Level = 0)
             If isRoot = True Then
-                dt = DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where length(id)=4 order by id desc"), DataTable)
+                dt = DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where len(id)=4 order by id desc"), DataTable)
             Else
                 ' "____" matches exactly four more characters, so only direct children are read.
                 dt = DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where id like '" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "____' order by id desc"), DataTable)

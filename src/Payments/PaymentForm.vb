@@ -117,7 +117,7 @@ Class PaymentForm
             .Description = StringTable.pjp(23908)
             .Status = RemarkBox.Text
         End With
-        If Reporting.ReportQueries.SaveRecord(Ksid) Then
+        If DataAccess3.ReportGateway.InsertRecord(Ksid) Then
             Call RefreshGrid()
             ' When unchecked, the user is asked after every save, and answering No closes the
             ' form.

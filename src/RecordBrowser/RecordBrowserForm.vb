@@ -30,9 +30,9 @@ Partial Class RecordBrowserForm
         ' Clearing first keeps a refresh from adding a second copy of the tree.
         Me.TreeView1.Nodes.Clear()  '构建之前清空树
         N_Root = Me.TreeView1.Nodes.Add("", eh.StringTable.pjp(21986))
-        DT = Reporting.ReportQueries.RunQuery(eh.StringTable.pjp(21998))
+        DT = DataAccess3.ReportGateway.LoadTable(eh.StringTable.pjp(21998))
         Dim DT_All As New DataTable
-        DT_All = Reporting.ReportQueries.RunQuery(eh.StringTable.pjp(24878))
+        DT_All = DataAccess3.ReportGateway.LoadTable(eh.StringTable.pjp(24878))
         ' Each level gets its own view over the same table. Changing a RowFilter re-filters that
         ' view, so reusing DV1 inside its own loop would change the rows L2 walks over.
         DV1.Table = DT_All
@@ -65,7 +65,7 @@ Partial Class RecordBrowserForm
     End Sub
 
     Private Sub show_Total()
-        Me.NameBox.Text = CStr(Reporting.ReportQueries.GetScalarValue())
+        Me.NameBox.Text = CStr(DataAccess3.ReportGateway.ReadTotal())
     End Sub
 
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
@@ -76,7 +76,7 @@ Partial Class RecordBrowserForm
             Me.PathBox.Text = ""
             Me.KeywordBox.Text = ""
         ElseIf N_Level >= 1 AndAlso N_Level <= 4 Then
-            DT = Reporting.ReportQueries.RunQuery(eh.StringTable.pjp(22362) & Me.TreeView1.SelectedNode.Name & eh.StringTable.pjp(6766))
+            DT = DataAccess3.ReportGateway.LoadTable(eh.StringTable.pjp(22362) & Me.TreeView1.SelectedNode.Name & eh.StringTable.pjp(6766))
             ' Rows(0) requires the query to return a row for the selected node's key.
             Me.PathBox.Text = DT.Rows(0)(eh.StringTable.pjp(21540)).ToString
             Me.KeywordBox.Text = DT.Rows(0)(eh.StringTable.pjp(21552)).ToString
@@ -84,7 +84,7 @@ Partial Class RecordBrowserForm
     End Sub
 
     Private Sub ToolStripButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
-        Dim frm As New TreeBrowser.TreeBrowserForm
+        Dim frm As New PageBrowser.PageBrowserForm
         frm.ShowDialog()
         ' The tree is rebuilt after the modal dialog returns, so it reflects the database at that
         ' point.
@@ -116,7 +116,7 @@ Partial Class RecordBrowserForm
             MY_part_s.Remark = ""
             MY_part_s.Description = eh.StringTable.pjp(2880)
             MY_part_s.Status = Me.FilterBox.Text
-            If Reporting.ReportQueries.SaveRecord(MY_part_s) Then
+            If DataAccess3.ReportGateway.InsertRecord(MY_part_s) Then
                 If Not Me.CheckBox1.Checked Then
                     Dim xg_tr As New ExitDialogs.ExitConfirmationForm(eh.StringTable.pjp(22636), eh.StringTable.pjp(7242))
                     If xg_tr.ShowDialog() = DialogResult.No Then
