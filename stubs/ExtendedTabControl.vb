@@ -95,6 +95,17 @@ Namespace i
         Public Property Gap As Integer
         Public Property Renderer As Object
         Public Property SmoothingMode As SmoothingMode
+        Public Property ItemHeight As Integer
+
+        ''' <summary>A height of 0 takes ItemHeight, or 20 without it, so the tabs stay visible.</summary>
+        Public Shadows Property ItemSize As Size
+            Get
+                Return MyBase.ItemSize
+            End Get
+            Set(ByVal value As Size)
+                MyBase.ItemSize = If(value.Height > 0, value, New Size(value.Width, If(ItemHeight > 0, ItemHeight, 20)))
+            End Set
+        End Property
 
         Public Sub New()
             Pages = New PageCollection(Me)

@@ -1,6 +1,6 @@
 ' Stand-ins for the Windows calls behind the borderless forms (user32/gdi32 can't be had here).
-' What a job needs is done with WinForms: dragging the window, the shadow form's look and the
-' rounded outline; the rest does nothing.
+' What a job needs is done with WinForms: dragging the window and the rounded outline; the
+' shadow form is kept hidden; the rest does nothing.
 Imports System.Drawing.Drawing2D
 
 Namespace SkinControls
@@ -13,10 +13,13 @@ Namespace SkinControls
         Public Shared Sub cuu()
         End Sub
 
-        ''' <summary>SendMessage(WM_SYSCOMMAND, SC_MOVE + HTCAPTION): moves the window with the mouse until the button is let go.</summary>
+        ''' <summary>
+        ''' SendMessage(WM_SYSCOMMAND, SC_MOVE + HTCAPTION) or (WM_NCLBUTTONDOWN, HTCAPTION): moves the
+        ''' window with the mouse until the button is let go.
+        ''' </summary>
         Public Shared Sub cut(ByVal handle As IntPtr, ByVal message As Integer, ByVal command As Integer, ByVal parameter As Integer)
             Dim form As Control = Control.FromHandle(handle)
-            If form Is Nothing OrElse message <> 274 OrElse command <> 61457 Then Return
+            If form Is Nothing OrElse Not ((message = 274 AndAlso command = 61457) OrElse (message = &HA1 AndAlso command = 2)) Then Return
             Dim start As Point = Control.MousePosition, origin As Point = form.Location
             While Control.MouseButtons = MouseButtons.Left
                 form.Location = New Point(origin.X + Control.MousePosition.X - start.X, origin.Y + Control.MousePosition.Y - start.Y)
@@ -65,8 +68,6 @@ Namespace y
             Public BlendOp, BlendFlags, SourceConstantAlpha, AlphaFormat As Byte
         End Structure
 
-        Private Shared ReadOnly Selected As New Dictionary(Of IntPtr, IntPtr)
-
         Public Shared Function GetWindowLong(ByVal handle As IntPtr, ByVal index As Integer) As Integer
             Return 0
         End Function
@@ -84,32 +85,36 @@ Namespace y
         End Function
 
         Public Shared Function CreateCompatibleDC(ByVal dc As IntPtr) As IntPtr
-            Return New IntPtr(Selected.Count + 1)
+            Return New IntPtr(1)
         End Function
 
         Public Shared Function DeleteDC(ByVal dc As IntPtr) As Boolean
-            Return Selected.Remove(dc)
+            Return True
         End Function
 
-        ''' <summary>Remembers the bitmap selected into a memory DC for UpdateLayeredWindow.</summary>
         Public Shared Function SelectObject(ByVal dc As IntPtr, ByVal item As IntPtr) As IntPtr
-            Dim previous As IntPtr = IntPtr.Zero
-            Selected.TryGetValue(dc, previous)
-            Selected(dc) = item
-            Return previous
+            Return IntPtr.Zero
         End Function
 
         Public Shared Function DeleteObject(ByVal item As IntPtr) As Boolean
             Return True
         End Function
 
-        ''' <summary>Shows the bitmap selected into the source DC as the window's background.</summary>
+        ''' <summary>
+        ''' Per-pixel alpha and window shapes can't be had here, so the shadow form would only
+        ''' cover the form it shadows: it is kept hidden.
+        ''' </summary>
         Public Shared Function UpdateLayeredWindow(ByVal handle As IntPtr, ByVal screenDc As IntPtr, ByRef destination As NativePoint, ByRef size As NativeSize, ByVal sourceDc As IntPtr, ByRef source As NativePoint, ByVal key As Integer, ByRef blend As BlendFunction, ByVal flags As Integer) As Boolean
             Dim form As Control = Control.FromHandle(handle)
-            Dim bitmap As IntPtr
-            If form Is Nothing OrElse Not Selected.TryGetValue(sourceDc, bitmap) OrElse bitmap = IntPtr.Zero Then Return False
-            form.BackgroundImage = Image.FromHbitmap(bitmap)
+            If form Is Nothing Then Return False
+            RemoveHandler form.VisibleChanged, AddressOf KeepHidden
+            AddHandler form.VisibleChanged, AddressOf KeepHidden
             Return True
         End Function
+
+        Private Shared Sub KeepHidden(ByVal sender As Object, ByVal e As EventArgs)
+            Dim form As Control = DirectCast(sender, Control)
+            If form.Visible Then form.BeginInvoke(New MethodInvoker(AddressOf form.Hide))
+        End Sub
     End Class
 End Namespace

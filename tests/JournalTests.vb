@@ -6,7 +6,7 @@ Public Class JournalTests
     <Fact>
     Public Sub CashJournalShowsFiltersAndReopens()
         OpenNewDataFile()
-        Dim main As Ledger.MainForm = Global.My.MyProject.Forms.MainForm
+        Dim main As Ledger.MainForm = Global.My.MyProject.Forms.Ledger_MainForm
         main.Show()
         Dim firstDay As New Date(Date.Today.Year, Date.Today.Month, 1)
         Execute("insert into PayTable values ('L1', 'E1', 'x')")
@@ -38,7 +38,7 @@ Public Class JournalTests
     <Fact>
     Public Sub ReceivablePayableJournalOpensQueriesAndReopens()
         OpenNewDataFile()
-        Dim main As Ledger.MainForm = Global.My.MyProject.Forms.MainForm
+        Dim main As Ledger.MainForm = Global.My.MyProject.Forms.Ledger_MainForm
         main.Show()
         main.ReceivablePayableFlowMenu.PerformClick()
         Dim journal = DirectCast(main.SettingsValue, LedgerViews.RecordsForm)

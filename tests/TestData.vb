@@ -14,6 +14,26 @@ Friend Module TestData
         Return DataFile
     End Function
 
+    ''' <summary>Points the program's data connector at its own data file beside it, made anew.</summary>
+    Public Sub OpenProgramDataFile()
+        DataFile = IO.Path.Combine(Application.StartupPath, "data", "account.db")
+        ad.ConnectionConfig.Connector.CheckConnectionState()
+        IO.File.Delete(DataFile)
+        Assert.True(ad.ConnectionConfig.Connector.TryConnectWith(DataFile, "<DB_PASSWORD>"))
+    End Sub
+
+    ''' <summary>Clicks a control the way a mouse does, raising MouseClick.</summary>
+    Public Sub MouseClick(ByVal target As Control)
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+    End Sub
+
+    Public Function CountRows(ByVal file As String, ByVal table As String) As Long
+        Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file), command As New Mono.Data.Sqlite.SqliteCommand("select count(*) from " & table, connection)
+            connection.Open()
+            Return CLng(command.ExecuteScalar())
+        End Using
+    End Function
+
     ''' <summary>Runs SQL on the data file through a connection of the test's own.</summary>
     Public Sub Execute(ByVal sql As String, ParamArray values As Object())
         Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & DataFile), command As New Mono.Data.Sqlite.SqliteCommand(sql, connection)
@@ -40,6 +60,8 @@ End Module
 Friend Class DialogAnswers
     Implements IDisposable
     Public ReadOnly Shown As New List(Of String)
+    ''' <summary>The file a file dialog is given, when set.</summary>
+    Public FileName As String
     Private WithEvents _timer As New Timer With {.Interval = 20}
     Private ReadOnly _confirm As DialogResult
 
@@ -56,6 +78,12 @@ Friend Class DialogAnswers
             ElseIf TypeOf form Is ExitDialogs.ExitConfirmationForm Then
                 Shown.Add(DirectCast(form, ExitDialogs.ExitConfirmationForm).Label1.Text)
                 form.DialogResult = _confirm
+            ElseIf form.GetType().Name = "DialogForm" AndAlso FileName IsNot Nothing Then
+                ' Mono's file dialog: types the file name and presses its open or save button.
+                Dim dialog As Object = form.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form)
+                Dim field = Function(name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
+                DirectCast(field("fileNameComboBox"), ComboBox).Text = FileName
+                DirectCast(field("openSaveButton"), Button).PerformClick()
             End If
         Next
     End Sub

@@ -13,7 +13,7 @@ Partial Friend Class MainForm
 
     End Sub
 
-    Private Sub 设置窗体_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles CrystalButton1.Load
+    Private Sub 设置窗体_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
     End Sub

@@ -52,6 +52,7 @@ Namespace ad
 
         ''' <summary>Copies the data file; BackupFile, CopyFile and ExportDatabase are the same.</summary>
         Public Shared Sub BackupDatabase(ByVal source As String, ByVal target As String)
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(target)))
             System.IO.File.Copy(source, target, True)
         End Sub
 

@@ -14,7 +14,7 @@ Class ExportForm
 
     Sub ExportForm_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Dim s As String = ""
-        s = IniInterop.ReadIni(Application.StartupPath & "", "", "", "")
+        s = IniInterop.ReadIni(Application.StartupPath & "\xml\index.jpg", "系统设置", "备份数据库结构", "")
         ' Val gives 0 for an empty or non-numeric string, so a missing setting leaves the box
         ' unchecked.
         If Val(s) = 0 Then
@@ -30,16 +30,16 @@ Class ExportForm
     ''' </summary>
     Private Sub CheckBox2_CheckedChanged(sender As Object, e As System.EventArgs) Handles CheckBox2.CheckedChanged
         If CheckBox2.Checked Then
-            IniInterop.WriteIni(Application.StartupPath & "", "", "", "")
+            IniInterop.WriteIni(Application.StartupPath & "\xml\index.jpg", "系统设置", "备份数据库结构", "1")
         Else
-            IniInterop.WriteIni(Application.StartupPath & "", "", "", "")
+            IniInterop.WriteIni(Application.StartupPath & "\xml\index.jpg", "系统设置", "备份数据库结构", "0")
         End If
     End Sub
 
     Private Sub CrystalButton1_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles CrystalButton1.MouseClick
-        Dim fini As String = ""
-        Dim fin As String = IniInterop.ReadIni(Application.StartupPath & "", "", "", "")
-        Dim finib As String = Application.StartupPath & ""
+        Dim fini As String = "<DB_PASSWORD>"
+        Dim fin As String = IniInterop.ReadIni(Application.StartupPath & "\xml\index.jpg", "系统设置", "备份数据库结构", "")
+        Dim finib As String = Application.StartupPath & "\data\account.db"
         Dim me1 As String = ""
 
         With SaveFileDialog1
@@ -48,7 +48,7 @@ Class ExportForm
             .DefaultExt = ".bk"
             .Filter = "百思简单收支 (*.bk)|*.bk"
             .Title = "手动备份"
-            .FileName = "百思简单收支" & Format(Now.Year, "0000年") & Format(Now.Month, "00月") & Format(Now.Day, "00月") & ".bk"
+            .FileName = "百思简单收支" & Format(Now.Year, "0000年") & Format(Now.Month, "00月") & Format(Now.Day, "00日") & ".bk"
             .InitialDirectory = Application.StartupPath & ""
 
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then

@@ -151,6 +151,11 @@ Partial Friend Class MainForm
         entry.ShowDialog()
     End Sub
 
+    Private Sub OpenDatabaseMaintenance(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DatabaseMaintenanceMenu.Click
+        Dim maintenance As New Ui2.MainForm
+        maintenance.ShowDialog()
+    End Sub
+
     Private Sub DrawTabArrow(ByVal sender As [Object], ByVal e As i.ExtendedTabControl.PageSettings) Handles TabControl1.DrawTab
         ' Points 1 and 2 must exist in the array; for Position 50 they become (48,2) and (52,0).
         DirectCast(e.Points, System.Drawing.Point())(1) = New System.Drawing.Point(e.Position - 2, 2)

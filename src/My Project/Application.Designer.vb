@@ -9,7 +9,7 @@ Namespace My
         End Sub
 
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.My.Forms.MainForm
+            Me.MainForm = Global.My.Forms.Ledger_MainForm
         End Sub
     End Class
 End Namespace

@@ -48,6 +48,9 @@ Class RepairForm
                 Catch ex As Exception
                     Dim backupFailed As New Messages.WelcomeDialog(eh.StringTable.GetString(26656), eh.StringTable.GetString(4044))
                     backupFailed.ShowDialog()
+                    CrystalButton1.Enabled = True
+                    CrystalButton1.Text = eh.StringTable.GetString(26324)
+                    ad.ConnectionConfig.Database.TryConnectWith(databaseFile, dbPassword)
                     Exit Sub
                 End Try
                 CrystalButton1.Text = eh.StringTable.GetString(26670)
@@ -109,6 +112,7 @@ Class RepairForm
                 If Repairer.CompactJetDatabase(sourceFile, tempFile, password) = False Then
                     Dim repairFailed As New Messages.WelcomeDialog(eh.StringTable.GetString(26766), eh.StringTable.GetString(4044))
                     repairFailed.ShowDialog()
+                    Exit Sub
                 Else
                     ' If the copy fails, the catch below reports it and the compacted data stays
                     ' in tempFile.
