@@ -11,6 +11,9 @@ Namespace ad
         Public Shared ConnectionString As String = ""
         Public Shared DatabaseName As String = ""
 
+        ''' <summary>The account server's connector.</summary>
+        Public Shared ReadOnly djo As New DatabaseConnector(ConnectionKind.MySql)
+
         ''' <summary>The local data file's connector; Connector, Database and djp are this one instance.</summary>
         Public Shared ReadOnly Connector As New DatabaseConnector(ConnectionKind.Acess)
 
@@ -76,7 +79,104 @@ Namespace ad
         ''' <summary>Inverse of dkj. An empty text stays empty.</summary>
         Public Shared Function Decrypt(ByVal cipher As String, ByVal key As String) As String
             If String.IsNullOrEmpty(cipher) Then Return ""
-            Return New Crypto.CryptoHelper(key).DecryptFromHex(cipher, key)
+            Return New Crypto.CryptoHelper(key).Decrypt(cipher)
         End Function
+
+        ''' <summary>Encrypts text with key; the same text and key always give the same result.</summary>
+        Public Shared Function dkj(ByVal text As String, ByVal key As String) As String
+            Return New Crypto.CryptoHelper(key).Encrypt(text)
+        End Function
+
+        Public Shared Function BuildKey(ByVal text As String, ByVal key As String) As String
+            Return dkj(text, key)
+        End Function
+
+        Public Shared Function signDate(ByVal text As String, ByVal key As String) As String
+            Return dkj(text, key)
+        End Function
+
+        ''' <summary>The one-way form of an account or password: MD5 in lower-case hex.</summary>
+        Public Shared Function EncodeValue(ByVal text As String) As String
+            Using md5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
+                Return BitConverter.ToString(md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(text))).Replace("-", "").ToLowerInvariant()
+            End Using
+        End Function
+
+        Public Shared Function dkr(ByVal text As String) As String
+            Return EncodeValue(text)
+        End Function
+
+        ''' <summary>Keeps the lock state the lock screen sets when the right password is given.</summary>
+        Public Shared Sub dkw(ByVal value As String)
+            LockState = value
+        End Sub
+
+        Public Shared LockState As String = ""
+
+        ' Session values of the signed-in account; the sign-in sets them.
+        Public Shared BSCode As String = "", UserCode As String = "", openmysql As String = "", djj As String = "", dji As String = ""
+
+        ''' <summary>The account's name: the key of its licence row; djh is the same.</summary>
+        Public Shared Property djh As String
+            Get
+                Return DatabaseName
+            End Get
+            Set(ByVal value As String)
+                DatabaseName = value
+            End Set
+        End Property
+
+        Public Shared Property djk As DateTime
+            Get
+                Return ServerTime
+            End Get
+            Set(ByVal value As DateTime)
+                ServerTime = value
+            End Set
+        End Property
+
+        ''' <summary>This machine's network address, the device's identity; dje is the same.</summary>
+        Public Shared ReadOnly Property MAC As String
+            Get
+                Dim card = System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces().FirstOrDefault(Function(n) n.NetworkInterfaceType <> System.Net.NetworkInformation.NetworkInterfaceType.Loopback AndAlso n.GetPhysicalAddress().GetAddressBytes().Length > 0)
+                Return If(card Is Nothing, "", card.GetPhysicalAddress().ToString())
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property dje As String
+            Get
+                Return MAC
+            End Get
+        End Property
+
+        Private Shared _settings, _loader As App.Config.ConfigLoader
+
+        ''' <summary>The server settings; djq is the same. Made on first use.</summary>
+        Public Shared ReadOnly Property Settings As App.Config.ConfigLoader
+            Get
+                If _settings Is Nothing Then _settings = New App.Config.ConfigLoader
+                Return _settings
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property djq As App.Config.ConfigLoader
+            Get
+                Return Settings
+            End Get
+        End Property
+
+        ''' <summary>The signed-in account's settings; djr is the same. Made on first use.</summary>
+        Public Shared ReadOnly Property Loader As App.Config.ConfigLoader
+            Get
+                If _loader Is Nothing Then _loader = New App.Config.ConfigLoader
+                Return _loader
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property djr As App.Config.ConfigLoader
+            Get
+                Return Loader
+            End Get
+        End Property
     End Class
 End Namespace

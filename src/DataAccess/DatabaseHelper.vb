@@ -6,7 +6,7 @@ Namespace DataAccess
         End Sub
 
         Public Shared Function QueryTableBetweenDates(ByVal 开始时间 As Object, ByVal 截止时间 As Object) As DataTable
-            Dim 连接 As MySql.Data.MySqlClient.MySqlConnection
+            Dim 连接 As Global.MySql.Data.MySqlClient.MySqlConnection
             Dim 命令 As String
             Dim 命令2 As String
             连接 = ad.ConnectionConfig.Connector.GetMySqlConnection()
@@ -16,16 +16,16 @@ Namespace DataAccess
         End Function
 
         Public Shared Function FillDataTable(ByVal 命令文本 As Object, ByVal 表名 As Object, ByVal 连接 As Object) As DataTable
-            Dim da As MySql.Data.MySqlClient.MySqlDataAdapter
+            Dim da As Global.MySql.Data.MySqlClient.MySqlDataAdapter
             Dim ds As DataSet
             Dim st As DataTable
             Dim 命令 As String
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
-            da = New MySql.Data.MySqlClient.MySqlDataAdapter
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
+            da = New Global.MySql.Data.MySqlClient.MySqlDataAdapter
             ds = New DataSet
             st = New DataTable
             命令 = CStr(命令文本)
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, MySql.Data.MySqlClient.MySqlConnection))
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, Global.MySql.Data.MySqlClient.MySqlConnection))
             Try
                 da.SelectCommand = 命令组件
                 da.Fill(ds, CStr(表名))
@@ -37,13 +37,13 @@ Namespace DataAccess
         End Function
 
         Public Shared Function RecordExists(ByVal 识别码 As Object) As Boolean
-            Dim 连接 As MySql.Data.MySqlClient.MySqlConnection
+            Dim 连接 As Global.MySql.Data.MySqlClient.MySqlConnection
             Dim 命令 As String
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
-            Dim 读取器 As MySql.Data.MySqlClient.MySqlDataReader
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
+            Dim 读取器 As Global.MySql.Data.MySqlClient.MySqlDataReader
             连接 = ad.ConnectionConfig.Connector.GetMySqlConnection()
             命令 = eh.StringTable.GetString(12224) & EscapeLiteral(识别码) & eh.StringTable.GetString(6766)
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, 连接)
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, 连接)
             读取器 = 命令组件.ExecuteReader()
             If 读取器.Read() Then
                 读取器.Close()
@@ -56,14 +56,14 @@ Namespace DataAccess
 
         Public Shared Function LoadUserRecord(ByVal 识别码 As Object) As au.UserRecord
             Dim 结果 As au.UserRecord
-            Dim 连接 As MySql.Data.MySqlClient.MySqlConnection
+            Dim 连接 As Global.MySql.Data.MySqlClient.MySqlConnection
             Dim 命令 As String
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
-            Dim 读取器 As MySql.Data.MySqlClient.MySqlDataReader
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
+            Dim 读取器 As Global.MySql.Data.MySqlClient.MySqlDataReader
             结果 = New au.UserRecord
             连接 = ad.ConnectionConfig.Connector.GetMySqlConnection()
             命令 = eh.StringTable.GetString(12294) & EscapeLiteral(识别码) & eh.StringTable.GetString(6766)
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, 连接)
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, 连接)
             读取器 = 命令组件.ExecuteReader()
             If 读取器.Read() Then
                 结果.XuHao = CInt(读取器.GetValue(0))
@@ -80,13 +80,13 @@ Namespace DataAccess
 
         Public Shared Function InsertUserRecord(ByVal 用户 As Object) As Boolean
             Dim 命令 As String
-            Dim 参数数组 As MySql.Data.MySqlClient.MySqlParameter()
-            Dim 连接 As MySql.Data.MySqlClient.MySqlConnection
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
+            Dim 参数数组 As Global.MySql.Data.MySqlClient.MySqlParameter()
+            Dim 连接 As Global.MySql.Data.MySqlClient.MySqlConnection
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
             命令 = eh.StringTable.GetString(12388)
-            参数数组 = New MySql.Data.MySqlClient.MySqlParameter(2) {New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(12502), MySql.Data.MySqlClient.MySqlDbType.DateTime), New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9342), MySql.Data.MySqlClient.MySqlDbType.VarChar), New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(10964), MySql.Data.MySqlClient.MySqlDbType.VarChar)}
+            参数数组 = New Global.MySql.Data.MySqlClient.MySqlParameter(2) {New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(12502), Global.MySql.Data.MySqlClient.MySqlDbType.DateTime), New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9342), Global.MySql.Data.MySqlClient.MySqlDbType.VarChar), New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(10964), Global.MySql.Data.MySqlClient.MySqlDbType.VarChar)}
             连接 = ad.ConnectionConfig.Connector.GetMySqlConnection()
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, 连接)
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, 连接)
             If 参数数组 IsNot Nothing Then
                 命令组件.Parameters.AddRange(参数数组)
             End If
@@ -102,13 +102,13 @@ Namespace DataAccess
 
         Public Shared Function UpdateUserRecord(ByVal 用户 As Object) As Boolean
             Dim 命令 As String
-            Dim 参数数组 As MySql.Data.MySqlClient.MySqlParameter()
-            Dim 连接 As MySql.Data.MySqlClient.MySqlConnection
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
+            Dim 参数数组 As Global.MySql.Data.MySqlClient.MySqlParameter()
+            Dim 连接 As Global.MySql.Data.MySqlClient.MySqlConnection
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
             命令 = eh.StringTable.GetString(12516)
-            参数数组 = New MySql.Data.MySqlClient.MySqlParameter(2) {New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(12502), MySql.Data.MySqlClient.MySqlDbType.DateTime), New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9342), MySql.Data.MySqlClient.MySqlDbType.VarChar), New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(10964), MySql.Data.MySqlClient.MySqlDbType.VarChar)}
+            参数数组 = New Global.MySql.Data.MySqlClient.MySqlParameter(2) {New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(12502), Global.MySql.Data.MySqlClient.MySqlDbType.DateTime), New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9342), Global.MySql.Data.MySqlClient.MySqlDbType.VarChar), New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(10964), Global.MySql.Data.MySqlClient.MySqlDbType.VarChar)}
             连接 = ad.ConnectionConfig.Connector.GetMySqlConnection()
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, 连接)
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, 连接)
             If 参数数组 IsNot Nothing Then
                 命令组件.Parameters.AddRange(参数数组)
             End If
@@ -124,11 +124,11 @@ Namespace DataAccess
 
         Public Shared Function DeleteRecord(ByVal 识别码 As Object) As Boolean
             Dim 命令 As String
-            Dim 连接 As MySql.Data.MySqlClient.MySqlConnection
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
+            Dim 连接 As Global.MySql.Data.MySqlClient.MySqlConnection
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
             命令 = eh.StringTable.GetString(12638) & EscapeLiteral(识别码) & eh.StringTable.GetString(6766)
             连接 = ad.ConnectionConfig.Connector.GetMySqlConnection()
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, 连接)
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, 连接)
             If 命令组件.ExecuteNonQuery() > 0 Then
                 Return True
             End If
@@ -136,13 +136,13 @@ Namespace DataAccess
         End Function
 
         Public Shared Function ReadFirstInt(ByVal 条件 As Object, ByVal 连接 As Object) As Long
-            Dim 读取器 As MySql.Data.MySqlClient.MySqlDataReader = Nothing
+            Dim 读取器 As Global.MySql.Data.MySqlClient.MySqlDataReader = Nothing
             Dim 命令 As String
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
             Dim 结果 As Long = 0
             Try
                 命令 = eh.StringTable.GetString(12702) & CStr(条件) & eh.StringTable.GetString(11296)
-                命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, MySql.Data.MySqlClient.MySqlConnection))
+                命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, Global.MySql.Data.MySqlClient.MySqlConnection))
                 读取器 = 命令组件.ExecuteReader()
                 If 读取器.Read() Then
                     结果 = 读取器.GetInt32(0)
@@ -185,10 +185,10 @@ Namespace DataAccess
 
         Public Shared Function RecordExistsInConnection(ByVal 识别码 As Object, ByVal 连接 As Object) As Boolean
             Dim 命令 As String
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
-            Dim 读取器 As MySql.Data.MySqlClient.MySqlDataReader
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
+            Dim 读取器 As Global.MySql.Data.MySqlClient.MySqlDataReader
             命令 = eh.StringTable.GetString(12876) & EscapeLiteral(识别码) & eh.StringTable.GetString(6766)
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, MySql.Data.MySqlClient.MySqlConnection))
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, Global.MySql.Data.MySqlClient.MySqlConnection))
             读取器 = 命令组件.ExecuteReader()
             If 读取器.Read() Then
                 读取器.Close()
@@ -205,8 +205,8 @@ Namespace DataAccess
             Dim 字段 As String
             Dim 最大下标 As Integer
             Dim 命令 As String
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
-            Dim 读取器 As MySql.Data.MySqlClient.MySqlDataReader
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
+            Dim 读取器 As Global.MySql.Data.MySqlClient.MySqlDataReader
             结果 = New au.UserRecord
             类型 = GetType(au.UserRecord)
             字段 = ""
@@ -219,7 +219,7 @@ Namespace DataAccess
                 End If
             Next
             命令 = eh.StringTable.GetString(9660) & 字段 & eh.StringTable.GetString(12946) & EscapeLiteral(条件) & eh.StringTable.GetString(6766)
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, MySql.Data.MySqlClient.MySqlConnection))
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, Global.MySql.Data.MySqlClient.MySqlConnection))
             读取器 = 命令组件.ExecuteReader()
             If 读取器.Read() Then
                 For 列 As Integer = 0 To 最大下标
@@ -238,8 +238,8 @@ Namespace DataAccess
             Dim 值 As String
             Dim 最大下标 As Integer
             Dim 命令 As String
-            Dim 参数数组 As MySql.Data.MySqlClient.MySqlParameter()
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
+            Dim 参数数组 As Global.MySql.Data.MySqlClient.MySqlParameter()
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
             Dim 类型 As Type
             字段 = ""
             值 = ""
@@ -254,21 +254,21 @@ Namespace DataAccess
                 End If
             Next
             命令 = eh.StringTable.GetString(13004) & 字段 & eh.StringTable.GetString(9898) & 值 & eh.StringTable.GetString(9920)
-            参数数组 = New MySql.Data.MySqlClient.MySqlParameter(最大下标 - 1) {}
+            参数数组 = New Global.MySql.Data.MySqlClient.MySqlParameter(最大下标 - 1) {}
             For 列 As Integer = 1 To 最大下标
                 If au.UserRecord.ColumnTypes(列) = eh.StringTable.GetString(9926) Then
-                    参数数组(列 - 1) = New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), MySql.Data.MySqlClient.MySqlDbType.DateTime)
+                    参数数组(列 - 1) = New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), Global.MySql.Data.MySqlClient.MySqlDbType.DateTime)
                 ElseIf au.UserRecord.ColumnTypes(列) = eh.StringTable.GetString(8696) Then
-                    参数数组(列 - 1) = New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), MySql.Data.MySqlClient.MySqlDbType.VarChar)
+                    参数数组(列 - 1) = New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), Global.MySql.Data.MySqlClient.MySqlDbType.VarChar)
                 ElseIf au.UserRecord.ColumnTypes(列) = eh.StringTable.GetString(9934) Then
-                    参数数组(列 - 1) = New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), MySql.Data.MySqlClient.MySqlDbType.Int32)
+                    参数数组(列 - 1) = New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), Global.MySql.Data.MySqlClient.MySqlDbType.Int32)
                 ElseIf au.UserRecord.ColumnTypes(列) = eh.StringTable.GetString(9944) Then
-                    参数数组(列 - 1) = New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), MySql.Data.MySqlClient.MySqlDbType.Decimal)
+                    参数数组(列 - 1) = New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), Global.MySql.Data.MySqlClient.MySqlDbType.Decimal)
                 ElseIf au.UserRecord.ColumnTypes(列) = eh.StringTable.GetString(9954) Then
-                    参数数组(列 - 1) = New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
+                    参数数组(列 - 1) = New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), Global.MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
                 End If
             Next
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, MySql.Data.MySqlClient.MySqlConnection))
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, Global.MySql.Data.MySqlClient.MySqlConnection))
             If 参数数组 IsNot Nothing Then
                 命令组件.Parameters.AddRange(参数数组)
             End If
@@ -286,8 +286,8 @@ Namespace DataAccess
             Dim 设置 As String
             Dim 最大下标 As Integer
             Dim 命令 As String
-            Dim 参数数组 As MySql.Data.MySqlClient.MySqlParameter()
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
+            Dim 参数数组 As Global.MySql.Data.MySqlClient.MySqlParameter()
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
             Dim 类型 As Type
             设置 = ""
             最大下标 = au.UserRecord.ColumnNames.Length - 1
@@ -299,21 +299,21 @@ Namespace DataAccess
                 End If
             Next
             命令 = eh.StringTable.GetString(13048) & 设置 & eh.StringTable.GetString(13096) & EscapeLiteral(条件) & eh.StringTable.GetString(6766)
-            参数数组 = New MySql.Data.MySqlClient.MySqlParameter(最大下标 - 1) {}
+            参数数组 = New Global.MySql.Data.MySqlClient.MySqlParameter(最大下标 - 1) {}
             For 列 As Integer = 1 To 最大下标
                 If au.UserRecord.ColumnTypes(列) = eh.StringTable.GetString(9926) Then
-                    参数数组(列 - 1) = New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), MySql.Data.MySqlClient.MySqlDbType.DateTime)
+                    参数数组(列 - 1) = New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), Global.MySql.Data.MySqlClient.MySqlDbType.DateTime)
                 ElseIf au.UserRecord.ColumnTypes(列) = eh.StringTable.GetString(8696) Then
-                    参数数组(列 - 1) = New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), MySql.Data.MySqlClient.MySqlDbType.VarChar)
+                    参数数组(列 - 1) = New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), Global.MySql.Data.MySqlClient.MySqlDbType.VarChar)
                 ElseIf au.UserRecord.ColumnTypes(列) = eh.StringTable.GetString(9934) Then
-                    参数数组(列 - 1) = New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), MySql.Data.MySqlClient.MySqlDbType.Int32)
+                    参数数组(列 - 1) = New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), Global.MySql.Data.MySqlClient.MySqlDbType.Int32)
                 ElseIf au.UserRecord.ColumnTypes(列) = eh.StringTable.GetString(9944) Then
-                    参数数组(列 - 1) = New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), MySql.Data.MySqlClient.MySqlDbType.Decimal)
+                    参数数组(列 - 1) = New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), Global.MySql.Data.MySqlClient.MySqlDbType.Decimal)
                 ElseIf au.UserRecord.ColumnTypes(列) = eh.StringTable.GetString(9954) Then
-                    参数数组(列 - 1) = New MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
+                    参数数组(列 - 1) = New Global.MySql.Data.MySqlClient.MySqlParameter(eh.StringTable.GetString(9854) & au.UserRecord.ColumnNames(列), Global.MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
                 End If
             Next
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, MySql.Data.MySqlClient.MySqlConnection))
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, Global.MySql.Data.MySqlClient.MySqlConnection))
             If 参数数组 IsNot Nothing Then
                 命令组件.Parameters.AddRange(参数数组)
             End If
@@ -329,9 +329,9 @@ Namespace DataAccess
 
         Public Shared Function ExecuteCommandText(ByVal 条件 As Object, ByVal 连接 As Object) As Boolean
             Dim 命令 As String
-            Dim 命令组件 As MySql.Data.MySqlClient.MySqlCommand
+            Dim 命令组件 As Global.MySql.Data.MySqlClient.MySqlCommand
             命令 = eh.StringTable.GetString(13126) & EscapeLiteral(条件) & eh.StringTable.GetString(6766)
-            命令组件 = New MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, MySql.Data.MySqlClient.MySqlConnection))
+            命令组件 = New Global.MySql.Data.MySqlClient.MySqlCommand(命令, CType(连接, Global.MySql.Data.MySqlClient.MySqlConnection))
             If 命令组件.ExecuteNonQuery() > 0 Then
                 Return True
             End If
@@ -343,7 +343,7 @@ Namespace DataAccess
             If String.IsNullOrEmpty(文本) Then
                 Return ""
             End If
-            Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(文本)
+            Return Global.MySql.Data.MySqlClient.MySqlHelper.EscapeString(文本)
         End Function
     End Class
 End Namespace

@@ -13,12 +13,17 @@ Partial Friend Class RegistrationForm
     Private _extraInfo As Object
     Private _callerForm As Object
 
+    Public Sub New(ByVal userName As String, ByVal extraInfo As String, ByVal callerForm As Form)
+        InitializeComponent()
+        _userName = userName
+        _extraInfo = extraInfo
+        _callerForm = callerForm
+    End Sub
+
     Private Sub RegistrationForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.BorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         _captchaText = GenerateCaptcha(4)
         DrawCaptcha(CStr(_captchaText))
-        ' This form is shown before the caller is hidden, so a window stays on screen throughout.
-        Me.Show()
         ' _callerForm must already hold a Control before Load runs. If it is Nothing, Hide throws.
         CType(_callerForm, Control).Hide()
         MyTextBox1.Text = CStr(_userName)

@@ -7,7 +7,7 @@ Imports Messages
 Imports Registration
 
 Namespace Scheduling
-Public Class BookingForm
+Friend Class BookingForm
     Dim 断线时间 As Long
     Dim 验证码时间 As Long
     Dim str3 As Object
