@@ -22,6 +22,16 @@ Friend Module TestData
         Assert.True(ad.ConnectionConfig.Connector.TryConnectWith(DataFile, "<DB_PASSWORD>"))
     End Sub
 
+    ''' <summary>Types Enter into a control.</summary>
+    Public Sub PressEnter(ByVal target As Control)
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
+    ''' <summary>Raises a control's Click event.</summary>
+    Public Sub Click(ByVal target As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Clicks a control the way a mouse does, raising MouseClick.</summary>
     Public Sub MouseClick(ByVal target As Control)
         GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})

@@ -76,10 +76,16 @@ Namespace ad
             Return Decrypt(cipher, key)
         End Function
 
-        ''' <summary>Inverse of dkj. An empty text stays empty.</summary>
+        ''' <summary>Inverse of dkj. An empty text, or one that dkj did not make with this key, gives "".</summary>
         Public Shared Function Decrypt(ByVal cipher As String, ByVal key As String) As String
             If String.IsNullOrEmpty(cipher) Then Return ""
-            Return New Crypto.CryptoHelper(key).Decrypt(cipher)
+            Try
+                Return New Crypto.CryptoHelper(key).Decrypt(cipher)
+            Catch ex As FormatException
+                Return ""
+            Catch ex As System.Security.Cryptography.CryptographicException
+                Return ""
+            End Try
         End Function
 
         ''' <summary>Encrypts text with key; the same text and key always give the same result.</summary>

@@ -156,6 +156,31 @@ Partial Friend Class MainForm
         maintenance.ShowDialog()
     End Sub
 
+    Private Sub OpenChangePassword(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangePasswordMenu.Click
+        Dim login As New App.Login.LoginForm
+        login.ShowDialog()
+    End Sub
+
+    Private Sub OpenLockScreen(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+        Dim lockScreen As New Views.InfoForm
+        lockScreen.ShowDialog()
+    End Sub
+
+    Private Sub OpenPurchase(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PurchaseRenewalMenu.Click
+        Dim shop As New ShopBrowser.BrowserForm
+        shop.ShowDialog()
+    End Sub
+
+    Private Sub OpenUpdate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateMenu.Click
+        Dim updater As New UpdaterApp.UpdateForm
+        updater.ShowDialog()
+    End Sub
+
+    Private Sub OpenAbout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutMenu.Click
+        Dim about As New Dialogs.AboutForm
+        about.ShowDialog()
+    End Sub
+
     Private Sub DrawTabArrow(ByVal sender As [Object], ByVal e As i.ExtendedTabControl.PageSettings) Handles TabControl1.DrawTab
         ' Points 1 and 2 must exist in the array; for Position 50 they become (48,2) and (52,0).
         DirectCast(e.Points, System.Drawing.Point())(1) = New System.Drawing.Point(e.Position - 2, 2)

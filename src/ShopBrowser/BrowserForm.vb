@@ -11,7 +11,7 @@ Namespace ShopBrowser
     Partial Friend Class BrowserForm
         Inherits Form
 
-        Private Sub RunStartupSequence(sender As Object, e As EventArgs)
+        Private Sub RunStartupSequence(sender As Object, e As EventArgs) Handles Me.Load
             WriteToHtmlDocument(GetWebDocument(GetBrowser(Me)), GetSharedService())
             SetWorkerReportsProgress(GetBackgroundWorker(Me), True)
             SetWorkerSupportsCancellation(GetBackgroundWorker(Me), True)
@@ -22,7 +22,7 @@ Namespace ShopBrowser
             End If
         End Sub
 
-        Private Sub DoBackgroundLogin(sender As Object, e As DoWorkEventArgs)
+        Private Sub DoBackgroundLogin(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
             Dim connector As New DatabaseConnector(ConnectionKind.MySql)
             ProcessRequest(connector.MySqlStore, ConnectionConfig.djr)
             If CanReadSource(connector) Then
@@ -34,7 +34,7 @@ Namespace ShopBrowser
             CanAdvanceSource(connector)
         End Sub
 
-        Private Sub HandleLoginCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+        Private Sub HandleLoginCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
             ' Runs on the UI thread after DoBackgroundLogin has finished. An empty account number
             ' shows the dialog instead of the expiry.
             If CompareStrings(GetAccountNumber(_dataHost), "", False) <> 0 Then
@@ -57,7 +57,7 @@ Namespace ShopBrowser
             SetCircleSpinning(GetLoadingCircleOne(Me), False)
         End Sub
 
-        Private Sub HandleLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+        Private Sub HandleLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
             SetWorkerReportsProgress(GetBackgroundWorker(Me), True)
             SetWorkerSupportsCancellation(GetBackgroundWorker(Me), True)
             If Not IsWorkerBusy(GetBackgroundWorker(Me)) Then
@@ -69,7 +69,7 @@ Namespace ShopBrowser
             End If
         End Sub
 
-        Private Sub ShowStartPage(sender As Object, e As EventArgs)
+        Private Sub ShowStartPage(sender As Object, e As EventArgs) Handles BsShop9.Activated
             SetControlVisible(GetCustomPanel(Me), True)
             SetCircleSpinning(GetLoadingCircleTwo(Me), True)
             ' Repaints before the database calls below, which run on the UI thread and block
@@ -174,7 +174,7 @@ Namespace ShopBrowser
             Return CInt(minValue + (value Mod range))
         End Function
 
-        Private Sub OnRefreshClicked(sender As Object, e As EventArgs)
+        Private Sub OnRefreshClicked(sender As Object, e As EventArgs) Handles BsShop10.Activated
             SetControlVisible(GetCustomPanel(Me), True)
             SetCircleSpinning(GetLoadingCircleTwo(Me), True)
             RefreshControl(Me)
@@ -220,7 +220,7 @@ Namespace ShopBrowser
             RefreshControl(Me)
         End Sub
 
-        Private Sub OnSubmitClicked(sender As Object, e As EventArgs)
+        Private Sub OnSubmitClicked(sender As Object, e As EventArgs) Handles BsShop11.Activated
             SetControlVisible(GetCustomPanel(Me), True)
             SetCircleSpinning(GetLoadingCircleTwo(Me), True)
             RefreshControl(Me)

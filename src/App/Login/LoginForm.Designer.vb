@@ -66,7 +66,7 @@ Partial Class LoginForm
         MyTextBox3.MaxLength = 15
         MyTextBox3.Name = "MyTextBox3"
         MyTextBox3.PasswordChar = "●"c
-        validator1.SetRegularExpression(MyTextBox3, "*@*")
+        validator1.SetRegularExpression(MyTextBox3, ".*@.*")
         validator1.SetRegularExpressionMessage(MyTextBox3, "请输入验证码")
         validator1.SetRequiredMessage(MyTextBox3, "请输入验证码")
         MyTextBox3.PromptText = ""
@@ -83,7 +83,7 @@ Partial Class LoginForm
         MyTextBox1.MaxLength = 15
         MyTextBox1.Name = "MyTextBox1"
         MyTextBox1.PasswordChar = "●"c
-        validator1.SetRegularExpression(MyTextBox1, "*@*")
+        validator1.SetRegularExpression(MyTextBox1, ".*@.*")
         validator1.SetRegularExpressionMessage(MyTextBox1, "请输入验证码")
         validator1.SetRequiredMessage(MyTextBox1, "请输入验证码")
         MyTextBox1.PromptText = ""
