@@ -49,9 +49,9 @@ Friend Class DataBinder
     Private Sub BindDataSet()
         ColumnNames = New ArrayList()
         Collections = New ArrayList()
-        ' Only a DataSet passes this cast, and the member must name one of its tables, or table is
-        ' Nothing.
-        Dim table As DataTable = CType(m_DataSource, DataSet).Tables(m_DataMember)
+        ' A DataTable is used as it is; of a DataSet, the member must name one of its tables, or
+        ' table is Nothing.
+        Dim table As DataTable = If(TypeOf m_DataSource Is DataTable, CType(m_DataSource, DataTable), CType(m_DataSource, DataSet).Tables(m_DataMember))
         For Each column As DataColumn In table.Columns
             CType(ColumnNames, ArrayList).Add(column.ColumnName)
         Next
