@@ -82,6 +82,7 @@ Friend Class BookingForm
                             Dim existsTip As New WelcomeDialog("", "")
                             existsTip.TopMost = True
                             existsTip.ShowDialog()
+                            conn.CheckConnectionState()
                             Return
                         Else
                             Dim RegDate As Date
@@ -129,6 +130,7 @@ Friend Class BookingForm
                     Dim existsTip As New WelcomeDialog("", "")
                     existsTip.TopMost = True
                     existsTip.ShowDialog()
+                    conn.CheckConnectionState()
                     Return
                 Else
                     Dim RegDate As Date
@@ -137,6 +139,7 @@ Friend Class BookingForm
                         Dim dayTip As New WelcomeDialog("", "")
                         dayTip.TopMost = True
                         dayTip.ShowDialog()
+                        conn.CheckConnectionState()
                         Return
                     Else
                         RegDate = ConnectionConfig.ServerTime.AddMinutes(-15)
@@ -145,6 +148,7 @@ Friend Class BookingForm
                         Dim minuteTip As New WelcomeDialog("", "")
                         minuteTip.TopMost = True
                         minuteTip.ShowDialog()
+                        conn.CheckConnectionState()
                         Return
                     End If
                     BackgroundWorker1.WorkerReportsProgress = True

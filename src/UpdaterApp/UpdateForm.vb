@@ -124,7 +124,7 @@ Friend Class UpdateForm
                     End Try
                     TestCreateDirectory(Fileuri)
                     File1 = File.Create(Fileuri, fileBytes.Length - 1)
-                    File1.Write(fileBytes, 0, fileBytes.Length - 1)
+                    File1.Write(fileBytes, 0, fileBytes.Length)
                     File1.Close()
                     Me.Label1.Text = eh.StringTable.pjp(27702)
                     Timer2.Enabled = True
