@@ -21,7 +21,10 @@ Public Class JournalTests
         journal.ToolStripButton1.PerformClick()
         WaitFor(Function() grid.RowCount = 1)
         Dim file As String = IO.Path.ChangeExtension(DataFile, ".xls")
-        Assert.True(Spreadsheets.SpreadsheetExporter.WriteGridToXls(grid, file))
+        Using answers As New DialogAnswers(DialogResult.OK) With {.FileName = file}
+            journal.ToolStripButton3.PerformClick()
+            Assert.Equal({"导出成功！"}, answers.Shown)
+        End Using
         Using stream As New IO.FileStream(file, IO.FileMode.Open)
             Dim sheet = New NPOI.HSSF.UserModel.HSSFWorkbook(stream).GetSheetAt(0)
             Assert.Equal("记录类型", sheet.GetRow(0).GetCell(1).StringCellValue)
