@@ -56,6 +56,25 @@ Public Class PartsTests
     End Sub
 
     <Fact>
+    Public Sub CalendarDrawsTodayAndFocusedBoxTurnsWhite()
+        Dim host As New Form
+        Dim calendar As New CalendarWidget.CalendarPanel
+        Dim box As New App.Ui2.FocusHighlightTextBox With {.BackColor = Color.Gray}
+        host.Controls.AddRange({calendar, box})
+        host.Show()
+        Using picture As New Bitmap(calendar.Width, calendar.Height)
+            calendar.Panel2.DrawToBitmap(picture, New Rectangle(Point.Empty, calendar.Panel2.Size))
+            Dim colours = From x In Enumerable.Range(0, calendar.Panel2.Width) From y In Enumerable.Range(0, calendar.Panel2.Height) Select picture.GetPixel(x, y).ToArgb()
+            Assert.True(colours.Distinct().Count() > 2)
+        End Using
+        Raise(box, "OnGotFocus", EventArgs.Empty)
+        Assert.Equal(Color.White.ToArgb(), box.BackColor.ToArgb())
+        Raise(box, "OnLostFocus", EventArgs.Empty)
+        Assert.Equal(Color.Gray.ToArgb(), box.BackColor.ToArgb())
+        host.Close()
+    End Sub
+
+    <Fact>
     Public Sub ImagesAlignRightCentreAndBottom()
         Dim bounds As New Rectangle(10, 20, 100, 50)
         Assert.Equal(New Rectangle(90, 20, 20, 50), ImageLayout.ImageAlignmentHelper.AlignHorizontally(New Size(20, 10), bounds, ContentAlignment.MiddleRight))
