@@ -6,8 +6,7 @@ Public Class JournalTests
     <Fact>
     Public Sub CashJournalShowsFiltersAndReopens()
         OpenNewDataFile()
-        Dim main As Ledger.MainForm = Global.My.MyProject.Forms.Ledger_MainForm
-        main.Show()
+        Dim main As Ledger.MainForm = NewMainWindow()
         Dim firstDay As New Date(Date.Today.Year, Date.Today.Month, 1)
         Execute("insert into PayTable values ('L1', 'E1', 'x')")
         AddAccountRecord("收入", firstDay)
@@ -41,8 +40,7 @@ Public Class JournalTests
     <Fact>
     Public Sub ReceivablePayableJournalOpensQueriesAndReopens()
         OpenNewDataFile()
-        Dim main As Ledger.MainForm = Global.My.MyProject.Forms.Ledger_MainForm
-        main.Show()
+        Dim main As Ledger.MainForm = NewMainWindow()
         main.ReceivablePayableFlowMenu.PerformClick()
         Dim journal = DirectCast(main.SettingsValue, LedgerViews.RecordsForm)
         journal.支出记录ToolStripMenuItem.PerformClick()

@@ -2,8 +2,7 @@ Public Class MaintenanceTests
     <Fact>
     Public Sub MaintenanceWindowOpensWithItsFourTabs()
         OpenNewDataFile()
-        Dim main As Ledger.MainForm = Global.My.MyProject.Forms.Ledger_MainForm
-        main.Show()
+        Dim main As Ledger.MainForm = NewMainWindow()
         Dim hosted As New List(Of Type)
         Dim watcher As New Timer With {.Interval = 50}
         AddHandler watcher.Tick, Sub()

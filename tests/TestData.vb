@@ -44,6 +44,17 @@ Friend Module TestData
         End Using
     End Function
 
+    ''' <summary>
+    ''' The main window's default instance, made anew on this test's thread: window messages go to
+    ''' the thread that made a window, and tests may run on different threads.
+    ''' </summary>
+    Public Function NewMainWindow() As Ledger.MainForm
+        Global.My.MyProject.Forms.Ledger_MainForm = Nothing
+        Dim main As Ledger.MainForm = Global.My.MyProject.Forms.Ledger_MainForm
+        main.Show()
+        Return main
+    End Function
+
     ''' <summary>Runs SQL on the data file through a connection of the test's own.</summary>
     Public Sub Execute(ByVal sql As String, ParamArray values As Object())
         Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & DataFile), command As New Mono.Data.Sqlite.SqliteCommand(sql, connection)
