@@ -18,17 +18,36 @@ Public Class EntryTests
         editor.CountBox.Text = "差旅"
         editor.Button1.PerformClick()
         Assert.Equal("差旅", Node(editor.TreeView1, "0001").Text)
-        Dim rows = DataAccess2.RecordGateway.ReadTable("select mc from b002 where id='0001'")
-        Assert.Equal("差旅", rows.Rows(0)(0))
+        editor.Close()
+        editor = New PageBrowser.PageBrowserForm
+        editor.Show()
+        Assert.Equal("差旅", Node(editor.TreeView1, "0001").Text)
+        editor.TreeView1.SelectedNode = Node(editor.TreeView1, "0001")
         editor.ToolStripButton2.PerformClick()
         Assert.Empty(editor.TreeView1.Nodes.Find("0001", True))
         Assert.Equal(0, DataAccess2.RecordGateway.ReadTable("select id from b002").Rows.Count)
         editor.Close()
     End Sub
 
+    <Fact>
+    Public Sub ItemEditorRefusesToDeleteAnItemWithRecords()
+        OpenNewDataFile()
+        Execute("insert into b002 (id, mc) values ('0001', '现金')")
+        Execute("insert into 收支明细 (Project, 收入) values ('0001', 5)")
+        Dim editor As New PageBrowser.PageBrowserForm
+        editor.Show()
+        editor.TreeView1.SelectedNode = Node(editor.TreeView1, "0001")
+        Using answers As New DialogAnswers(DialogResult.OK)
+            editor.ToolStripButton2.PerformClick()
+            Assert.Equal({"该编号已有交易记录，不能删除！"}, answers.Shown)
+        End Using
+        Assert.Equal(1, DataAccess2.RecordGateway.ReadTable("select id from b002").Rows.Count)
+        editor.Close()
+    End Sub
+
     Private Shared Function OpenCashEntry() As DataFilter.DataFilterForm
         OpenNewDataFile()
-        Execute("insert into tyje values ('01', '现金', '现金账户', '零用')")
+        Execute("insert into b002 (id, mc) values ('0001', '现金')")
         Dim entry As New DataFilter.DataFilterForm
         entry.Show()
         entry.TreeView1.SelectedNode = Node(entry.TreeView1, "01")
@@ -48,7 +67,8 @@ Public Class EntryTests
         End Using
         Assert.Equal("35", entry.Tyje.Text)
         Dim saved = DataAccess3.ReportGateway.LoadTable("select * from 收支明细 order by ID")
-        Assert.Equal("现金账户", saved.Rows(1)("Project"))
+        Assert.Equal("0001", saved.Rows(1)("Project"))
+        Assert.Equal("现金", saved.Rows(1)("Items"))
         Assert.Equal(25.0, CDbl(saved.Rows(1)("收入")))
         Assert.Equal(35.0, CDbl(saved.Rows(1)("收入合计")))
         entry.Close()
