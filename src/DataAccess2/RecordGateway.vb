@@ -63,9 +63,10 @@ Class RecordGateway
         Dim mydatareader As OleDbDataReader
 
         mycon = ad.ConnectionConfig.djp.GetOleDbConnection()
-        mysql = CType("" & u_SQL & "'", String)
+        mysql = "select id from b002 where id = ?"
         '用来接收数据的：DataReader
         mycommand = New OleDbCommand(mysql, mycon)
+        mycommand.Parameters.AddWithValue("id", CStr(u_SQL))
         mydatareader = mycommand.ExecuteReader
 
         If mydatareader.Read() Then
@@ -105,10 +106,10 @@ Class RecordGateway
 		End If
 
         记录.Id = CType(读取器.GetValue(0), Long)
-		记录.Name = CType(读取器.GetValue(1), String)
-		记录.Title = CType(读取器.GetValue(2), String)
-		记录.Code = CType(读取器.GetValue(3), String)
-		记录.Note = CType(读取器.GetValue(4), String)
+		记录.Name = CType(读取器.GetValue(1) & "", String)
+		记录.Title = CType(读取器.GetValue(2) & "", String)
+		记录.Code = CType(读取器.GetValue(3) & "", String)
+		记录.Note = CType(读取器.GetValue(4) & "", String)
         读取器.Close()
 
         Return 记录
