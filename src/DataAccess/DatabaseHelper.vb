@@ -90,10 +90,9 @@ Namespace DataAccess
             If 参数数组 IsNot Nothing Then
                 命令组件.Parameters.AddRange(参数数组)
             End If
-            参数数组(0).Value = CType(用户, au.UserRecord).XuHao
-            参数数组(1).Value = CType(用户, au.UserRecord).ZhuCeRiQi
-            参数数组(2).Value = CType(用户, au.UserRecord).ZhangHao
-            参数数组(3).Value = CType(用户, au.UserRecord).ShiBieMa
+            参数数组(0).Value = CType(用户, au.UserRecord).ZhuCeRiQi
+            参数数组(1).Value = CType(用户, au.UserRecord).ZhangHao
+            参数数组(2).Value = CType(用户, au.UserRecord).ShiBieMa
             If 命令组件.ExecuteNonQuery() > 0 Then
                 Return True
             End If
@@ -112,10 +111,9 @@ Namespace DataAccess
             If 参数数组 IsNot Nothing Then
                 命令组件.Parameters.AddRange(参数数组)
             End If
-            参数数组(0).Value = CType(用户, au.UserRecord).XuHao
-            参数数组(1).Value = CType(用户, au.UserRecord).ZhuCeRiQi
-            参数数组(2).Value = CType(用户, au.UserRecord).ZhangHao
-            参数数组(3).Value = CType(用户, au.UserRecord).ShiBieMa
+            参数数组(0).Value = CType(用户, au.UserRecord).ZhuCeRiQi
+            参数数组(1).Value = CType(用户, au.UserRecord).ZhangHao
+            参数数组(2).Value = CType(用户, au.UserRecord).ShiBieMa
             If 命令组件.ExecuteNonQuery() > 0 Then
                 Return True
             End If

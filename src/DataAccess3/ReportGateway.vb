@@ -81,14 +81,14 @@ Friend Class ReportGateway
         End If
         rect.Id = CLng(reader.GetValue(0))
         rect.CreatedOn = CDate(reader.GetValue(1))
-        rect.Name = CStr(reader.GetValue(2))
-        rect.Code = CStr(reader.GetValue(3))
+        rect.Name = CStr(reader.GetValue(2) & "")
+        rect.Code = CStr(reader.GetValue(3) & "")
         rect.Width = CDbl(reader.GetValue(4))
         rect.Height = CDbl(reader.GetValue(5))
         rect.Weight = CDbl(reader.GetValue(6))
-        rect.Description = CStr(reader.GetValue(7))
-        rect.Remark = CStr(reader.GetValue(8))
-        rect.Status = CStr(reader.GetValue(9))
+        rect.Description = CStr(reader.GetValue(7) & "")
+        rect.Remark = CStr(reader.GetValue(8) & "")
+        rect.Status = CStr(reader.GetValue(9) & "")
         reader.Close()
 
         Return rect

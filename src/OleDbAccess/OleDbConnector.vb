@@ -34,9 +34,8 @@ Friend Class OleDbConnector
         Dim connectText As String = ""
         connectText = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path & ";Jet OLEDB:Database Password=" & sheetname
 
-        Connection = New System.Data.OleDb.OleDbConnection(connectText)
-
         Try
+            Connection = New System.Data.OleDb.OleDbConnection(connectText)
             Connection.Open()
             Return True
         Catch ex As Exception

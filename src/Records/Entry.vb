@@ -88,10 +88,10 @@ Friend Class RecordRepository
         If oleDbDataReader.Read() Then
 
             新增用户表model.Id = CType(oleDbDataReader.GetValue(0), Int64)
-            新增用户表model.Name = CType(oleDbDataReader.GetValue(1), String)
-            新增用户表model.Title = CType(oleDbDataReader.GetValue(2), String)
-            新增用户表model.Code = CType(oleDbDataReader.GetValue(3), String)
-            新增用户表model.Note = CType(oleDbDataReader.GetValue(4), String)
+            新增用户表model.Name = CType(oleDbDataReader.GetValue(1) & "", String)
+            新增用户表model.Title = CType(oleDbDataReader.GetValue(2) & "", String)
+            新增用户表model.Code = CType(oleDbDataReader.GetValue(3) & "", String)
+            新增用户表model.Note = CType(oleDbDataReader.GetValue(4) & "", String)
         End If
         oleDbDataReader.Close()
 

@@ -94,7 +94,7 @@ Namespace Reporting
 
         Public Shared Function RecordExists(设备码编号 As Object) As Boolean
             Dim 当前连接 As OleDbConnection = ConnectionConfig.Connector.GetOleDbConnection()
-            Dim 语句 As String = StringTable.GetString(19604) & DirectCast(设备码编号, String) & StringTable.GetString(6766)
+            Dim 语句 As String = StringTable.GetString(19604) & Replace(DirectCast(设备码编号, String), "'", "''") & StringTable.GetString(6766)
             Dim 命令 As New OleDbCommand(语句, 当前连接)
             Dim 读取器 As OleDbDataReader = 命令.ExecuteReader()
             Dim 是否已读 As Boolean = 读取器.Read()
@@ -110,21 +110,21 @@ Namespace Reporting
         Public Shared Function ReadRecord(设备码编号 As Object) As AuditRecord
             Dim 记录 As New AuditRecord()
             Dim 当前连接 As OleDbConnection = ConnectionConfig.Connector.GetOleDbConnection()
-            Dim 语句 As String = StringTable.GetString(19668) & DirectCast(设备码编号, String) & StringTable.GetString(6766)
+            Dim 语句 As String = StringTable.GetString(19668) & Replace(DirectCast(设备码编号, String), "'", "''") & StringTable.GetString(6766)
             Dim 命令 As New OleDbCommand(语句, 当前连接)
             Dim 读取器 As OleDbDataReader = 命令.ExecuteReader()
             Dim 是否已读 As Boolean = 读取器.Read()
             If 是否已读 Then
                 记录.Id = CLng(读取器.GetValue(0))
                 记录.CreatedOn = CDate(读取器.GetValue(1))
-                记录.Name = CStr(读取器.GetValue(2))
-                记录.Code = CStr(读取器.GetValue(3))
+                记录.Name = CStr(读取器.GetValue(2) & "")
+                记录.Code = CStr(读取器.GetValue(3) & "")
                 记录.Width = CDbl(读取器.GetValue(4))
                 记录.Height = CDbl(读取器.GetValue(5))
                 记录.Weight = CDbl(读取器.GetValue(6))
-                记录.Description = CStr(读取器.GetValue(7))
-                记录.Remark = CStr(读取器.GetValue(8))
-                记录.Status = CStr(读取器.GetValue(9))
+                记录.Description = CStr(读取器.GetValue(7) & "")
+                记录.Remark = CStr(读取器.GetValue(8) & "")
+                记录.Status = CStr(读取器.GetValue(9) & "")
                 读取器.Close()
                 Return 记录
             Else
@@ -227,7 +227,7 @@ Namespace Reporting
         End Function
 
         Public Shared Function DeleteRecord(设备码编号 As Object) As Boolean
-            Dim 语句 As String = StringTable.GetString(20470) & DirectCast(设备码编号, String) & StringTable.GetString(6766)
+            Dim 语句 As String = StringTable.GetString(20470) & Replace(DirectCast(设备码编号, String), "'", "''") & StringTable.GetString(6766)
             Dim 当前连接 As OleDbConnection = ConnectionConfig.Connector.GetOleDbConnection()
             Dim 命令 As New OleDbCommand(语句, 当前连接)
             If 命令.ExecuteNonQuery() > 0 Then

@@ -62,6 +62,8 @@ Partial Friend Class DatabaseHelper
             affected = command2.ExecuteNonQuery()
         Catch ex As Exception
             Dim message As String = ex.Message
+            conn.Close()
+            Return False
         End Try
 
         sqlText = StringTable.GetString(36652) & databaseName & StringTable.GetString(36688) & databaseName & StringTable.GetString(36700)
@@ -94,7 +96,7 @@ Partial Friend Class DatabaseHelper
 
         conn = New SqlConnection(GetConnectionString())
 
-        sqlText = String.Format(StringTable.GetString(36724), databaseName, databaseName, value)
+        sqlText = String.Format(StringTable.GetString(36724), databaseName, databaseName, Replace(CStr(value), "'", "''"))
 
         cmd = New SqlCommand(sqlText, conn)
         cmd.CommandType = CommandType.Text

@@ -152,12 +152,11 @@ Friend Class DatabaseHelper
             sqlCommand.Parameters.AddRange(parameters)
         End If
 
-        parameters(0).Value = DirectCast(record, DeviceInfo).XuHao
-        parameters(1).Value = DirectCast(record, DeviceInfo).ZhangHao
-        parameters(2).Value = DirectCast(record, DeviceInfo).DianNaoShiBieMa
-        parameters(3).Value = DirectCast(record, DeviceInfo).DianNaoRiQi
-        parameters(4).Value = DirectCast(record, DeviceInfo).APPShiBieMa
-        parameters(5).Value = DirectCast(record, DeviceInfo).APPRiQi
+        parameters(0).Value = DirectCast(record, DeviceInfo).ZhangHao
+        parameters(1).Value = DirectCast(record, DeviceInfo).DianNaoShiBieMa
+        parameters(2).Value = DirectCast(record, DeviceInfo).DianNaoRiQi
+        parameters(3).Value = DirectCast(record, DeviceInfo).APPShiBieMa
+        parameters(4).Value = DirectCast(record, DeviceInfo).APPRiQi
 
         If sqlCommand.ExecuteNonQuery > 0 Then
             result = True
@@ -191,12 +190,11 @@ Friend Class DatabaseHelper
             sqlCommand.Parameters.AddRange(parameters)
         End If
 
-        parameters(0).Value = DirectCast(record, DeviceInfo).XuHao
-        parameters(1).Value = DirectCast(record, DeviceInfo).ZhangHao
-        parameters(2).Value = DirectCast(record, DeviceInfo).DianNaoShiBieMa
-        parameters(3).Value = DirectCast(record, DeviceInfo).DianNaoRiQi
-        parameters(4).Value = DirectCast(record, DeviceInfo).APPShiBieMa
-        parameters(5).Value = DirectCast(record, DeviceInfo).APPRiQi
+        parameters(0).Value = DirectCast(record, DeviceInfo).ZhangHao
+        parameters(1).Value = DirectCast(record, DeviceInfo).DianNaoShiBieMa
+        parameters(2).Value = DirectCast(record, DeviceInfo).DianNaoRiQi
+        parameters(3).Value = DirectCast(record, DeviceInfo).APPShiBieMa
+        parameters(4).Value = DirectCast(record, DeviceInfo).APPRiQi
 
         If sqlCommand.ExecuteNonQuery > 0 Then
             result = True
