@@ -73,7 +73,7 @@ Friend Class DatabaseHelper
 
         dbConnection = ConnectionConfig.djo.GetMySqlConnection()
 
-        sqlString = StringTable.pjp(8988) & CStr(condition) & StringTable.pjp(6766)
+        sqlString = StringTable.pjp(8988) & MySqlHelper.EscapeString(CStr(condition)) & StringTable.pjp(6766)
 
         sqlCommand = New MySqlCommand(sqlString, dbConnection)
 
@@ -106,7 +106,7 @@ Friend Class DatabaseHelper
 
         dbConnection = ConnectionConfig.djo.GetMySqlConnection()
 
-        sqlString = StringTable.pjp(9052) & CStr(condition) & StringTable.pjp(6766)
+        sqlString = StringTable.pjp(9052) & MySqlHelper.EscapeString(CStr(condition)) & StringTable.pjp(6766)
 
         sqlCommand = New MySqlCommand(sqlString, dbConnection)
 
@@ -215,7 +215,7 @@ Friend Class DatabaseHelper
         Dim sqlCommand As MySqlCommand
         Dim result As Boolean
 
-        sqlString = StringTable.pjp(9596) & CStr(condition) & StringTable.pjp(6766)
+        sqlString = StringTable.pjp(9596) & MySqlHelper.EscapeString(CStr(condition)) & StringTable.pjp(6766)
 
         dbConnection = ConnectionConfig.djo.GetMySqlConnection()
 
@@ -274,7 +274,7 @@ Friend Class DatabaseHelper
         Dim reader As MySqlDataReader
         Dim result As Boolean
 
-        sqlString = StringTable.pjp(9742) & CStr(condition) & StringTable.pjp(6766)
+        sqlString = StringTable.pjp(9742) & MySqlHelper.EscapeString(CStr(condition)) & StringTable.pjp(6766)
 
         sqlCommand = New MySqlCommand(sqlString, DirectCast(connection, MySqlConnection))
 
@@ -321,7 +321,7 @@ Friend Class DatabaseHelper
             End If
         Next
 
-        sqlString = StringTable.pjp(9660) & columns & StringTable.pjp(9806) & CStr(condition) & StringTable.pjp(6766)
+        sqlString = StringTable.pjp(9660) & columns & StringTable.pjp(9806) & MySqlHelper.EscapeString(CStr(condition)) & StringTable.pjp(6766)
 
         sqlCommand = New MySqlCommand(sqlString, DirectCast(connection, MySqlConnection))
 
@@ -434,7 +434,7 @@ Friend Class DatabaseHelper
             End If
         Next
 
-        sqlString = StringTable.pjp(9970) & assignments & StringTable.pjp(10012) & CStr(condition) & StringTable.pjp(6766)
+        sqlString = StringTable.pjp(9970) & assignments & StringTable.pjp(10012) & MySqlHelper.EscapeString(CStr(condition)) & StringTable.pjp(6766)
 
         parameters = New MySqlParameter(lastIndex - 1) {}
 
@@ -483,7 +483,7 @@ Friend Class DatabaseHelper
         Dim sqlCommand As MySqlCommand
         Dim result As Boolean
 
-        sqlString = StringTable.pjp(10038) & CStr(condition) & StringTable.pjp(6766)
+        sqlString = StringTable.pjp(10038) & MySqlHelper.EscapeString(CStr(condition)) & StringTable.pjp(6766)
 
         parameters = New MySqlParameter() {New MySqlParameter(StringTable.pjp(9368), MySqlDbType.DateTime)}
 
@@ -514,7 +514,7 @@ Friend Class DatabaseHelper
         Dim sqlCommand As MySqlCommand
         Dim result As Boolean
 
-        sqlString = StringTable.pjp(10122) & CStr(condition) & StringTable.pjp(6766)
+        sqlString = StringTable.pjp(10122) & MySqlHelper.EscapeString(CStr(condition)) & StringTable.pjp(6766)
 
         parameters = New MySqlParameter() {New MySqlParameter(StringTable.pjp(9368), MySqlDbType.DateTime), New MySqlParameter(StringTable.pjp(9352), MySqlDbType.VarChar)}
 
@@ -545,7 +545,7 @@ Friend Class DatabaseHelper
         Dim sqlCommand As MySqlCommand
         Dim result As Boolean
 
-        sqlString = StringTable.pjp(10232) & CStr(condition) & StringTable.pjp(6766)
+        sqlString = StringTable.pjp(10232) & MySqlHelper.EscapeString(CStr(condition)) & StringTable.pjp(6766)
 
         sqlCommand = New MySqlCommand(sqlString, DirectCast(connection, MySqlConnection))
 
