@@ -67,7 +67,7 @@ Friend Class BookingForm
         '开始新录入事件
         If validator1.Validate() Then
             If MyTextBox2.Text.Trim <> "" And MyTextBox2.Text.Trim.Length = 6 Then
-                If Trim(loginsname) = "" Then
+                If Trim(loginsname) <> MyTextBox1.Text.Trim Then
                     loginsname = MyTextBox1.Text.Trim
                     str3 = ConnectionConfig.BuildKey(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim)
                 End If
