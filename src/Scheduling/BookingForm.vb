@@ -156,7 +156,7 @@ Friend Class BookingForm
                     If Not BackgroundWorker1.IsBusy Then
                         LoadingCircle1.Visible = True
                         LoadingCircle1.Active = True
-                        BackgroundWorker1.RunWorkerAsync()
+                        BackgroundWorker1.RunWorkerAsync(MyTextBox1.Text.Trim)
                     End If
                 End If
             End If
@@ -166,14 +166,22 @@ Friend Class BookingForm
 
     Private Sub BackgroundWorker1_DoWork(ByVal e As Object, ByVal o As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim rs As String
-        rs = Servicephp.BSService.Module1.ws.add(MyTextBox1.Text.Trim & "×" & ConnectionConfig.BuildKey(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim) & "×" & ConnectionConfig.MAC, "YOUR_SERVICE_KEY")
-        str3 = ConnectionConfig.BuildKey(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim)
-        loginsname = MyTextBox1.Text.Trim
+        Dim account As String = CStr(o.Argument)
+        rs = Servicephp.BSService.Module1.ws.add(account & "×" & ConnectionConfig.BuildKey(account, account) & "×" & ConnectionConfig.MAC, "YOUR_SERVICE_KEY")
+        o.Result = account
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal e As Object, ByVal o As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         LoadingCircle1.Visible = False
         LoadingCircle1.Active = False
+        If o.Error IsNot Nothing Then
+            Dim failTip As New WelcomeDialog(o.Error.Message, "")
+            failTip.TopMost = True
+            failTip.ShowDialog()
+            Return
+        End If
+        str3 = ConnectionConfig.BuildKey(CStr(o.Result), CStr(o.Result))
+        loginsname = CStr(o.Result)
     End Sub
 
 End Class
