@@ -68,7 +68,7 @@ Partial Friend Class RegistrationForm
                             MyTextBox4.Enabled = False
                             MyTextBox5.Enabled = False
                             CommandLink1.pvi = eh.StringTable.pjp(14946)
-                            BackgroundWorker1.RunWorkerAsync()
+                            BackgroundWorker1.RunWorkerAsync(New String() {MyTextBox1.Text, MyTextBox3.Text})
                         End If
                     End If
                 Else
@@ -159,11 +159,12 @@ Partial Friend Class RegistrationForm
 
     Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim theResult As String
+        Dim texts As String() = CType(e.Argument, String())
         Try
-            Dim decodedName As String = CStr(ai.TextDecoder.dsi(MyTextBox1.Text))
+            Dim decodedName As String = CStr(ai.TextDecoder.dsi(texts(0)))
             decodedName = decodedName.Replace(eh.StringTable.pjp(8442), "")
 
-            theResult = Servicephp.BSService.Module1.ws.add(MyTextBox1.Text & eh.StringTable.pjp(14576) & decodedName & eh.StringTable.pjp(14576) & CStr(ad.ConnectionConfig.dkj(MyTextBox1.Text, MyTextBox1.Text)) & eh.StringTable.pjp(14576) & CStr(_extraInfo) & eh.StringTable.pjp(14576) & MyTextBox3.Text.Trim() & eh.StringTable.pjp(14576) & CStr(ad.ConnectionConfig.dkj(MyTextBox3.Text, MyTextBox3.Text)) & eh.StringTable.pjp(14576) & CStr(ad.ConnectionConfig.dje) & eh.StringTable.pjp(14576) & CStr(ad.ConnectionConfig.dkj(MyTextBox1.Text, eh.StringTable.pjp(14982))), eh.StringTable.pjp(15016))
+            theResult = Servicephp.BSService.Module1.ws.add(texts(0) & eh.StringTable.pjp(14576) & decodedName & eh.StringTable.pjp(14576) & CStr(ad.ConnectionConfig.dkj(texts(0), texts(0))) & eh.StringTable.pjp(14576) & CStr(_extraInfo) & eh.StringTable.pjp(14576) & texts(1).Trim() & eh.StringTable.pjp(14576) & CStr(ad.ConnectionConfig.dkj(texts(1), texts(1))) & eh.StringTable.pjp(14576) & CStr(ad.ConnectionConfig.dje) & eh.StringTable.pjp(14576) & CStr(ad.ConnectionConfig.dkj(texts(0), eh.StringTable.pjp(14982))), eh.StringTable.pjp(15016))
             _registerResult = theResult
 
         Catch ex As Exception
