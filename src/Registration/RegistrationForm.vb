@@ -149,6 +149,12 @@ Partial Friend Class RegistrationForm
         Next
         Dim ms As New MemoryStream()
         image.Save(ms, ImageFormat.Jpeg)
+        ms.Dispose()
+        g.Dispose()
+        codeFont.Dispose()
+        blackBrush.Dispose()
+        redBrush.Dispose()
+        If pictureBox2.Image IsNot Nothing Then pictureBox2.Image.Dispose()
         pictureBox2.Image = image
     End Sub
 

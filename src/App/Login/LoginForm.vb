@@ -87,6 +87,12 @@ Partial Friend Class LoginForm
         End While
         ms = New IO.MemoryStream()
         bn.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+        ms.Dispose()
+        gr.Dispose()
+        atr.Dispose()
+        br1.Dispose()
+        br2.Dispose()
+        If pictureBox2.Image IsNot Nothing Then pictureBox2.Image.Dispose()
         pictureBox2.Image = bn
     End Sub
 
