@@ -124,8 +124,11 @@ Friend Class UpdateForm
                     End Try
                     TestCreateDirectory(Fileuri)
                     File1 = File.Create(Fileuri, fileBytes.Length - 1)
-                    File1.Write(fileBytes, 0, fileBytes.Length)
-                    File1.Close()
+                    Try
+                        File1.Write(fileBytes, 0, fileBytes.Length)
+                    Finally
+                        File1.Close()
+                    End Try
                     Me.Label1.Text = eh.StringTable.pjp(27702)
                     Timer2.Enabled = True
                     Timer2.Interval = 1000
