@@ -162,16 +162,20 @@ Friend Class UpdateForm
             readString = eh.StringTable.pjp(27760) & PackageTypeName & eh.StringTable.pjp(27862) & Packageno & eh.StringTable.pjp(6766)
             command = New MySql.Data.MySqlClient.MySqlCommand(readString, connection)
             reader = command.ExecuteReader()
-            recvingOk = reader.Read()
-            If recvingOk Then
-                Myresult.UCPid = CLng(reader.GetValue(0))
-                Myresult.UCname = CStr(reader.GetValue(1))
-                Myresult.UCSize = CLng(reader.GetValue(2))
-                Myresult.UCType = CStr(reader.GetValue(3))
-                Myresult.File = CType(reader.GetValue(4), Byte())
-                Myresult.Timebase_FileVersion = CStr(reader.GetValue(5))
-            End If
-            reader.Close()
+            Try
+                recvingOk = reader.Read()
+                If recvingOk Then
+                    Myresult.UCPid = CLng(reader.GetValue(0))
+                    Myresult.UCname = CStr(reader.GetValue(1))
+                    Myresult.UCSize = CLng(reader.GetValue(2))
+                    Myresult.UCType = CStr(reader.GetValue(3))
+                    Myresult.File = CType(reader.GetValue(4), Byte())
+                    Myresult.Timebase_FileVersion = CStr(reader.GetValue(5))
+                End If
+            Finally
+                reader.Close()
+                command.Dispose()
+            End Try
         End If
         Return Myresult
     End Function
