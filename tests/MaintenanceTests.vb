@@ -48,6 +48,21 @@ Public Class MaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub RestoreWithoutBackupThatFailsKeepsTheData()
+        OpenProgramDataFile()
+        Execute("insert into b002 (id, mc) values ('0001', '办公')")
+        Dim restore As New ExportApp.ExportForm
+        restore.Show()
+        restore.CheckBox2.Checked = False
+        Using answers As New DialogAnswers(DialogResult.OK) With {.FileName = DataFile}
+            MouseClick(restore.CrystalButton1)
+            Assert.Equal({"导入失败!"}, answers.Shown)
+        End Using
+        Assert.Equal(1L, CountRows(DataFile, "b002"))
+        restore.Close()
+    End Sub
+
+    <Fact>
     Public Sub BackupSettingIsKeptInTheSettingsFile()
         Dim tab As New ExportDialogs.ExportForm
         tab.Show()

@@ -103,6 +103,9 @@ Partial Class ExportForm
             ofd.RestoreDirectory = True
             ofd.InitialDirectory = Application.StartupPath & "\backup"
             If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                ' No backup is made in this branch, so the data file is kept in memory until the
+                ' copy has succeeded.
+                Dim kept() As Byte = IO.File.ReadAllBytes(dataPath)
                 Try
                     ' In this branch a failed delete is ignored without retries.
                     Kill(dataPath)
@@ -114,6 +117,7 @@ Partial Class ExportForm
                     Dim k As New Messages.WelcomeDialog("资金流水已经成功存到Excel文件中", "信息提示")
                     k.ShowDialog()
                 Catch ex As Exception
+                    If Not ad.ConnectionConfig.FileExists(dataPath) Then IO.File.WriteAllBytes(dataPath, kept)
                     Me.Focus()
                     Dim k As New Messages.WelcomeDialog("导入失败!", "信息提示")
                     k.ShowDialog()
