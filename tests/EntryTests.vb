@@ -29,6 +29,36 @@ Public Class EntryTests
         editor.Close()
     End Sub
 
+    Private Shared Function EditorWithNewChild() As PageBrowser.PageBrowserForm
+        Execute("insert into b002 (id, mc) values ('0001', '办公')")
+        Dim editor As New PageBrowser.PageBrowserForm
+        editor.Show()
+        editor.CheckBox1.Checked = False
+        editor.TreeView1.SelectedNode = Node(editor.TreeView1, "0001")
+        editor.ToolStripButton1.PerformClick()
+        editor.CountBox.Text = "纸张"
+        editor.Button1.PerformClick()
+        Return editor
+    End Function
+
+    <Fact>
+    Public Sub ItemEditorSavingANewChildAgainKeepsItsParent()
+        OpenNewDataFile()
+        Dim editor = EditorWithNewChild()
+        editor.Button1.PerformClick()
+        Assert.Equal("办公", Node(editor.TreeView1, "0001").Text)
+        Assert.Equal("纸张", Node(editor.TreeView1, "00010001").Text)
+        editor.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ItemEditorDoesNotDeleteTheParentOfANewChild()
+        OpenNewDataFile()
+        Dim editor = EditorWithNewChild()
+        Assert.False(editor.ToolStripButton2.Enabled)
+        editor.Close()
+    End Sub
+
     <Fact>
     Public Sub ItemEditorRefusesToDeleteAnItemWithRecords()
         OpenNewDataFile()

@@ -201,7 +201,7 @@ Friend Class PageBrowserForm
             dialog2.ShowDialog()
             Exit Sub
         End If
-        ' An existing id goes to InsertRecord and renames the selected node. A new id goes to
+        ' An existing id goes to InsertRecord and renames the node with that id. A new id goes to
         ' SaveRecord and is added as a child of the selected node.
         Dim ggg As Boolean = (DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where id='" & Replace(PageNoBox.Text, "'", "''") & "'"), DataTable).Rows.Count > 0)
         If ggg = True Then
@@ -211,8 +211,11 @@ Friend Class PageBrowserForm
             rec1.Code = ""
             rec1.Name = PageNoBox.Text
             DataAccess2.RecordGateway.InsertRecord(rec1)
-            TreeView1.SelectedNode.Name = PageNoBox.Text
-            TreeView1.SelectedNode.Text = CountBox.Text
+            ' After a new child is saved the selected node is still its parent, so the node is
+            ' found by its id.
+            For Each saved As System.Windows.Forms.TreeNode In TreeView1.Nodes.Find(PageNoBox.Text, True)
+                saved.Text = CountBox.Text
+            Next
         Else
             Dim rec2 As Records.Record = New Records.Record
             rec2.Title = CountBox.Text
@@ -221,6 +224,8 @@ Friend Class PageBrowserForm
             rec2.Name = PageNoBox.Text
             DataAccess2.RecordGateway.SaveRecord(rec2)
             Dim newNode As System.Windows.Forms.TreeNode = TreeView1.SelectedNode.Nodes.Add(PageNoBox.Text, CountBox.Text)
+            ' The selected node now has a child, so it is no longer a leaf that may be deleted.
+            ToolStripButton2.Enabled = False
         End If
         ' Proposes the next code under the selected node. PerformClick does nothing while that
         ' button is disabled.

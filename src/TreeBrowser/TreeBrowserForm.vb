@@ -263,10 +263,11 @@ Partial Class TreeBrowserForm
             tsj_bz.Name = Tbh.Text
             RecordRepository.UpdateRecord(tsj_bz)
 
-            ' The node's key is changed along with its text so later lookups by Name match the
-            ' saved code.
-            TreeView1.SelectedNode.Name = Tbh.Text
-            TreeView1.SelectedNode.Text = Tmc.Text
+            ' The node holding the saved code is renamed; after an insert the selected node is
+            ' still the new child's parent, so the node is found by its code.
+            For Each saved As TreeNode In TreeView1.Nodes.Find(Tbh.Text, True)
+                saved.Text = Tmc.Text
+            Next
 
         Else
 
@@ -279,6 +280,8 @@ Partial Class TreeBrowserForm
 
             Dim new_node As TreeNode
             new_node = TreeView1.SelectedNode.Nodes.Add(Tbh.Text, Tmc.Text)
+            ' The selected node now has a child, so it is no longer a leaf that may be deleted.
+            ToolStripButton2.Enabled = False
 
         End If
 
