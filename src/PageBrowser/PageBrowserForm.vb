@@ -157,7 +157,7 @@ Friend Class PageBrowserForm
 
     ''' <summary>
     ''' Deletes a level 1–4 entry unless y_bb2 holds its id. The root is never deleted. Errors are
-    ''' swallowed.
+    ''' shown in a message box.
     ''' </summary>
     Private Sub ToolStripButton2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
         Dim g As Integer
@@ -184,6 +184,7 @@ Friend Class PageBrowserForm
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -173,8 +173,8 @@ Partial Class TreeBrowserForm
                     dlg = New WelcomeDialog("", "提示：")
                     dlg.ShowDialog()
                 Else
-                    ' The database delete runs first; if it throws, the empty Catch skips Remove
-                    ' and the node stays in the tree.
+                    ' The database delete runs first; if it throws, the Catch shows the error, skips
+                    ' Remove and the node stays in the tree.
                     RecordRepository.DeleteRecord(TreeView1.SelectedNode.Name)
                     TreeView1.SelectedNode.Remove()
                 End If
@@ -182,7 +182,7 @@ Partial Class TreeBrowserForm
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
