@@ -69,8 +69,12 @@ Partial Friend Class EntryForm
         If kz Then
             charua1 = New WelcomeDialog("保存成功", "提交")
             charua1.ShowDialog()
+        Else
+            ' The record was not saved, so OK is not returned and the dialog stays open.
+            charua1 = New WelcomeDialog("保存失败", "提交")
+            charua1.ShowDialog()
+            Exit Sub
         End If
-        ' The dialog returns OK whether or not SaveRecord succeeded.
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
