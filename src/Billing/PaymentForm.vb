@@ -168,6 +168,7 @@ Friend Class PaymentForm
 
         browser = New PageBrowser.PageBrowserForm
         browser.ShowDialog()
+        browser.Dispose()
         ' Rebuilds the tree so changes made in the browser appear.
         Call Me.LoadTree()
     End Sub

@@ -22,6 +22,7 @@ Partial Friend Class MainForm
         Dim f As New ExitDialogs.ExitConfirmationForm("输入设置信息", "是否确定输入设置信息？")
         ' Any result other than OK, including closing the dialog, counts as declining.
         Dim q As Boolean = (f.ShowDialog = System.Windows.Forms.DialogResult.OK)
+        f.Dispose()
         If Not q Then Exit Sub
     End Sub
 

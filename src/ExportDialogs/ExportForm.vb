@@ -69,9 +69,11 @@ Class ExportForm
                         ConnectionConfig.ExportDatabase(finib, .FileName)
                         Dim me2 As New WelcomeDialog("备份完成", "")
                         me2.ShowDialog()
+                        me2.Dispose()
                     Catch ex As Exception
                         Dim me3 As New WelcomeDialog("", "")
                         me3.ShowDialog()
+                        me3.Dispose()
                     End Try
                     ' Export errors are caught above, so the button is restored after success or
                     ' failure.
@@ -81,6 +83,7 @@ Class ExportForm
                 Else
                     Dim me4 As New WelcomeDialog("", "")
                     me4.ShowDialog()
+                    me4.Dispose()
                 End If
             End If
         End With

@@ -86,6 +86,7 @@ Partial Class RecordBrowserForm
     Private Sub ToolStripButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         Dim frm As New PageBrowser.PageBrowserForm
         frm.ShowDialog()
+        frm.Dispose()
         ' The tree is rebuilt after the modal dialog returns, so it reflects the database at that
         ' point.
         reflash_TreeView()
@@ -96,9 +97,11 @@ Partial Class RecordBrowserForm
         If Me.KeywordBox.Text = "" Then
             Dim Msg1 As New Messages.WelcomeDialog(eh.StringTable.pjp(22596), eh.StringTable.pjp(4044))
             Msg1.ShowDialog()
+            Msg1.Dispose()
         ElseIf Val(Me.SearchBox.Text) = 0 Then
             Dim Msg2 As New Messages.WelcomeDialog(eh.StringTable.pjp(22618), eh.StringTable.pjp(4044))
             Msg2.ShowDialog()
+            Msg2.Dispose()
             Me.SearchBox.Focus()
         Else
             Dim MY_part_s As New Models.AuditRecord
@@ -122,11 +125,13 @@ Partial Class RecordBrowserForm
                     If xg_tr.ShowDialog() = DialogResult.No Then
                         Me.Close()
                     End If
+                    xg_tr.Dispose()
                     show_Total()
                 Else
                     show_Total()
                     Dim Msg3 As New Messages.WelcomeDialog(eh.StringTable.pjp(22880), eh.StringTable.pjp(4044))
                     Msg3.ShowDialog()
+                    Msg3.Dispose()
                 End If
             End If
             ' This runs whether or not SaveRecord returned True.
