@@ -213,6 +213,10 @@ Partial Friend Class MainForm
             End If
         Catch ex As System.Exception
             result = False
+        Finally
+            ' Closed on every path, so the next command on the same connection can run.
+            If reader IsNot Nothing Then reader.Close()
+            If command IsNot Nothing Then command.Dispose()
         End Try
         Return result
     End Function
