@@ -27,8 +27,8 @@ Partial Friend Class DashboardControl
             End While
         End Using
         ' Drops the first character, the separator put before the first kept value. If no row was
-        ' kept, rs is empty and this throws.
-        QueryTextValue = rs.Substring(1)
+        ' kept, rs is empty and so is the result.
+        QueryTextValue = Mid(rs, 2)
 
     End Function
 
