@@ -38,6 +38,14 @@ Public Class JournalTests
     End Sub
 
     <Fact>
+    Public Sub GridToTableLeavesOutTheNewRowPlaceholder()
+        Dim grid As New DataGridView
+        grid.Columns.Add("记录类型", "记录类型")
+        grid.Rows.Add("收入")
+        Assert.Equal(1, New Spreadsheets.SpreadsheetExporter().ConvertGridToTable(grid).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub ReceivablePayableJournalOpensQueriesAndReopens()
         OpenNewDataFile()
         Dim main As Ledger.MainForm = NewMainWindow()

@@ -276,6 +276,8 @@ Friend Class SpreadsheetExporter
         Dim dr As DataRow
 
         For n = 0 To dgb.Rows.Count - 1
+            ' The grid's placeholder for a new row holds no data and is not copied.
+            If dgb.Rows(n).IsNewRow Then Continue For
 
             dr = dt.NewRow()
 
