@@ -93,10 +93,9 @@ Friend Class SpreadsheetExporter
     Public Shared Function WriteMinuteSheet(ByVal w1 As Object, ByVal savepath As Object) As Boolean
         Dim totalRows As Long = 0
         Dim pageCount As Long = 0
-        ' "/" is floating-point division and CLng rounds to the nearest whole number, so this is
-        ' the last page index. For example, 150,001 rows gives 150000 / 60000 = 2.5, which rounds
-        ' to 2, so pages 0, 1 and 2 are written.
-        pageCount = CLng((CType(w1, DataTable).Rows.Count - 1) / 60000)
+        ' "\" is integer division, so this is the last page index. For example, 150,001 rows gives
+        ' 150000 \ 60000 = 2, so pages 0, 1 and 2 are written, and 100,000 rows give pages 0 and 1.
+        pageCount = CLng((CType(w1, DataTable).Rows.Count - 1) \ 60000)
         totalRows = CType(w1, DataTable).Rows.Count
 
         For pageIndex As Long = 0 To pageCount
