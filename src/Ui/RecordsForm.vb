@@ -83,7 +83,7 @@ Friend Class RecordsForm
             Me.收入记录ToolStripMenuItem.Checked = False
             Me.查询全部ToolStripMenuItem.Checked = False
         Else
-            Me.查询全部ToolStripMenuItem.Checked = True
+            Me.支出记录ToolStripMenuItem.Checked = True
         End If
     End Sub
 
