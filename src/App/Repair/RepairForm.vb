@@ -93,7 +93,7 @@ Class RepairForm
         Try
             ad.ConnectionConfig.Database.CheckConnectionState()
             ' Dir returns an empty string for a missing file, so a missing source skips all steps
-            ' and the completion dialog below still shows.
+            ' and is reported as a failed repair.
             If Len(Dir(sourceFile, FileAttribute.Normal)) <> 0 Then
                 If keepBackup Then
                     Dim copyFile As String = Application.StartupPath & eh.StringTable.GetString(26718)
@@ -120,6 +120,10 @@ Class RepairForm
                     FileCopy(tempFile, sourceFile)
                     Kill(tempFile)
                 End If
+            Else
+                Dim repairFailed As New Messages.WelcomeDialog(eh.StringTable.GetString(26766), eh.StringTable.GetString(4044))
+                repairFailed.ShowDialog()
+                Exit Sub
             End If
         Catch ex As Exception
             Dim errorDialog As New Messages.WelcomeDialog(eh.StringTable.GetString(26780) & ex.ToString, eh.StringTable.GetString(4044))
