@@ -19,6 +19,15 @@ Public Class PartsTests
                                  End Sub
         clicker.Start()
         Assert.Equal(DialogResult.No, App.Dialogs.MessageDialog.Show("message", "title", MessageBoxIcon.Question, MessageBoxButtons.YesNo))
+        ' Closed as Alt+F4 closes it, with no button: Cancel, not the last answer, and the form goes.
+        Dim closed As Form = Nothing, closer As New Timer With {.Interval = 50}
+        AddHandler closer.Tick, Sub()
+                                    closed = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Controls.OfType(Of Button)().Any(Function(b) b.Text = "S6602"))
+                                    If closed IsNot Nothing Then closer.Stop() : closed.Close()
+                                End Sub
+        closer.Start()
+        Assert.Equal(DialogResult.Cancel, App.Dialogs.MessageDialog.Show("message", "title", MessageBoxIcon.Question, MessageBoxButtons.YesNo))
+        Assert.True(closed.IsDisposed)
     End Sub
 
     <Fact>

@@ -39,7 +39,8 @@ Namespace App.Dialogs
         Private Shared defaultStyle As MessageBoxDefaultButton
         Private Shared ultResult As DialogResult
         ''' <summary>
-        ''' Set only by Button_Click and returned by ShowMessage. It is not cleared between calls.
+        ''' Set by Button_Click and returned by ShowMessage, which sets it to Cancel before each
+        ''' dialog, so a dialog closed without a button returns Cancel.
         ''' </summary>
         Private Shared ButtonResult As DialogResult
         Private Shared Message As Object
@@ -398,9 +399,12 @@ Namespace App.Dialogs
             End Select
 
             RefreshControl(ReadWinMsg())
-            ' Blocks until Button_Click disposes the form. Its own return value is ignored; the
+            ' Blocks until Button_Click disposes the form, or until the form is closed without a
+            ' button, which leaves it to be disposed here. Its own return value is ignored; the
             ' clicked button comes from ButtonResult.
+            ButtonResult = DialogResult.Cancel
             ShowFormDialog(ReadWinMsg())
+            If ReadWinMsg() IsNot Nothing Then DisposeComponent(ReadWinMsg())
             Return ButtonResult
         End Function
 
