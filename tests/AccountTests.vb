@@ -42,6 +42,7 @@ Public Class AccountTests
         lockScreen.Show()
         lockScreen.Close()
         Assert.True(lockScreen.Visible)
+        Assert.False(lockScreen.OwnedForms.OfType(Of Overlay.OverlayForm)().Single().IsDisposed)
         lockScreen.MyTextBox1.Text = "wrong"
         PressEnter(lockScreen.MyTextBox1)
         Assert.Equal("S39108", lockScreen.Label3.Text)

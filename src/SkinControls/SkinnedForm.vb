@@ -98,13 +98,15 @@ Friend Class SkinnedForm
     End Sub
 
 
-    Protected Overrides Sub OnClosing(ByVal e As CancelEventArgs)
+    Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
 
-        MyBase.OnClosing(e)
+        ' FormClosing handlers run in the base call, after OnClosing, so a cancel is seen only here.
+        MyBase.OnFormClosing(e)
+        If e.Cancel Then Exit Sub
         If _overlay IsNot Nothing Then
             _overlay.Close()
         End If
-        ' This is the same call as the hide branch, made whether or not a handler cancelled.
+        ' This is the same call as the hide branch, made only when no handler cancelled.
         NativeMethods.cus(Me.Handle, 150, 589824)
 
     End Sub
