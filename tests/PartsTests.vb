@@ -112,6 +112,19 @@ Public Class PartsTests
     End Sub
 
     <Fact>
+    Public Sub ComboBoxHintKeepsAPickedItemOnFocus()
+        Dim host As New Form
+        Dim box As New CustomControls.CustomComboBox With {.ShowHint = True, .HintText = "hint"}
+        box.Items.Add("office")
+        host.Controls.Add(box)
+        host.Show()
+        box.SelectedIndex = 0
+        Raise(box, "OnGotFocus", EventArgs.Empty)
+        Assert.Equal("office", box.Text)
+        host.Close()
+    End Sub
+
+    <Fact>
     Public Sub GroupingGridFoldsGroupsAndSortsRows()
         Dim grid As New co.CellPaintInfo
         grid.Columns.Add("name", "name")

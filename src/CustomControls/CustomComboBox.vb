@@ -159,7 +159,8 @@ Namespace CustomControls
             If Not hwEnable Then Exit Sub
             If hwFocuse Then
                 If Not hasHanzie Then
-                    Me.Text = ""
+                    ' Text set or picked while hasHanzie is still False is not the hint, so it stays.
+                    If Me.Text = hwText Then Me.Text = ""
                     Me.ForeColor = Color.Black
                 End If
             End If
