@@ -102,6 +102,25 @@ Public Class PartsTests
     End Sub
 
     <Fact>
+    Public Sub TextBoxKeepsTypedAndPresetTextThroughFocus()
+        Dim host As New Form
+        Dim plain As New CustomTextBox.ContextMenuTextBox
+        Dim editor As New PanelEditorUi.PanelEditorControl
+        editor.SetEditorText("note")
+        host.Controls.AddRange({plain, editor})
+        host.Show()
+        plain.Text = "12"
+        Raise(plain, "OnGotFocus", EventArgs.Empty)
+        Raise(plain, "OnLostFocus", EventArgs.Empty)
+        Assert.Equal("12", plain.GetInputText())
+        Raise(editor.MyTextBox1, "OnGotFocus", EventArgs.Empty)
+        Assert.Equal("note", editor.MyTextBox1.Text)
+        Raise(editor.MyTextBox1, "OnLostFocus", EventArgs.Empty)
+        Assert.Equal("note", editor.GetEditorText())
+        host.Close()
+    End Sub
+
+    <Fact>
     Public Sub ComboBoxOfDigitsRefusesLetters()
         Dim box As New CustomControls.CustomComboBox With {.DataType = CustomControls.CustomComboBox.TextDataType.数字}
         Dim letter As New KeyPressEventArgs("a"c), digit As New KeyPressEventArgs("5"c)

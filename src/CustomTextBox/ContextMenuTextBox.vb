@@ -84,12 +84,12 @@ Partial Friend Class ContextMenuTextBox
     End Property
 
     ''' <summary>
-    ''' When nothing has been entered and the box is unfocused, Text holds the prompt, so an empty
-    ''' string is returned instead. While the box is focused, Text is returned as it stands.
+    ''' When a prompt is shown, nothing has been entered and the box is unfocused, Text holds the
+    ''' prompt, so an empty string is returned instead. Otherwise Text is returned as it stands.
     ''' </summary>
     Public Function GetInputText() As String
         Dim result As String
-        Dim showingPrompt As Boolean = Not m_hasInput And Not m_isFocused
+        Dim showingPrompt As Boolean = m_promptEnabled And m_promptActive And Not m_hasInput And Not m_isFocused
         If showingPrompt Then
             result = ""
         Else
@@ -143,7 +143,7 @@ Partial Friend Class ContextMenuTextBox
 
     ''' <summary>
     ''' This runs whenever the window handle is created. PromptEnabled and PromptText must be set
-    ''' before then to show the prompt at start; a later change to PromptText first appears when the
+    ''' before then to show the prompt at all; a later change to PromptText first appears when the
     ''' box next loses focus.
     ''' </summary>
     Private Sub OnTextHandleCreated(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -220,7 +220,8 @@ Partial Friend Class ContextMenuTextBox
         '初始化参数
         m_promptEnabled = False
         m_promptText = ""
-        m_promptActive = True
+        ' Set only when a prompt is shown at handle creation.
+        m_promptActive = False
         m_hasInput = False
         m_textDataType = TextKind.Text
         ' One menu instance per box is kept and reused each time the custom menu is switched on or
