@@ -94,11 +94,13 @@ Public Class PartsTests
     <Fact>
     Public Sub NumericTextBoxTakesDigitsOnly()
         Dim box As New CustomTextBox.ContextMenuTextBox With {.TextDataType = CustomTextBox.ContextMenuTextBox.TextKind.Number}
-        Dim letter As New KeyPressEventArgs("a"c), digit As New KeyPressEventArgs("5"c)
+        Dim letter As New KeyPressEventArgs("a"c), digit As New KeyPressEventArgs("5"c), caseless As New KeyPressEventArgs("中"c)
         Raise(box, "OnKeyPress", letter)
         Raise(box, "OnKeyPress", digit)
+        Raise(box, "OnKeyPress", caseless)
         Assert.True(letter.Handled)
         Assert.False(digit.Handled)
+        Assert.True(caseless.Handled)
     End Sub
 
     <Fact>
@@ -123,11 +125,13 @@ Public Class PartsTests
     <Fact>
     Public Sub ComboBoxOfDigitsRefusesLetters()
         Dim box As New CustomControls.CustomComboBox With {.DataType = CustomControls.CustomComboBox.TextDataType.数字}
-        Dim letter As New KeyPressEventArgs("a"c), digit As New KeyPressEventArgs("5"c)
+        Dim letter As New KeyPressEventArgs("a"c), digit As New KeyPressEventArgs("5"c), caseless As New KeyPressEventArgs("中"c)
         Raise(box, "OnKeyPress", letter)
         Raise(box, "OnKeyPress", digit)
+        Raise(box, "OnKeyPress", caseless)
         Assert.True(letter.Handled)
         Assert.False(digit.Handled)
+        Assert.True(caseless.Handled)
     End Sub
 
     <Fact>

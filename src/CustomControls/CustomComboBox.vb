@@ -262,8 +262,8 @@ Namespace CustomControls
         End Sub
 
         ''' <summary>
-        ''' Only characters in the listed categories are blocked. Control keys and letters that have
-        ''' no case are left unhandled and still reach the box.
+        ''' Only characters in the listed categories are blocked. Control keys, and in 数字含汉字 letters
+        ''' that have no case, are left unhandled and still reach the box.
         ''' </summary>
         Private Sub KeyPressInput(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
             Dim str As String
@@ -286,7 +286,7 @@ Namespace CustomControls
                         Else
                             e.Handled = False
                         End If
-                    ElseIf Char.IsDigit(e.KeyChar) Or Char.IsLower(e.KeyChar) Or Char.IsNumber(e.KeyChar) Or Char.IsPunctuation(e.KeyChar) Or Char.IsSeparator(e.KeyChar) Or Char.IsSymbol(e.KeyChar) Or Char.IsUpper(e.KeyChar) Or Char.IsWhiteSpace(e.KeyChar) Then
+                    ElseIf Char.IsDigit(e.KeyChar) Or Char.IsLower(e.KeyChar) Or Char.IsNumber(e.KeyChar) Or Char.IsPunctuation(e.KeyChar) Or Char.IsSeparator(e.KeyChar) Or Char.IsSymbol(e.KeyChar) Or Char.IsUpper(e.KeyChar) Or Char.IsWhiteSpace(e.KeyChar) Or Char.IsLetter(e.KeyChar) Then
                         e.Handled = True
                     End If
                 Case TextDataType.数字含汉字
@@ -317,7 +317,7 @@ Namespace CustomControls
                     ' A rejected candidate blocks every printable character but still lets
                     ' backspace and other control keys through.
                     If Not CheckInput(str) Then
-                        If Char.IsDigit(e.KeyChar) Or Char.IsLower(e.KeyChar) Or Char.IsNumber(e.KeyChar) Or Char.IsPunctuation(e.KeyChar) Or Char.IsSeparator(e.KeyChar) Or Char.IsSymbol(e.KeyChar) Or Char.IsUpper(e.KeyChar) Or Char.IsWhiteSpace(e.KeyChar) Then
+                        If Char.IsDigit(e.KeyChar) Or Char.IsLower(e.KeyChar) Or Char.IsNumber(e.KeyChar) Or Char.IsPunctuation(e.KeyChar) Or Char.IsSeparator(e.KeyChar) Or Char.IsSymbol(e.KeyChar) Or Char.IsUpper(e.KeyChar) Or Char.IsWhiteSpace(e.KeyChar) Or Char.IsLetter(e.KeyChar) Then
                             e.Handled = True
                         End If
                     Else
@@ -333,7 +333,7 @@ Namespace CustomControls
                             Else
                                 e.Handled = False
                             End If
-                        ElseIf Char.IsDigit(e.KeyChar) Or Char.IsLower(e.KeyChar) Or Char.IsNumber(e.KeyChar) Or Char.IsPunctuation(e.KeyChar) Or Char.IsSeparator(e.KeyChar) Or Char.IsSymbol(e.KeyChar) Or Char.IsUpper(e.KeyChar) Or Char.IsWhiteSpace(e.KeyChar) Then
+                        ElseIf Char.IsDigit(e.KeyChar) Or Char.IsLower(e.KeyChar) Or Char.IsNumber(e.KeyChar) Or Char.IsPunctuation(e.KeyChar) Or Char.IsSeparator(e.KeyChar) Or Char.IsSymbol(e.KeyChar) Or Char.IsUpper(e.KeyChar) Or Char.IsWhiteSpace(e.KeyChar) Or Char.IsLetter(e.KeyChar) Then
                             e.Handled = True
                         End If
                     End If

@@ -326,7 +326,7 @@ Partial Friend Class ContextMenuTextBox
                     ' fall outside them and pass through, so shortcuts keep working.
                     ' Char.IsWhiteSpace does include Tab and carriage return, so those keys are
                     ' swallowed.
-                    Dim printable As Boolean = IsDigitChar(GetKeyChar(e)) Or IsLowerChar(GetKeyChar(e)) Or IsNumberChar(GetKeyChar(e)) Or IsPunctuationChar(GetKeyChar(e)) Or IsSeparatorChar(GetKeyChar(e)) Or IsSymbolChar(GetKeyChar(e)) Or IsUpperChar(GetKeyChar(e)) Or IsWhiteSpaceChar(GetKeyChar(e))
+                    Dim printable As Boolean = IsDigitChar(GetKeyChar(e)) Or IsLowerChar(GetKeyChar(e)) Or IsNumberChar(GetKeyChar(e)) Or IsPunctuationChar(GetKeyChar(e)) Or IsSeparatorChar(GetKeyChar(e)) Or IsSymbolChar(GetKeyChar(e)) Or IsUpperChar(GetKeyChar(e)) Or IsWhiteSpaceChar(GetKeyChar(e)) Or Char.IsLetter(GetKeyChar(e))
                     If printable Then
                         SetHandled(e, True)
                     End If
@@ -364,7 +364,7 @@ Partial Friend Class ContextMenuTextBox
                         End If
                     End If
                 Else
-                    Dim printable As Boolean = IsDigitChar(GetKeyChar(e)) Or IsLowerChar(GetKeyChar(e)) Or IsNumberChar(GetKeyChar(e)) Or IsPunctuationChar(GetKeyChar(e)) Or IsSeparatorChar(GetKeyChar(e)) Or IsSymbolChar(GetKeyChar(e)) Or IsUpperChar(GetKeyChar(e)) Or IsWhiteSpaceChar(GetKeyChar(e))
+                    Dim printable As Boolean = IsDigitChar(GetKeyChar(e)) Or IsLowerChar(GetKeyChar(e)) Or IsNumberChar(GetKeyChar(e)) Or IsPunctuationChar(GetKeyChar(e)) Or IsSeparatorChar(GetKeyChar(e)) Or IsSymbolChar(GetKeyChar(e)) Or IsUpperChar(GetKeyChar(e)) Or IsWhiteSpaceChar(GetKeyChar(e)) Or Char.IsLetter(GetKeyChar(e))
                     If printable Then
                         SetHandled(e, True)
                     End If
@@ -377,7 +377,7 @@ Partial Friend Class ContextMenuTextBox
                 candidate = DirectCast(ConcatText(candidate, GetKeyChar(e).ToString()), String)
                 Dim invalid As Boolean = Not IsValidAddress(candidate)
                 If invalid Then
-                    Dim printable As Boolean = IsDigitChar(GetKeyChar(e)) Or IsLowerChar(GetKeyChar(e)) Or IsNumberChar(GetKeyChar(e)) Or IsPunctuationChar(GetKeyChar(e)) Or IsSeparatorChar(GetKeyChar(e)) Or IsSymbolChar(GetKeyChar(e)) Or IsUpperChar(GetKeyChar(e)) Or IsWhiteSpaceChar(GetKeyChar(e))
+                    Dim printable As Boolean = IsDigitChar(GetKeyChar(e)) Or IsLowerChar(GetKeyChar(e)) Or IsNumberChar(GetKeyChar(e)) Or IsPunctuationChar(GetKeyChar(e)) Or IsSeparatorChar(GetKeyChar(e)) Or IsSymbolChar(GetKeyChar(e)) Or IsUpperChar(GetKeyChar(e)) Or IsWhiteSpaceChar(GetKeyChar(e)) Or Char.IsLetter(GetKeyChar(e))
                     If printable Then
                         SetHandled(e, True)
                     End If
@@ -403,7 +403,7 @@ Partial Friend Class ContextMenuTextBox
                             End If
                         End If
                     Else
-                        Dim printable As Boolean = IsDigitChar(GetKeyChar(e)) Or IsLowerChar(GetKeyChar(e)) Or IsNumberChar(GetKeyChar(e)) Or IsPunctuationChar(GetKeyChar(e)) Or IsSeparatorChar(GetKeyChar(e)) Or IsSymbolChar(GetKeyChar(e)) Or IsUpperChar(GetKeyChar(e)) Or IsWhiteSpaceChar(GetKeyChar(e))
+                        Dim printable As Boolean = IsDigitChar(GetKeyChar(e)) Or IsLowerChar(GetKeyChar(e)) Or IsNumberChar(GetKeyChar(e)) Or IsPunctuationChar(GetKeyChar(e)) Or IsSeparatorChar(GetKeyChar(e)) Or IsSymbolChar(GetKeyChar(e)) Or IsUpperChar(GetKeyChar(e)) Or IsWhiteSpaceChar(GetKeyChar(e)) Or Char.IsLetter(GetKeyChar(e))
                         If printable Then
                             SetHandled(e, True)
                         End If
