@@ -109,6 +109,8 @@ Namespace Overlay
                 End If
                 y.NativeMethods.ReleaseDC(IntPtr.Zero, screenDc)
                 y.NativeMethods.DeleteDC(hdcBitmap)
+                g.Dispose()
+                bm.Dispose()
             End Try
         End Sub
 
