@@ -46,6 +46,7 @@ Friend Class ExitConfirmationForm
         End With
         br.Dispose()
         pen.Dispose()
+        br1.Dispose()
     End Sub
     Private Sub Paint3(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
         Dim p As Graphics = e.Graphics

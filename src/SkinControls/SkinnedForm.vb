@@ -116,13 +116,14 @@ Friend Class SkinnedForm
     End Sub
 
     Private Sub SetRegions()
-        Dim _boundPath As New Drawing2D.GraphicsPath
+        Dim _boundPath As Drawing2D.GraphicsPath
         _boundPath = q.gb.cnq(New Rectangle(Point.Empty, Me.Size), 6, 0, True)
         Dim oRegion = New Region(_boundPath)
         ' The 1-pixel pen outline is added to the region, so edge pixels on the curve are not
         ' clipped.
         _boundPath.Widen(System.Drawing.Pens.White)
         oRegion.Union(_boundPath)
+        _boundPath.Dispose()
         Me.Region = oRegion
     End Sub
 

@@ -522,6 +522,7 @@ Namespace App.Dialogs
             SetSmoothingMode(gText, SmoothingMode.HighQuality)
             SetTextRenderingHint(gText, TextRenderingHint.ClearTypeGridFit)
             DrawTextString(gText, ConvertToString(Titre), DefaultFont, textBrush, textPoint)
+            DisposeBrush(textBrush)
             DisposeBrush(backBrush)
             DisposePen(borderPen)
         End Sub

@@ -91,6 +91,7 @@ Partial Class GradientPanelForm
         End With
         b.Dispose()
         p.Dispose()
+        bru.Dispose()
 
     End Sub
     Private Sub PngButton1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PngButton1.MouseClick
