@@ -129,14 +129,13 @@ Class SplitView
     End Sub
 
     ''' <summary>
-    ''' Pressing shows DisabledImage and stores the screen position of the pressed control's
-    ''' top-left corner. e.X and e.Y are relative to the sender, which may be a child label or
-    ''' panel. For example, a press at screen (500, 300) with e at (20, 10) stores (480, 290).
+    ''' Pressing shows DisabledImage and stores the screen position of this control's top-left
+    ''' corner, whichever child label or panel was pressed, as IsCursorInside measures from it.
     ''' </summary>
     Private Sub HideBorderButton_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown, Label1.MouseDown, Panel2.MouseDown, Label2.MouseDown, Label3.MouseDown
         BackgroundImage = DisabledImage
-        _MoveWindow.X = MousePosition.X - e.X
-        _MoveWindow.Y = MousePosition.Y - e.Y
+        _MoveWindow.X = PointToScreen(Point.Empty).X
+        _MoveWindow.Y = PointToScreen(Point.Empty).Y
     End Sub
 
     ''' <summary>
