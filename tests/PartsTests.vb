@@ -108,9 +108,13 @@ Public Class PartsTests
         Dim host As New Form
         Dim plain As New CustomTextBox.ContextMenuTextBox
         Dim editor As New PanelEditorUi.PanelEditorControl
+        Dim prompted As New CustomTextBox.ContextMenuTextBox With {.PromptEnabled = True, .PromptText = "name"}
         editor.SetEditorText("note")
-        host.Controls.AddRange({plain, editor})
+        host.Controls.AddRange({plain, editor, prompted})
         host.Show()
+        prompted.Text = "Ann"
+        Raise(prompted, "OnGotFocus", EventArgs.Empty)
+        Assert.Equal("Ann", prompted.Text)
         plain.Text = "12"
         Raise(plain, "OnGotFocus", EventArgs.Empty)
         Raise(plain, "OnLostFocus", EventArgs.Empty)

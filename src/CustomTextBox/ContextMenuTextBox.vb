@@ -108,10 +108,10 @@ Partial Friend Class ContextMenuTextBox
         End If
         Dim active As Boolean = m_promptActive
         If active Then
-            Dim showingPrompt As Boolean = Not m_hasInput
+            Dim showingPrompt As Boolean = Not m_hasInput And CompareText(GetText(Me), m_promptText, False) = 0
             If showingPrompt Then
-                ' The text is cleared only when no input has been recorded, so text the user typed
-                ' earlier is left untouched.
+                ' The text is cleared only when no input has been recorded and it is the prompt, so
+                ' text typed earlier, or set before the box first loses focus, is left untouched.
                 SetText(Me, "")
                 SetForeColor(Me, GetActiveColor())
             End If
