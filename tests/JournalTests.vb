@@ -13,7 +13,7 @@ Public Class JournalTests
         AddAccountRecord("支出", firstDay)
         AddAccountRecord("收入", firstDay.AddMonths(-1))
         main.CashFlowMenu.PerformClick()
-        Dim journal = DirectCast(main.ConfigValue, Ui.RecordsForm)
+        Dim journal = DirectCast(main.CashJournal, Ui.RecordsForm)
         Dim grid = journal.BsDataGridView1.DataGridView1
         WaitFor(Function() grid.RowCount = 2)
         journal.收入记录ToolStripMenuItem.PerformClick()
@@ -31,10 +31,10 @@ Public Class JournalTests
             Assert.Null(sheet.GetRow(2))
         End Using
         journal.Close()
-        Assert.False(main.IsConfigLoaded)
+        Assert.False(main.IsCashJournalLoaded)
         main.ToolStripButton2.PerformClick()
-        Assert.NotSame(journal, main.ConfigValue)
-        Assert.True(main.IsConfigLoaded)
+        Assert.NotSame(journal, main.CashJournal)
+        Assert.True(main.IsCashJournalLoaded)
     End Sub
 
     <Fact>
@@ -50,13 +50,13 @@ Public Class JournalTests
         OpenNewDataFile()
         Dim main As Ledger.MainForm = NewMainWindow()
         main.ReceivablePayableFlowMenu.PerformClick()
-        Dim journal = DirectCast(main.SettingsValue, LedgerViews.RecordsForm)
+        Dim journal = DirectCast(main.ReceivablePayableJournal, LedgerViews.RecordsForm)
         journal.支出记录ToolStripMenuItem.PerformClick()
         journal.ToolStripButton1.PerformClick()
         WaitFor(Function() Not journal.BsDataGridView1.BackgroundWorker2.IsBusy)
         journal.Close()
-        Assert.False(main.IsSettingsLoaded)
+        Assert.False(main.IsReceivablePayableJournalLoaded)
         main.ToolStripButton3.PerformClick()
-        Assert.NotSame(journal, main.SettingsValue)
+        Assert.NotSame(journal, main.ReceivablePayableJournal)
     End Sub
 End Class

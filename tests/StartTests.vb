@@ -4,10 +4,10 @@ Public Class StartTests
         OpenNewDataFile()
         Dim form As New Ledger.MainForm()
         form.Show()
-        Assert.True(form.IsDataLoaded)
-        Dim page = DirectCast(form.SessionRecord, k.PageDescriptor)
+        Assert.True(form.IsWeeklyReportLoaded)
+        Dim page = DirectCast(form.WeeklyReportPage, k.PageDescriptor)
         Assert.Contains(page, form.TabControl1.TabPages.Cast(Of TabPage)())
-        Assert.Same(form.Session, page.Form)
+        Assert.Same(form.WeeklyReport, page.Form)
         Assert.True(form.Timer1.Enabled)
         Dim shown As Date = ad.ConnectionConfig.ServerTime
         form.Timer1.Interval = 10

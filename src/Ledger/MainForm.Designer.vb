@@ -5,7 +5,7 @@ Partial Class MainForm
     '此过程供 Windows Form 设计器使用。请不要使用代码编辑器修改它。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me._pendingTask = New System.ComponentModel.Container
+        Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(MainForm))
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
         Me.SystemSettingsMenu = New System.Windows.Forms.ToolStripMenuItem
@@ -35,16 +35,16 @@ Partial Class MainForm
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip
         Me.StatusLabel1 = New System.Windows.Forms.ToolStripStatusLabel
         Me.StatusLabel2 = New System.Windows.Forms.ToolStripStatusLabel
-        Me.NaviBar1 = New BS.NavigationBar.NaviBar(Me._pendingTask)
-        Me.NaviBand1 = New BS.NavigationBar.NaviBand(Me._pendingTask)
+        Me.NaviBar1 = New BS.NavigationBar.NaviBar(Me.components)
+        Me.NaviBand1 = New BS.NavigationBar.NaviBand(Me.components)
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel
-        Me.Timer1 = New System.Windows.Forms.Timer(Me._pendingTask)
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.Worker1 = New System.ComponentModel.BackgroundWorker
-        Me.Timer2 = New System.Windows.Forms.Timer(Me._pendingTask)
+        Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
         Me.Worker2 = New System.ComponentModel.BackgroundWorker
-        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me._pendingTask)
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.HelpProvider1 = New System.Windows.Forms.HelpProvider
-        Me.Timer3 = New System.Windows.Forms.Timer(Me._pendingTask)
+        Me.Timer3 = New System.Windows.Forms.Timer(Me.components)
         Me.TabControl1 = New i.ExtendedTabControl
         Me.Splitter1 = New di.SplitterControl
         Me.ImgButton1 = New Controls2.ImageButton

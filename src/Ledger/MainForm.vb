@@ -13,16 +13,16 @@ Namespace Ledger
 Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Public Session As [Object], SessionRecord As [Object], IsDataLoaded As [Boolean]
+    Public WeeklyReport As [Object], WeeklyReportPage As [Object], IsWeeklyReportLoaded As [Boolean]
     Public CachedState As [Object], CachedRecord As [Object], IsCacheLoaded As [Boolean]
-    Public ConfigValue As [Object], ConfigRecord As [Object], IsConfigLoaded As [Boolean]
-    Public SettingsValue As [Object], SettingsRecord As [Object], IsSettingsLoaded As [Boolean]
+    Public CashJournal As [Object], CashJournalPage As [Object], IsCashJournalLoaded As [Boolean]
+    Public ReceivablePayableJournal As [Object], ReceivablePayableJournalPage As [Object], IsReceivablePayableJournalLoaded As [Boolean]
     Dim _isInitialized As [Boolean] = False, _isClosing As Boolean = False
-    Dim _dataSet As [Object] = New LicenseRecord
-    Dim _reportBuilder As [Object] = New DeviceInfo
+    Dim _licenseRecord As [Object] = New LicenseRecord
+    Dim _deviceInfo As [Object] = New DeviceInfo
     Dim _isWorkerSucceeded As Boolean = False
     Dim _isBusy As [Boolean] = False
-    Dim _connectionInfo As [Object] = New DatabaseConnector(ea.lj.ConnectionKind.MySql), _pendingTask As Object
+    Dim _connectionInfo As [Object] = New DatabaseConnector(ea.lj.ConnectionKind.MySql), components As Object
 
 
     ''' <summary>
@@ -86,13 +86,13 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        If Not IsDataLoaded Then
-            Session = New WeeklyReportForm
+        If Not IsWeeklyReportLoaded Then
+            WeeklyReport = New WeeklyReportForm
             ' The weekly report page is created only once; later loads reactivate the same page.
-            SessionRecord = TabControl1.Pages.AddForm(Session)
-            IsDataLoaded = True
+            WeeklyReportPage = TabControl1.Pages.AddForm(WeeklyReport)
+            IsWeeklyReportLoaded = True
         Else
-            TabControl1.Pages.Activate(CType(SessionRecord, k.PageDescriptor))
+            TabControl1.Pages.Activate(CType(WeeklyReportPage, k.PageDescriptor))
         End If
 
         Timer1.Enabled = True
@@ -112,24 +112,24 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub OpenCashJournal(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CashFlowMenu.Click, ToolStripButton2.Click
-        ' Ui.RecordsForm clears IsConfigLoaded when it closes, so the next click opens a new page.
-        If Not IsConfigLoaded Then
-            ConfigValue = New Ui.RecordsForm
-            ConfigRecord = TabControl1.Pages.AddForm(ConfigValue)
-            IsConfigLoaded = True
+        ' Ui.RecordsForm clears IsCashJournalLoaded when it closes, so the next click opens a new page.
+        If Not IsCashJournalLoaded Then
+            CashJournal = New Ui.RecordsForm
+            CashJournalPage = TabControl1.Pages.AddForm(CashJournal)
+            IsCashJournalLoaded = True
         Else
-            TabControl1.Pages.Activate(CType(ConfigRecord, k.PageDescriptor))
+            TabControl1.Pages.Activate(CType(CashJournalPage, k.PageDescriptor))
         End If
     End Sub
 
     Private Sub OpenReceivablePayableJournal(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReceivablePayableFlowMenu.Click, ToolStripButton3.Click
-        ' LedgerViews.RecordsForm clears IsSettingsLoaded when it closes.
-        If Not IsSettingsLoaded Then
-            SettingsValue = New LedgerViews.RecordsForm
-            SettingsRecord = TabControl1.Pages.AddForm(SettingsValue)
-            IsSettingsLoaded = True
+        ' LedgerViews.RecordsForm clears IsReceivablePayableJournalLoaded when it closes.
+        If Not IsReceivablePayableJournalLoaded Then
+            ReceivablePayableJournal = New LedgerViews.RecordsForm
+            ReceivablePayableJournalPage = TabControl1.Pages.AddForm(ReceivablePayableJournal)
+            IsReceivablePayableJournalLoaded = True
         Else
-            TabControl1.Pages.Activate(CType(SettingsRecord, k.PageDescriptor))
+            TabControl1.Pages.Activate(CType(ReceivablePayableJournalPage, k.PageDescriptor))
         End If
     End Sub
 
@@ -233,7 +233,7 @@ Partial Friend Class MainForm
                 ' The result is ignored; if the read fails, ServerTime keeps the value it had
                 ' before.
                 TryReadLastBackupDate(ConnectionConfig.ServerTime, CType(_connectionInfo, DatabaseConnector).GetMySqlConnection())
-                _dataSet = ConnectionConfig.LoadDataSet(ConnectionConfig.DatabaseName, CType(_connectionInfo, DatabaseConnector).GetMySqlConnection())
+                _licenseRecord = ConnectionConfig.LoadDataSet(ConnectionConfig.DatabaseName, CType(_connectionInfo, DatabaseConnector).GetMySqlConnection())
             End If
 
         Catch ex As System.Exception

@@ -24,7 +24,7 @@ Friend Class RecordsForm
         ToolStrip1.Items.Insert(3, New ToolStripControlHost(Dtp2))
     End Sub
     Private Sub RecordsForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Ledger.MainForm.IsSettingsLoaded = False
+        Ledger.MainForm.IsReceivablePayableJournalLoaded = False
     End Sub
     Private Sub RecordsForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim time As DateTime
