@@ -256,7 +256,7 @@ Partial Class MainForm
         Me.NaviBar1.ActiveBand = Me.NaviBand1
         Me.NaviBar1.Controls.Add(Me.NaviBand1)
         Me.NaviBar1.Dock = System.Windows.Forms.DockStyle.Left
-        Me.NaviBar1.LayoutStyle = CType(5, BS.NavigationBar.NaviLayoutStyle)
+        Me.NaviBar1.LayoutStyle = BS.NavigationBar.NaviLayoutStyle.StyleOffice2003
         Me.NaviBar1.Location = New System.Drawing.Point(0, 65)
         Me.NaviBar1.Name = eh.StringTable.pjp(5674)
         Me.NaviBar1.Size = New System.Drawing.Size(113, 591)
@@ -274,7 +274,7 @@ Partial Class MainForm
         Me.NaviBand1.ClientArea.Name = eh.StringTable.pjp(5694)
         Me.NaviBand1.ClientArea.Size = New System.Drawing.Size(111, 492)
         Me.NaviBand1.ClientArea.TabIndex = 0
-        Me.NaviBand1.LayoutStyle = CType(5, BS.NavigationBar.NaviLayoutStyle)
+        Me.NaviBand1.LayoutStyle = BS.NavigationBar.NaviLayoutStyle.StyleOffice2003
         Me.NaviBand1.Location = New System.Drawing.Point(1, 27)
         Me.NaviBand1.Name = eh.StringTable.pjp(5718)
         Me.NaviBand1.Size = New System.Drawing.Size(111, 492)

@@ -13,16 +13,16 @@ Namespace Ledger
 Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Public WeeklyReport As [Object], WeeklyReportPage As [Object], IsWeeklyReportLoaded As [Boolean]
-    Public CachedState As [Object], CachedRecord As [Object], IsCacheLoaded As [Boolean]
-    Public CashJournal As [Object], CashJournalPage As [Object], IsCashJournalLoaded As [Boolean]
-    Public ReceivablePayableJournal As [Object], ReceivablePayableJournalPage As [Object], IsReceivablePayableJournalLoaded As [Boolean]
-    Dim _isInitialized As [Boolean] = False, _isClosing As Boolean = False
-    Dim _licenseRecord As [Object] = New LicenseRecord
-    Dim _deviceInfo As [Object] = New DeviceInfo
+    Public WeeklyReport As Object, WeeklyReportPage As Object, IsWeeklyReportLoaded As Boolean
+    Public CachedState As Object, CachedRecord As Object, IsCacheLoaded As Boolean
+    Public CashJournal As Object, CashJournalPage As Object, IsCashJournalLoaded As Boolean
+    Public ReceivablePayableJournal As Object, ReceivablePayableJournalPage As Object, IsReceivablePayableJournalLoaded As Boolean
+    Dim _isInitialized As Boolean = False, _isClosing As Boolean = False
+    Dim _licenseRecord As Object = New LicenseRecord
+    Dim _deviceInfo As Object = New DeviceInfo
     Dim _isWorkerSucceeded As Boolean = False
-    Dim _isBusy As [Boolean] = False
-    Dim _connectionInfo As [Object] = New DatabaseConnector(ea.lj.ConnectionKind.MySql), components As Object
+    Dim _isBusy As Boolean = False
+    Dim _connectionInfo As Object = New DatabaseConnector(ea.lj.ConnectionKind.MySql), components As Object
 
 
     ''' <summary>
@@ -35,9 +35,9 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim settingValue As [String]
+        Dim settingValue As String
         Dim isBackupEnabled As Boolean
-        Dim backupFile As [String], dumpCommand As [String]
+        Dim backupFile As String, dumpCommand As String
         Dim currentDate As System.DateTime
         Dim dayOffset As Integer
         Dim oldDate As System.DateTime
@@ -181,13 +181,13 @@ Partial Friend Class MainForm
         about.ShowDialog()
     End Sub
 
-    Private Sub DrawTabArrow(ByVal sender As [Object], ByVal e As i.ExtendedTabControl.PageSettings) Handles TabControl1.DrawTab
+    Private Sub DrawTabArrow(ByVal sender As Object, ByVal e As i.ExtendedTabControl.PageSettings) Handles TabControl1.DrawTab
         ' Points 1 and 2 must exist in the array; for Position 50 they become (48,2) and (52,0).
-        DirectCast(e.Points, System.Drawing.Point())(1) = New System.Drawing.Point(e.Position - 2, 2)
-        DirectCast(e.Points, System.Drawing.Point())(2) = New System.Drawing.Point(e.Position + 2, 0)
+        e.Points(1) = New System.Drawing.Point(e.Position - 2, 2)
+        e.Points(2) = New System.Drawing.Point(e.Position + 2, 0)
     End Sub
 
-    Private Sub HandleClockTick(ByVal sender As [Object], ByVal e As [EventArgs]) Handles Timer1.Tick
+    Private Sub HandleClockTick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
         ' The shown time is a local count up from the last server time, one second per tick, so it
         ' matches real time only with a one-second interval.
         ConnectionConfig.ServerTime = ConnectionConfig.ServerTime.AddSeconds(1)

@@ -34,7 +34,7 @@ Friend Class RecordsForm
         ToolStrip1.Items.Insert(3, New System.Windows.Forms.ToolStripControlHost(DateTimePicker2))
     End Sub
     Private Sub RecordsForm_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        CType(My.Forms.Ledger_MainForm, MainForm).IsCashJournalLoaded = False
+        My.Forms.Ledger_MainForm.IsCashJournalLoaded = False
     End Sub
     Private Sub RecordsForm_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         ' The picker starts at the current time, so this keeps its year and month and sets the day
