@@ -7,15 +7,15 @@ Partial Friend Class DashboardControl
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
-            If disposing AndAlso _ownedResource IsNot Nothing Then
-                DisposeObject(_ownedResource)
+            If disposing AndAlso components IsNot Nothing Then
+                DisposeObject(components)
             End If
         Finally
             DisposeContainer(Me, disposing)
         End Try
     End Sub
 
-    Private _ownedResource As Object
+    Private components As Object
 
     Private Sub DisposeObject(ByVal resource As Object)
         DirectCast(resource, System.IDisposable).Dispose()
@@ -31,7 +31,7 @@ Partial Friend Class DashboardControl
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim pager As System.Windows.Forms.Button()
-        _ownedResource = New System.ComponentModel.Container()
+        components = New System.ComponentModel.Container()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Panel2 = New System.Windows.Forms.Panel()
@@ -50,7 +50,7 @@ Partial Friend Class DashboardControl
         Me.ProgressIndicator1 = New ProgressControls.ProgressIndicator()
         Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
         Me.BackgroundWorker2 = New System.ComponentModel.BackgroundWorker()
-        Me.Timer1 = New System.Windows.Forms.Timer(CType(_ownedResource, System.ComponentModel.IContainer))
+        Me.Timer1 = New System.Windows.Forms.Timer(CType(components, System.ComponentModel.IContainer))
         Me.Timer1.Interval = 100
         Me.Label1.BackColor = System.Drawing.Color.Transparent
         Me.Label1.Dock = System.Windows.Forms.DockStyle.Fill
@@ -127,8 +127,8 @@ Partial Friend Class DashboardControl
     Private _highlightColor As System.Drawing.Color
 
     Public Shadows Event MouseDown As System.EventHandler
-    Public Event CompletedHandler As System.EventHandler
-    Public Event CancelledHandler As System.EventHandler
+    Public Event GridMouseUp As System.EventHandler
+    Public Event GridMouseClick As System.EventHandler
     Public Event ColumnAdded As System.EventHandler
 End Class
 End Namespace

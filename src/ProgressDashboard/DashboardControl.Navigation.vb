@@ -8,11 +8,11 @@ Partial Friend Class DashboardControl
         '第一个参数是SQL语句，第二个参数为行数
 
         '第一步：	连接数据库，准备好查询语句
-        Dim mysqlconn As OleDbConnection
+        Dim connection As OleDbConnection
         ' _connection is typed Object, so this converts at run time and throws if SetConnection
         ' has not given it an OleDbConnection.
-        mysqlconn = _connection
-        Dim command As New OleDbCommand(str, mysqlconn)
+        connection = _connection
+        Dim command As New OleDbCommand(str, connection)
         Dim rs As String = String.Empty
         ' Rows are read in query order. The first `line` rows are skipped, so line = 2 over four
         ' rows keeps rows 3 and 4.
@@ -38,13 +38,13 @@ Partial Friend Class DashboardControl
     End Sub
 
     Private Sub RaiseMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseUp
-        ' Mouse-up is passed on as CompletedHandler, not as a mouse event.
-        RaiseEvent CompletedHandler(sender, e)
+        ' Mouse-up is passed on as GridMouseUp.
+        RaiseEvent GridMouseUp(sender, e)
     End Sub
 
     Private Sub RaiseMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
-        ' Mouse-click is passed on as CancelledHandler.
-        RaiseEvent CancelledHandler(sender, e)
+        ' Mouse-click is passed on as GridMouseClick.
+        RaiseEvent GridMouseClick(sender, e)
 
     End Sub
 
@@ -63,8 +63,8 @@ Partial Friend Class DashboardControl
                 Panel5.Visible = True
                 ' Counters are reset before the worker starts, so it reads a fresh first page.
                 _itemCount = 0
-                _currentPosition = 1
-                _currentPage = 0
+                _pageIndex = 1
+                _totalPages = 0
                 BackgroundWorker1.RunWorkerAsync()
             End If
         Else
@@ -79,7 +79,7 @@ Partial Friend Class DashboardControl
         End If
 
     End Sub
-    Public Sub SaveChanges()
+    Public Sub ClearAndReload()
         Try
             ' Unbinding comes before the reload. Any error here is swallowed.
             DataGridView1.DataSource = Nothing
@@ -95,8 +95,8 @@ Partial Friend Class DashboardControl
                 ProgressIndicator1.Start()
                 Panel5.Visible = True
                 _itemCount = 0
-                _currentPosition = 1
-                _currentPage = 0
+                _pageIndex = 1
+                _totalPages = 0
                 BackgroundWorker1.RunWorkerAsync()
             End If
         Else
@@ -114,18 +114,18 @@ Partial Friend Class DashboardControl
     Public Sub SetConnection(ByVal database As OleDbConnection)
         _connection = database
     End Sub
-    Public Sub RebindGrid()
+    Public Sub ShowLoadingPanel()
         ProgressIndicator1.Start()
         Panel5.Visible = True
 
     End Sub
-    Public Sub ResetBindings()
+    Public Sub HideLoadingPanel()
         Timer1.Enabled = True
 
     End Sub
-    Private Sub HandleRecordChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub ShowNextPage(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-        _currentPosition = _currentPosition + 1
+        _pageIndex = _pageIndex + 1
         BackgroundWorker1.WorkerReportsProgress = True
         BackgroundWorker1.WorkerSupportsCancellation = True
         If Not BackgroundWorker1.IsBusy Then
@@ -136,9 +136,9 @@ Partial Friend Class DashboardControl
         End If
 
     End Sub
-    Private Sub HandleRowRemoved(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub ShowPreviousPage(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
 
-        _currentPosition = _currentPosition - 1
+        _pageIndex = _pageIndex - 1
         BackgroundWorker1.WorkerReportsProgress = True
         BackgroundWorker1.WorkerSupportsCancellation = True
         If Not BackgroundWorker1.IsBusy Then
@@ -149,9 +149,9 @@ Partial Friend Class DashboardControl
         End If
 
     End Sub
-    Private Sub HandleCurrentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button6.Click
+    Private Sub ShowFirstPage(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button6.Click
 
-        _currentPosition = 1
+        _pageIndex = 1
         BackgroundWorker1.WorkerReportsProgress = True
         BackgroundWorker1.WorkerSupportsCancellation = True
         If Not BackgroundWorker1.IsBusy Then
@@ -162,10 +162,10 @@ Partial Friend Class DashboardControl
         End If
 
     End Sub
-    Private Sub HandleFilterReset(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub ShowLastPage(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
 
-        ' Position takes the page counter, which ReloadData and SaveChanges set to 0.
-        _currentPosition = _currentPage
+        ' The page index takes the page count, which ReloadData and ClearAndReload set to 0.
+        _pageIndex = _totalPages
         BackgroundWorker1.WorkerReportsProgress = True
         BackgroundWorker1.WorkerSupportsCancellation = True
         If Not BackgroundWorker1.IsBusy Then

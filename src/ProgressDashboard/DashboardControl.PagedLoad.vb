@@ -9,7 +9,7 @@ Namespace ProgressDashboard
 
         Private Sub PaintBackground(sender As Object, e As PaintEventArgs) Handles Panel2.Paint
             Dim paintGraphics As Graphics = e.Graphics
-            Dim borderPen As New Pen(_borderColor, 1.0F)
+            Dim borderPen As New Pen(_bottomLineColor, 1.0F)
             Dim area As New Rectangle(0, -1, Panel2.Width - 1, Panel2.Height)
             Dim gradientBrush As New LinearGradientBrush(area, BottomGradientLeftColor, BottomGradientRightColor, LinearGradientMode.Horizontal)
             Dim g As Graphics = paintGraphics
@@ -43,12 +43,12 @@ Namespace ProgressDashboard
         <Category("BSProperty")> <Description("排序类型.")> <DefaultValue(0)>
         Public Property SortOrder As DisplayModel
             Get
-                Return _displayModel
+                Return _sortOrder
             End Get
             Set(value As DisplayModel)
-                Dim changed As Boolean = _displayModel <> value
+                Dim changed As Boolean = _sortOrder <> value
                 If changed Then
-                    _displayModel = value
+                    _sortOrder = value
                 End If
             End Set
         End Property
@@ -56,12 +56,12 @@ Namespace ProgressDashboard
         <Description("指定主键.")> <Category("BSProperty")>
         Public Property KeyField As String
             Get
-                Return DirectCast(_displayData, String)
+                Return DirectCast(_keyField, String)
             End Get
             Set(value As String)
-                Dim changed As Boolean = DirectCast(_displayData, String) <> value
+                Dim changed As Boolean = DirectCast(_keyField, String) <> value
                 If changed Then
-                    _displayData = value
+                    _keyField = value
                 End If
             End Set
         End Property
@@ -69,12 +69,12 @@ Namespace ProgressDashboard
         <Description("查询条件.")> <Category("BSProperty")>
         Public Property WhereClause As String
             Get
-                Return DirectCast(_keyColumn, String)
+                Return DirectCast(_whereClause, String)
             End Get
             Set(value As String)
-                Dim changed As Boolean = DirectCast(_keyColumn, String) <> value
+                Dim changed As Boolean = DirectCast(_whereClause, String) <> value
                 If changed Then
-                    _keyColumn = value
+                    _whereClause = value
                 End If
             End Set
         End Property
@@ -82,12 +82,12 @@ Namespace ProgressDashboard
         <Description("显示列.")> <Category("BSProperty")>
         Public Property DisplayColumns As String
             Get
-                Return DirectCast(_dataSourcePath, String)
+                Return DirectCast(_displayColumns, String)
             End Get
             Set(value As String)
-                Dim changed As Boolean = DirectCast(_dataSourcePath, String) <> value
+                Dim changed As Boolean = DirectCast(_displayColumns, String) <> value
                 If changed Then
-                    _dataSourcePath = value
+                    _displayColumns = value
                 End If
             End Set
         End Property
@@ -106,30 +106,30 @@ Namespace ProgressDashboard
         End Property
 
         Private Sub BeginLoad(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-            _successCount = CInt(PageCount)
-            Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {FetchPage(DirectCast(_selectClause, String), DirectCast(_dataSourcePath, String), DirectCast(_displayData, String), _displayModel, _currentPosition, _successCount, _currentPage, _itemCount, DirectCast(_keyColumn, String)), EventArgs.Empty})
+            _pageSize = CInt(PageCount)
+            Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {FetchPage(DirectCast(_selectClause, String), DirectCast(_displayColumns, String), DirectCast(_keyField, String), _sortOrder, _pageIndex, _pageSize, _totalPages, _itemCount, DirectCast(_whereClause, String)), EventArgs.Empty})
         End Sub
 
         Private Sub OnLoadCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-            Dim currentText As String = _currentPosition.ToString()
-            Dim pageCountText As String = _currentPage.ToString()
+            Dim currentText As String = _pageIndex.ToString()
+            Dim pageCountText As String = _totalPages.ToString()
             Label4.Text = StringTable.pjp(34794) & currentText & StringTable.pjp(34812) & pageCountText
             Label7.Text = StringTable.pjp(34824) & _itemCount.ToString()
-            If _itemCount = 0 OrElse _currentPage = 1 Then
+            If _itemCount = 0 OrElse _totalPages = 1 Then
                 Button1.Enabled = False
                 Button2.Enabled = False
                 Button3.Enabled = False
                 Button4.Enabled = False
                 Button5.Enabled = False
                 Button6.Enabled = False
-            ElseIf _currentPosition = 1 Then
+            ElseIf _pageIndex = 1 Then
                 Button1.Enabled = True
                 Button2.Enabled = True
                 Button3.Enabled = True
                 Button4.Enabled = False
                 Button5.Enabled = False
                 Button6.Enabled = False
-            ElseIf _currentPosition = _currentPage Then
+            ElseIf _pageIndex = _totalPages Then
                 Button1.Enabled = False
                 Button2.Enabled = False
                 Button3.Enabled = False

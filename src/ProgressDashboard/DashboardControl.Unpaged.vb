@@ -7,9 +7,9 @@ Partial Class DashboardControl
 
     Public Event ProgressState As DeferredAction
 
-    Private Sub HandleImportClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click
+    Private Sub ShowThreePagesBack(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' Step back three positions, never below 1; for example, 5 becomes 2 and 2 becomes 1.
-        _currentPosition = CInt(IIf(_currentPosition - 3 >= 1, _currentPosition - 3, 1))
+        _pageIndex = CInt(IIf(_pageIndex - 3 >= 1, _pageIndex - 3, 1))
         BackgroundWorker1.WorkerReportsProgress = True
         BackgroundWorker1.WorkerSupportsCancellation = True
         ' RunWorkerAsync throws while a load is running, so a new load starts only when the worker
@@ -22,9 +22,9 @@ Partial Class DashboardControl
         End If
     End Sub
 
-    Private Sub HandleCancelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
-        ' Step forward three positions, never past _currentPage; with 10 pages, 9 becomes 10.
-        _currentPosition = CInt(IIf(_currentPosition + 3 > _currentPage, _currentPage, _currentPosition + 3))
+    Private Sub ShowThreePagesOn(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
+        ' Step forward three positions, never past _totalPages; with 10 pages, 9 becomes 10.
+        _pageIndex = CInt(IIf(_pageIndex + 3 > _totalPages, _totalPages, _pageIndex + 3))
         BackgroundWorker1.WorkerReportsProgress = True
         BackgroundWorker1.WorkerSupportsCancellation = True
         If Not BackgroundWorker1.IsBusy Then
@@ -35,7 +35,7 @@ Partial Class DashboardControl
         End If
     End Sub
 
-    Private Sub HandleLoadStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Timer1.Enabled = False
         ProgressIndicator1.Stop()
         Panel5.Visible = False
@@ -50,9 +50,9 @@ Partial Class DashboardControl
         Panel2.Refresh()
     End Sub
 
-    Private Sub PaintBackground2(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel5.Paint
+    Private Sub PaintLoadingPanel(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel5.Paint
         Dim g As Graphics = e.Graphics
-        Dim borderPen As New Pen(_activeColor, 1.0F)
+        Dim borderPen As New Pen(_topLineColor, 1.0F)
         ' One pixel smaller so the right and bottom border lines stay inside the panel.
         Dim rect As New Rectangle(0, 0, Panel5.Width - 1, Panel5.Height - 1)
         Dim gradientBrush As New LinearGradientBrush(rect, TopGradientRightColor, TopGradientLeftColor, LinearGradientMode.Horizontal)
@@ -71,12 +71,12 @@ Partial Class DashboardControl
         borderPen.Dispose()
     End Sub
 
-    Private Sub RunImportWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
+    Private Sub LoadAllRows(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
 
         ' This runs on the worker thread, so the query runs here, but binding is marshalled to the
         ' UI thread through Invoke, which waits until BindTable has finished; Mono's Invoke needs
         ' both EventHandler arguments. The query is the select clause filtered by the where clause.
-        Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {ReadTable(CStr(_selectClause) & " WHERE " & CStr(_keyColumn)), EventArgs.Empty})
+        Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {ReadTable(CStr(_selectClause) & " WHERE " & CStr(_whereClause)), EventArgs.Empty})
 
     End Sub
 

@@ -23,15 +23,15 @@ Partial Friend Class DashboardControl
     ''' <summary>
     ''' The table name is only stored here. Nothing in this class reads it.
     ''' </summary>
-    Dim _lastItem As String = ""
+    Dim _tableName As String = ""
 
     <System.ComponentModel.Description("表格名称."), ComponentModel.Category("BSProperty")>
     Public Property TableName As String
         Get
-            Return _lastItem
+            Return _tableName
         End Get
         Set(value As String)
-            _lastItem = value
+            _tableName = value
 
         End Set
     End Property
@@ -39,14 +39,14 @@ Partial Friend Class DashboardControl
     ''' <summary>
     ''' Paging is only stored here. Nothing in this class reads it.
     ''' </summary>
-    Dim _isVisible As Boolean = True
+    Dim _pagingEnabled As Boolean = True
     <System.ComponentModel.Description("是否开启分页."), ComponentModel.Category("BSProperty")>
     Public Property PagingEnabled As Boolean
         Get
-            Return _isVisible
+            Return _pagingEnabled
         End Get
         Set(value As Boolean)
-            _isVisible = value
+            _pagingEnabled = value
         End Set
     End Property
 
@@ -54,39 +54,39 @@ Partial Friend Class DashboardControl
     ''' The first FromArgb argument is alpha, so this line colour is partly transparent (200 of
     ''' 255).
     ''' </summary>
-    Dim _borderColor As Color = Color.FromArgb(&HC8, &H60, &H9B, &HAD) '底部线条颜色
+    Dim _bottomLineColor As Color = Color.FromArgb(&HC8, &H60, &H9B, &HAD) '底部线条颜色
 
     <System.ComponentModel.Description("底部线条颜色."), ComponentModel.Category("BSProperty")>
     Public Property BottomLineColor As Color
         Get
-            Return _borderColor
+            Return _bottomLineColor
         End Get
         Set(value As Color)
-            _borderColor = value
+            _bottomLineColor = value
         End Set
     End Property
 
-    Dim _activeColor As Color = Color.FromArgb(&HC8, &H60, &H9B, &HAD) '顶部线条颜色
+    Dim _topLineColor As Color = Color.FromArgb(&HC8, &H60, &H9B, &HAD) '顶部线条颜色
 
     <System.ComponentModel.Description("顶部线条颜色."), ComponentModel.Category("BSProperty")>
     Public Property TopLineColor As Color
         Get
-            Return _activeColor
+            Return _topLineColor
         End Get
         Set(value As Color)
-            _activeColor = value
+            _topLineColor = value
         End Set
     End Property
 
     '分页数
-    Dim _elapsedTicks As Long = 60000
+    Dim _pageCount As Long = 60000
     <System.ComponentModel.Description("分页数."), ComponentModel.Category("BSProperty")>
     Public Property PageCount As Long
         Get
-            Return _elapsedTicks
+            Return _pageCount
         End Get
         Set(value As Long)
-            _elapsedTicks = value
+            _pageCount = value
         End Set
     End Property
 
@@ -117,19 +117,19 @@ Partial Friend Class DashboardControl
     End Property
 
     '顶部显示的文字
-    Dim _currentItem As String = ""
+    Dim _headerText As String = ""
 
     <System.ComponentModel.Description("顶部显示的文字."), ComponentModel.Category("BSProperty")>
     Public Property HeaderText As String
         Get
-            Return _currentItem
+            Return _headerText
         End Get
         Set(value As String)
             ' Setting the same text again, including "" at start, leaves Label1 untouched, so it
             ' keeps whatever text it already has.
-            If _currentItem <> value Then
-                _currentItem = value
-                Label1.Text = _currentItem
+            If _headerText <> value Then
+                _headerText = value
+                Label1.Text = _headerText
             End If
         End Set
     End Property
@@ -153,18 +153,18 @@ Partial Friend Class DashboardControl
     End Property
 
     '顶部渐变条的高度
-    Dim _progressValue As Integer = 30
+    Dim _topGradientHeight As Integer = 30
     <System.ComponentModel.Description("顶部渐变条的高度."), ComponentModel.Category("BSProperty")>
     Public Property TopGradientHeight As Integer
         Get
-            Return _progressValue
+            Return _topGradientHeight
         End Get
         Set(value As Integer)
             ' As with the bottom bar, Panel1 is resized only on a real change.
-            Dim booChanged As Boolean = _progressValue <> value
-            _progressValue = value
+            Dim booChanged As Boolean = _topGradientHeight <> value
+            _topGradientHeight = value
             If booChanged Then
-                Panel1.Height = _progressValue
+                Panel1.Height = _topGradientHeight
             End If
         End Set
     End Property
@@ -184,15 +184,15 @@ Partial Friend Class DashboardControl
         End Set
     End Property
 
-    Dim _errorColor As Color = Color.FromArgb(&HF5, &HFB, &HFB) '顶部渐变条右边颜色
+    Dim _topGradientRightColor As Color = Color.FromArgb(&HF5, &HFB, &HFB) '顶部渐变条右边颜色
     <System.ComponentModel.Description("顶部渐变条右边颜色."), ComponentModel.Category("BSProperty")>
     Public Property TopGradientRightColor As Color
         Get
-            Return _errorColor
+            Return _topGradientRightColor
         End Get
         Set(value As Color)
-            Dim booChanged As Boolean = _errorColor <> value
-            _errorColor = value
+            Dim booChanged As Boolean = _topGradientRightColor <> value
+            _topGradientRightColor = value
             If booChanged = False Then Return
             Refresh()
         End Set
@@ -228,32 +228,32 @@ Partial Friend Class DashboardControl
         End Set
     End Property
 
-    Dim _isRunning As Boolean = True '是否显示顶部渐变条
+    Dim _showTopGradient As Boolean = True '是否显示顶部渐变条
     <System.ComponentModel.Description("是否显示顶部渐变条."), ComponentModel.Category("BSProperty")>
     Public Property ShowTopGradient As Boolean
         Get
-            Return _isRunning
+            Return _showTopGradient
         End Get
         Set(value As Boolean)
-            Dim booChanged As Boolean = _isRunning <> value
-            _isRunning = value
+            Dim booChanged As Boolean = _showTopGradient <> value
+            _showTopGradient = value
             ' Visibility is pushed to Panel1 only on a change, so the default True relies on the
             ' panel's own initial state.
-            If booChanged Then Panel1.Visible = _isRunning
+            If booChanged Then Panel1.Visible = _showTopGradient
         End Set
     End Property
 
-    Dim _isCancelled As Boolean = True '是否显示底部渐变条
+    Dim _showBottomGradient As Boolean = True '是否显示底部渐变条
     <System.ComponentModel.Description("是否显示底部渐变条."), ComponentModel.Category("BSProperty")>
     Public Property ShowBottomGradient As Boolean
         Get
-            Return _isCancelled
+            Return _showBottomGradient
         End Get
         Set(value As Boolean)
-            Dim booChanged As Boolean = _isCancelled <> value
-            _isCancelled = value
+            Dim booChanged As Boolean = _showBottomGradient <> value
+            _showBottomGradient = value
             ' Same rule for Panel2 as for the top bar.
-            If booChanged Then Panel2.Visible = _isCancelled
+            If booChanged Then Panel2.Visible = _showBottomGradient
         End Set
     End Property
 #End Region
@@ -267,7 +267,7 @@ Partial Friend Class DashboardControl
         Dim objImage As Drawing.Graphics = e.Graphics
 
         ' The top line colour is used for the border around the gradient.
-        Dim pE = New Pen(_activeColor, 1)
+        Dim pE = New Pen(_topLineColor, 1)
         ' A one-pixel pen draws a rectangle one pixel wider and taller than r, so the width is
         ' reduced by one to keep the right border inside the panel. LinearGradientBrush throws if
         ' r has zero width or height, for example when the panel is one pixel wide.
@@ -297,18 +297,18 @@ Partial Friend Class DashboardControl
     End Sub
 
     Dim _itemCount As Integer = 0
-    Dim _currentPosition As Integer = 1
-    Dim _currentPage As Integer = 0
+    Dim _pageIndex As Integer = 1
+    Dim _totalPages As Integer = 0
     ''' <summary>
     ''' Field initialisers run in declaration order before the constructor body, so this reads
     ''' PageCount's default of 60000. It is not updated when PageCount changes later.
     ''' </summary>
-    Dim _successCount As Integer = CInt(PageCount)
+    Dim _pageSize As Integer = CInt(PageCount)
     Dim _selectClause As String = ""
-    Dim _dataSourcePath As String = ""
-    Dim _keyColumn As String = ""
-    Dim _displayData As String = ""
-    Dim _displayModel As DisplayModel = 0
+    Dim _displayColumns As String = ""
+    Dim _whereClause As String = ""
+    Dim _keyField As String = ""
+    Dim _sortOrder As DisplayModel = 0
     Dim _autoNumber As Boolean = False
 
 #End Region
