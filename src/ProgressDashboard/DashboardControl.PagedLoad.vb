@@ -8,11 +8,10 @@ Namespace ProgressDashboard
         Inherits UserControl
 
         Private Sub PaintBackground(sender As Object, e As PaintEventArgs) Handles Panel2.Paint
-            Dim paintGraphics As Graphics = e.Graphics
             Dim borderPen As New Pen(_bottomLineColor, 1.0F)
             Dim area As New Rectangle(0, -1, Panel2.Width - 1, Panel2.Height)
             Dim gradientBrush As New LinearGradientBrush(area, BottomGradientLeftColor, BottomGradientRightColor, LinearGradientMode.Horizontal)
-            Dim g As Graphics = paintGraphics
+            Dim g As Graphics = e.Graphics
             g.Clear(Color.FromArgb(250, 250, 250))
             g.CompositingMode = CompositingMode.SourceOver
             g.CompositingQuality = CompositingQuality.HighQuality
@@ -33,8 +32,7 @@ Namespace ProgressDashboard
                 Return _autoNumber
             End Get
             Set(value As Boolean)
-                Dim changed As Boolean = _autoNumber <> value
-                If changed Then
+                If _autoNumber <> value Then
                     _autoNumber = value
                 End If
             End Set
@@ -46,8 +44,7 @@ Namespace ProgressDashboard
                 Return _sortOrder
             End Get
             Set(value As DisplayModel)
-                Dim changed As Boolean = _sortOrder <> value
-                If changed Then
+                If _sortOrder <> value Then
                     _sortOrder = value
                 End If
             End Set
@@ -56,11 +53,10 @@ Namespace ProgressDashboard
         <Description("指定主键.")> <Category("BSProperty")>
         Public Property KeyField As String
             Get
-                Return DirectCast(_keyField, String)
+                Return _keyField
             End Get
             Set(value As String)
-                Dim changed As Boolean = DirectCast(_keyField, String) <> value
-                If changed Then
+                If _keyField <> value Then
                     _keyField = value
                 End If
             End Set
@@ -69,11 +65,10 @@ Namespace ProgressDashboard
         <Description("查询条件.")> <Category("BSProperty")>
         Public Property WhereClause As String
             Get
-                Return DirectCast(_whereClause, String)
+                Return _whereClause
             End Get
             Set(value As String)
-                Dim changed As Boolean = DirectCast(_whereClause, String) <> value
-                If changed Then
+                If _whereClause <> value Then
                     _whereClause = value
                 End If
             End Set
@@ -82,11 +77,10 @@ Namespace ProgressDashboard
         <Description("显示列.")> <Category("BSProperty")>
         Public Property DisplayColumns As String
             Get
-                Return DirectCast(_displayColumns, String)
+                Return _displayColumns
             End Get
             Set(value As String)
-                Dim changed As Boolean = DirectCast(_displayColumns, String) <> value
-                If changed Then
+                If _displayColumns <> value Then
                     _displayColumns = value
                 End If
             End Set
@@ -95,11 +89,10 @@ Namespace ProgressDashboard
         <Category("BSProperty")> <Description("select语句.")>
         Public Property SelectClause As String
             Get
-                Return DirectCast(_selectClause, String)
+                Return _selectClause
             End Get
             Set(value As String)
-                Dim changed As Boolean = DirectCast(_selectClause, String) <> value
-                If changed Then
+                If _selectClause <> value Then
                     _selectClause = value
                 End If
             End Set
@@ -107,13 +100,11 @@ Namespace ProgressDashboard
 
         Private Sub BeginLoad(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
             _pageSize = CInt(PageCount)
-            Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {FetchPage(DirectCast(_selectClause, String), DirectCast(_displayColumns, String), DirectCast(_keyField, String), _sortOrder, _pageIndex, _pageSize, _totalPages, _itemCount, DirectCast(_whereClause, String)), EventArgs.Empty})
+            Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {FetchPage(_selectClause, _displayColumns, _keyField, _sortOrder, _pageIndex, _pageSize, _totalPages, _itemCount, _whereClause), EventArgs.Empty})
         End Sub
 
         Private Sub OnLoadCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-            Dim currentText As String = _pageIndex.ToString()
-            Dim pageCountText As String = _totalPages.ToString()
-            Label4.Text = StringTable.pjp(34794) & currentText & StringTable.pjp(34812) & pageCountText
+            Label4.Text = StringTable.pjp(34794) & _pageIndex.ToString() & StringTable.pjp(34812) & _totalPages.ToString()
             Label7.Text = StringTable.pjp(34824) & _itemCount.ToString()
             If _itemCount = 0 OrElse _totalPages = 1 Then
                 Button1.Enabled = False
@@ -156,26 +147,20 @@ Namespace ProgressDashboard
         End Sub
 
         Private Sub OnRowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
-            Dim numbered As Boolean = _autoNumber
-            If Not numbered Then
+            If Not _autoNumber Then
                 Return
             End If
-            Dim lastIndex As Integer = DataGridView1.Rows.Count - 1
-            For i As Integer = 0 To lastIndex
-                Dim number As Integer = i + 1
-                DataGridView1.Rows(i).HeaderCell.Value = number.ToString()
+            For i As Integer = 0 To DataGridView1.Rows.Count - 1
+                DataGridView1.Rows(i).HeaderCell.Value = (i + 1).ToString()
             Next
         End Sub
 
         Private Sub OnRowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
-            Dim numbered As Boolean = _autoNumber
-            If Not numbered Then
+            If Not _autoNumber Then
                 Return
             End If
-            Dim lastIndex As Integer = DataGridView1.Rows.Count - 1
-            For i As Integer = 0 To lastIndex
-                Dim number As Integer = i + 1
-                DataGridView1.Rows(i).HeaderCell.Value = number.ToString()
+            For i As Integer = 0 To DataGridView1.Rows.Count - 1
+                DataGridView1.Rows(i).HeaderCell.Value = (i + 1).ToString()
             Next
         End Sub
 
@@ -185,16 +170,12 @@ Namespace ProgressDashboard
 
         Public Function FetchPageTable(selectText As String, columns As String, keyField As String, sortOrder As DisplayModel, pageIndex As Integer, pageSize As Integer, ByRef pageCount As Integer, ByRef recordCount As Integer, whereText As String) As DataTable
             Dim result As DataTable = Nothing
-            Dim fieldList As String
-            Dim ascending As Boolean
             Try
                 Dim tableText As String = StringTable.pjp(6772) & selectText & StringTable.pjp(34840)
-                fieldList = columns
-                ascending = sortOrder = 0
-                If ascending Then
-                    result = ExecutePagedQuery(pageIndex, pageSize, keyField, fieldList, tableText, whereText, StringTable.pjp(6772) & keyField & StringTable.pjp(34848), pageCount, recordCount)
+                If sortOrder = DisplayModel.Ascending Then
+                    result = ExecutePagedQuery(pageIndex, pageSize, keyField, columns, tableText, whereText, StringTable.pjp(6772) & keyField & StringTable.pjp(34848), pageCount, recordCount)
                 Else
-                    result = ExecutePagedQuery(pageIndex, pageSize, keyField, fieldList, tableText, whereText, StringTable.pjp(6772) & keyField & StringTable.pjp(34862), pageCount, recordCount)
+                    result = ExecutePagedQuery(pageIndex, pageSize, keyField, columns, tableText, whereText, StringTable.pjp(6772) & keyField & StringTable.pjp(34862), pageCount, recordCount)
                 End If
             Catch ex As Exception
                 result = New DataTable()

@@ -76,7 +76,7 @@ Partial Class DashboardControl
         ' This runs on the worker thread, so the query runs here, but binding is marshalled to the
         ' UI thread through Invoke, which waits until BindTable has finished; Mono's Invoke needs
         ' both EventHandler arguments. The query is the select clause filtered by the where clause.
-        Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {ReadTable(CStr(_selectClause) & " WHERE " & CStr(_whereClause)), EventArgs.Empty})
+        Me.Invoke(New EventHandler(AddressOf BindTable), New Object() {ReadTable(_selectClause & " WHERE " & _whereClause), EventArgs.Empty})
 
     End Sub
 
@@ -100,8 +100,7 @@ Partial Class DashboardControl
 
     Public Function FillTable(ByVal sql As String, ByVal tableName As String, ByVal sqlConnection As System.Data.OleDb.OleDbConnection) As System.Data.DataTable
         Dim sqlDataAdapter As System.Data.OleDb.OleDbDataAdapter = New System.Data.OleDb.OleDbDataAdapter()
-        Dim fullSQL As String = sql
-        Dim oleDbCommand As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(fullSQL, sqlConnection)
+        Dim oleDbCommand As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(sql, sqlConnection)
         Dim resultDataSet As System.Data.DataSet = New System.Data.DataSet()
         Dim resultTable As System.Data.DataTable = New System.Data.DataTable()
 

@@ -264,8 +264,6 @@ Partial Friend Class DashboardControl
     ''' sender is.
     ''' </summary>
     Private Sub PaintGradientBar(sender As Object, e As PaintEventArgs) Handles Panel1.Paint
-        Dim objImage As Drawing.Graphics = e.Graphics
-
         ' The top line colour is used for the border around the gradient.
         Dim pE = New Pen(_topLineColor, 1)
         ' A one-pixel pen draws a rectangle one pixel wider and taller than r, so the width is
@@ -274,7 +272,7 @@ Partial Friend Class DashboardControl
         Dim r As Rectangle = New Rectangle(0, 0, Panel1.Width - 1, Panel1.Height)
         Dim lg As LinearGradientBrush = New LinearGradientBrush(r, TopGradientLeftColor, TopGradientRightColor, LinearGradientMode.Horizontal)
 
-        Dim g As Drawing.Graphics = objImage
+        Dim g As Drawing.Graphics = e.Graphics
         ' The whole paint area is cleared first so that no earlier drawing shows through the
         ' gradient.
         g.Clear(Color.FromArgb(250, 250, 250))
@@ -308,7 +306,7 @@ Partial Friend Class DashboardControl
     Dim _displayColumns As String = ""
     Dim _whereClause As String = ""
     Dim _keyField As String = ""
-    Dim _sortOrder As DisplayModel = 0
+    Dim _sortOrder As DisplayModel = DisplayModel.Ascending
     Dim _autoNumber As Boolean = False
 
 #End Region
