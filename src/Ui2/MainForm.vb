@@ -1,18 +1,18 @@
 Namespace Ui2
 Partial Friend Class MainForm
 
-    Public PageModel As Object
-    Public PageModelBinding As Object
-    Public HasPageModel As Boolean
-    Public PageModelSource As Object
-    Public PageModelView As Object
-    Public HasDetails As Boolean
-    Public DetailsModel As Object
-    Public DetailsBinding As Object
-    Public HasSummary As Boolean
-    Public SummaryModel As Object
-    Public SummaryBinding As Object
-    Public HasFlag As Boolean
+    Public BackupView As Object
+    Public BackupPage As Object
+    Public HasBackupPage As Boolean
+    Public RestoreView As Object
+    Public RestorePage As Object
+    Public HasRestorePage As Boolean
+    Public RepairView As Object
+    Public RepairPage As Object
+    Public HasRepairPage As Boolean
+    Public SettingsView As Object
+    Public SettingsPage As Object
+    Public HasSettingsPage As Boolean
 
     Private Sub TabControl1_DrawTab(sender As Object, e As i.ExtendedTabControl.PageSettings) Handles TabControl1.DrawTab
         ' Eight points trace a tab with sloped sides from y 19 up to rounded top corners, leaving
@@ -32,29 +32,29 @@ Partial Friend Class MainForm
         BorderStyle = FormBorderStyle.FixedSingle
 
         ' Each flag is set after its page is added, so a repeated Load adds no second copy.
-        If Not HasFlag Then
-            SummaryModel = New Dashboard.MainForm
-            SummaryBinding = TabControl1.Pages.AddForm(SummaryModel)
-            HasFlag = True
+        If Not HasSettingsPage Then
+            SettingsView = New Dashboard.MainForm
+            SettingsPage = TabControl1.Pages.AddForm(SettingsView)
+            HasSettingsPage = True
         End If
         Refresh()
 
-        If Not HasSummary Then
-            DetailsModel = New App.Repair.RepairForm
-            DetailsBinding = TabControl1.Pages.AddForm(DetailsModel)
-            HasSummary = True
+        If Not HasRepairPage Then
+            RepairView = New App.Repair.RepairForm
+            RepairPage = TabControl1.Pages.AddForm(RepairView)
+            HasRepairPage = True
         End If
 
-        If Not HasDetails Then
-            PageModelSource = New ExportApp.ExportForm
-            PageModelView = TabControl1.Pages.AddForm(PageModelSource)
-            HasDetails = True
+        If Not HasRestorePage Then
+            RestoreView = New ExportApp.ExportForm
+            RestorePage = TabControl1.Pages.AddForm(RestoreView)
+            HasRestorePage = True
         End If
 
-        If Not HasPageModel Then
-            PageModel = New ExportDialogs.ExportForm
-            PageModelBinding = TabControl1.Pages.AddForm(PageModel)
-            HasPageModel = True
+        If Not HasBackupPage Then
+            BackupView = New ExportDialogs.ExportForm
+            BackupPage = TabControl1.Pages.AddForm(BackupView)
+            HasBackupPage = True
         End If
 
         ' The window starts at opacity 0, so setting it last keeps it hidden until every page is
