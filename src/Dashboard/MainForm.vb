@@ -21,9 +21,9 @@ Partial Friend Class MainForm
     Private Sub CrystalButton1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CrystalButton1.MouseClick
         Dim f As New ExitDialogs.ExitConfirmationForm("输入设置信息", "是否确定输入设置信息？")
         ' Any result other than OK, including closing the dialog, counts as declining.
-        Dim q As Boolean = (f.ShowDialog = System.Windows.Forms.DialogResult.OK)
+        Dim confirmed As Boolean = (f.ShowDialog = System.Windows.Forms.DialogResult.OK)
         f.Dispose()
-        If Not q Then Exit Sub
+        If Not confirmed Then Exit Sub
     End Sub
 
     Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load

@@ -12,24 +12,24 @@ Partial Class ExportForm
         Dim iniValue As String = Interop.IniInterop.ReadValue(Application.StartupPath & "\xml\index.jpg", "系统设置", "数据路径", "")
         Dim dataPath As String = Application.StartupPath & "\data\account.db"
         Dim backupPath As String = ""
-        Dim kk As Long = 0
+        Dim serial As Long = 0
 
         ''当天时间
         backupPath = Application.StartupPath & "\backup\资金流水" & Format(Now.Year, "0000") & Format(Now.Month, "00") & Format(Now.Day, "00") & ".xls"
         ' The counter is appended straight after the day digits with no separator, so if the plain
-        ' stamp name exists, kk = 1 tries stamp & "1.xls", then stamp & "2.xls", until a free name
+        ' stamp name exists, serial = 1 tries stamp & "1.xls", then stamp & "2.xls", until a free name
         ' is found.
         Do While ad.ConnectionConfig.FileExists(backupPath)
-            kk += 1
-            backupPath = Application.StartupPath & "\backup\资金流水" & Format(Now.Year, "0000") & Format(Now.Month, "00") & Format(Now.Day, "00") & kk.ToString & ".xls"
+            serial += 1
+            backupPath = Application.StartupPath & "\backup\资金流水" & Format(Now.Year, "0000") & Format(Now.Month, "00") & Format(Now.Day, "00") & serial.ToString & ".xls"
         Loop
 
         If CheckBox2.Checked Then
             ' Connect before touching any file, so a failed connection exits with nothing copied
             ' or deleted.
             If Not ad.ConnectionConfig.Connector.TryConnectWith(dataPath, dbPassword) Then
-                Dim k As New Messages.WelcomeDialog("数据库连接失败!", "信息提示")
-                k.ShowDialog()
+                Dim connectFailed As New Messages.WelcomeDialog("数据库连接失败!", "信息提示")
+                connectFailed.ShowDialog()
                 Exit Sub
             End If
             ad.ConnectionConfig.Connector.CheckConnectionState()
@@ -40,8 +40,8 @@ Partial Class ExportForm
                 ' button is reset, the connection is reopened and no replacement is attempted.
                 ad.ConnectionConfig.CopyFile(dataPath, backupPath)
             Catch ex As Exception
-                Dim k As New Messages.WelcomeDialog("保存到Excel失败!", "信息提示")
-                k.ShowDialog()
+                Dim backupFailed As New Messages.WelcomeDialog("保存到Excel失败!", "信息提示")
+                backupFailed.ShowDialog()
                 CrystalButton1.Enabled = True
                 CrystalButton1.Text = "保存到Excel"
                 ad.ConnectionConfig.Connector.TryConnectWith(dataPath, dbPassword)
@@ -75,12 +75,12 @@ Partial Class ExportForm
                 Try
                     ad.ConnectionConfig.CopyFile(ofd.FileName, dataPath)
                     Me.Focus()
-                    Dim k As New Messages.WelcomeDialog("资金流水已经成功存到Excel文件中", "信息提示")
-                    k.ShowDialog()
+                    Dim doneDialog As New Messages.WelcomeDialog("资金流水已经成功存到Excel文件中", "信息提示")
+                    doneDialog.ShowDialog()
                 Catch ex As Exception
                     Me.Focus()
-                    Dim k As New Messages.WelcomeDialog("导入失败!", "信息提示")
-                    k.ShowDialog()
+                    Dim failedDialog As New Messages.WelcomeDialog("导入失败!", "信息提示")
+                    failedDialog.ShowDialog()
                 End Try
             End If
             ' Reached whether the dialog was accepted or cancelled, so the button and connection
@@ -90,8 +90,8 @@ Partial Class ExportForm
             ad.ConnectionConfig.Connector.TryConnectWith(dataPath, dbPassword)
         Else
             If Not ad.ConnectionConfig.Connector.TryConnectWith(dataPath, dbPassword) Then
-                Dim k As New Messages.WelcomeDialog("数据库连接失败!", "信息提示")
-                k.ShowDialog()
+                Dim connectFailed As New Messages.WelcomeDialog("数据库连接失败!", "信息提示")
+                connectFailed.ShowDialog()
                 Exit Sub
             End If
             ad.ConnectionConfig.Connector.CheckConnectionState()
@@ -114,13 +114,13 @@ Partial Class ExportForm
                 Try
                     ad.ConnectionConfig.CopyFile(ofd.FileName, dataPath)
                     Me.Focus()
-                    Dim k As New Messages.WelcomeDialog("资金流水已经成功存到Excel文件中", "信息提示")
-                    k.ShowDialog()
+                    Dim doneDialog As New Messages.WelcomeDialog("资金流水已经成功存到Excel文件中", "信息提示")
+                    doneDialog.ShowDialog()
                 Catch ex As Exception
                     If Not ad.ConnectionConfig.FileExists(dataPath) Then IO.File.WriteAllBytes(dataPath, kept)
                     Me.Focus()
-                    Dim k As New Messages.WelcomeDialog("导入失败!", "信息提示")
-                    k.ShowDialog()
+                    Dim failedDialog As New Messages.WelcomeDialog("导入失败!", "信息提示")
+                    failedDialog.ShowDialog()
                 End Try
             End If
             CrystalButton1.Enabled = True

@@ -37,10 +37,10 @@ Class ExportForm
     End Sub
 
     Private Sub CrystalButton1_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles CrystalButton1.MouseClick
-        Dim fini As String = "<DB_PASSWORD>"
-        Dim fin As String = IniInterop.ReadIni(Application.StartupPath & "\xml\index.jpg", "系统设置", "备份数据库结构", "")
-        Dim finib As String = Application.StartupPath & "\data\account.db"
-        Dim me1 As String = ""
+        Dim dbPassword As String = "<DB_PASSWORD>"
+        Dim iniValue As String = IniInterop.ReadIni(Application.StartupPath & "\xml\index.jpg", "系统设置", "备份数据库结构", "")
+        Dim databaseFile As String = Application.StartupPath & "\data\account.db"
+        Dim backupFile As String = ""
 
         With SaveFileDialog1
             .RestoreDirectory = True
@@ -52,10 +52,10 @@ Class ExportForm
             .InitialDirectory = Application.StartupPath & ""
 
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-                me1 = .FileName
+                backupFile = .FileName
                 ' If this connection fails, the chosen file is not deleted and only a message is
                 ' shown.
-                If ConnectionConfig.Database.TryConnectWith(finib, fini) Then
+                If ConnectionConfig.Database.TryConnectWith(databaseFile, dbPassword) Then
                     ConnectionConfig.Database.CheckConnectionState()
                     CrystalButton1.Enabled = False
                     CrystalButton1.Text = ""
@@ -66,24 +66,24 @@ Class ExportForm
                     Catch ex As Exception
                     End Try
                     Try
-                        ConnectionConfig.ExportDatabase(finib, .FileName)
-                        Dim me2 As New WelcomeDialog("备份完成", "")
-                        me2.ShowDialog()
-                        me2.Dispose()
+                        ConnectionConfig.ExportDatabase(databaseFile, .FileName)
+                        Dim doneDialog As New WelcomeDialog("备份完成", "")
+                        doneDialog.ShowDialog()
+                        doneDialog.Dispose()
                     Catch ex As Exception
-                        Dim me3 As New WelcomeDialog("", "")
-                        me3.ShowDialog()
-                        me3.Dispose()
+                        Dim failedDialog As New WelcomeDialog("", "")
+                        failedDialog.ShowDialog()
+                        failedDialog.Dispose()
                     End Try
                     ' Export errors are caught above, so the button is restored after success or
                     ' failure.
                     CrystalButton1.Enabled = True
                     CrystalButton1.Text = "手动备份"
-                    ConnectionConfig.Database.TryConnectWith(finib, fini)
+                    ConnectionConfig.Database.TryConnectWith(databaseFile, dbPassword)
                 Else
-                    Dim me4 As New WelcomeDialog("", "")
-                    me4.ShowDialog()
-                    me4.Dispose()
+                    Dim connectFailed As New WelcomeDialog("", "")
+                    connectFailed.ShowDialog()
+                    connectFailed.Dispose()
                 End If
             End If
         End With
