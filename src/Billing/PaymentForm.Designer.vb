@@ -46,15 +46,15 @@ Partial Class PaymentForm
         Me.Tyje = New CustomTextBox.ContextMenuTextBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
-        Me.NoteBox = New CustomTextBox.ContextMenuTextBox()
+        Me.ItemCodeBox = New CustomTextBox.ContextMenuTextBox()
         Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
-        Me.CodeBox = New CustomTextBox.ContextMenuTextBox()
+        Me.ItemNameBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.NameBox = New CustomTextBox.ContextMenuTextBox()
-        Me.QuantityBox = New CustomTextBox.ContextMenuTextBox()
+        Me.RemarkBox = New CustomTextBox.ContextMenuTextBox()
+        Me.AmountBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.CheckBox1 = New System.Windows.Forms.CheckBox()
         Me.Button1 = New System.Windows.Forms.Button()
@@ -228,15 +228,15 @@ Partial Class PaymentForm
         Me.TabPage2.Controls.Add(Me.Tyje)
         Me.TabPage2.Controls.Add(Me.Label5)
         Me.TabPage2.Controls.Add(Me.Label8)
-        Me.TabPage2.Controls.Add(Me.NoteBox)
+        Me.TabPage2.Controls.Add(Me.ItemCodeBox)
         Me.TabPage2.Controls.Add(Me.DateTimePicker1)
         Me.TabPage2.Controls.Add(Me.Label1)
         Me.TabPage2.Controls.Add(Me.Label2)
         Me.TabPage2.Controls.Add(Me.Label7)
-        Me.TabPage2.Controls.Add(Me.CodeBox)
+        Me.TabPage2.Controls.Add(Me.ItemNameBox)
         Me.TabPage2.Controls.Add(Me.Label4)
-        Me.TabPage2.Controls.Add(Me.NameBox)
-        Me.TabPage2.Controls.Add(Me.QuantityBox)
+        Me.TabPage2.Controls.Add(Me.RemarkBox)
+        Me.TabPage2.Controls.Add(Me.AmountBox)
         Me.TabPage2.Controls.Add(Me.Label3)
         Me.TabPage2.Controls.Add(Me.CheckBox1)
         Me.TabPage2.Controls.Add(Me.Button1)
@@ -285,16 +285,16 @@ Partial Class PaymentForm
         Me.Label8.TabIndex = 36
         Me.Label8.Text = eh.StringTable.pjp(21646)
         '
-        'NoteBox
+        'ItemCodeBox
         '
-        Me.NoteBox.Location = New System.Drawing.Point(84, 23)
-        Me.NoteBox.MaxLength = 200
-        Me.NoteBox.Name = eh.StringTable.pjp(21664)
-        Me.NoteBox.ReadOnly = True
-        Me.NoteBox.PromptText = ""
-        Me.NoteBox.ShowCustomMenu = True
-        Me.NoteBox.Size = New System.Drawing.Size(107, 21)
-        Me.NoteBox.TabIndex = 1
+        Me.ItemCodeBox.Location = New System.Drawing.Point(84, 23)
+        Me.ItemCodeBox.MaxLength = 200
+        Me.ItemCodeBox.Name = eh.StringTable.pjp(21664)
+        Me.ItemCodeBox.ReadOnly = True
+        Me.ItemCodeBox.PromptText = ""
+        Me.ItemCodeBox.ShowCustomMenu = True
+        Me.ItemCodeBox.Size = New System.Drawing.Size(107, 21)
+        Me.ItemCodeBox.TabIndex = 1
         '
         'DateTimePicker1
         '
@@ -330,16 +330,16 @@ Partial Class PaymentForm
         Me.Label7.TabIndex = 32
         Me.Label7.Text = eh.StringTable.pjp(21612)
         '
-        'CodeBox
+        'ItemNameBox
         '
-        Me.CodeBox.Location = New System.Drawing.Point(264, 23)
-        Me.CodeBox.MaxLength = 200
-        Me.CodeBox.Name = eh.StringTable.pjp(21736)
-        Me.CodeBox.ReadOnly = True
-        Me.CodeBox.PromptText = ""
-        Me.CodeBox.ShowCustomMenu = True
-        Me.CodeBox.Size = New System.Drawing.Size(186, 21)
-        Me.CodeBox.TabIndex = 3
+        Me.ItemNameBox.Location = New System.Drawing.Point(264, 23)
+        Me.ItemNameBox.MaxLength = 200
+        Me.ItemNameBox.Name = eh.StringTable.pjp(21736)
+        Me.ItemNameBox.ReadOnly = True
+        Me.ItemNameBox.PromptText = ""
+        Me.ItemNameBox.ShowCustomMenu = True
+        Me.ItemNameBox.Size = New System.Drawing.Size(186, 21)
+        Me.ItemNameBox.TabIndex = 3
         '
         'Label4
         '
@@ -350,27 +350,27 @@ Partial Class PaymentForm
         Me.Label4.TabIndex = 28
         Me.Label4.Text = eh.StringTable.pjp(21746)
         '
-        'NameBox
+        'RemarkBox
         '
-        Me.NameBox.Location = New System.Drawing.Point(84, 177)
-        Me.NameBox.MaxLength = 200
-        Me.NameBox.Multiline = True
-        Me.NameBox.Name = eh.StringTable.pjp(21760)
-        Me.NameBox.PromptText = ""
-        Me.NameBox.ShowCustomMenu = True
-        Me.NameBox.Size = New System.Drawing.Size(366, 86)
-        Me.NameBox.TabIndex = 23
+        Me.RemarkBox.Location = New System.Drawing.Point(84, 177)
+        Me.RemarkBox.MaxLength = 200
+        Me.RemarkBox.Multiline = True
+        Me.RemarkBox.Name = eh.StringTable.pjp(21760)
+        Me.RemarkBox.PromptText = ""
+        Me.RemarkBox.ShowCustomMenu = True
+        Me.RemarkBox.Size = New System.Drawing.Size(366, 86)
+        Me.RemarkBox.TabIndex = 23
         '
-        'QuantityBox
+        'AmountBox
         '
-        Me.QuantityBox.Location = New System.Drawing.Point(84, 139)
-        Me.QuantityBox.MaxLength = 20
-        Me.QuantityBox.Name = eh.StringTable.pjp(21770)
-        Me.QuantityBox.PromptText = ""
-        Me.QuantityBox.ShowCustomMenu = True
-        Me.QuantityBox.Size = New System.Drawing.Size(107, 21)
-        Me.QuantityBox.TabIndex = 27
-        Me.QuantityBox.TextDataType = CustomTextBox.ContextMenuTextBox.TextKind.小数
+        Me.AmountBox.Location = New System.Drawing.Point(84, 139)
+        Me.AmountBox.MaxLength = 20
+        Me.AmountBox.Name = eh.StringTable.pjp(21770)
+        Me.AmountBox.PromptText = ""
+        Me.AmountBox.ShowCustomMenu = True
+        Me.AmountBox.Size = New System.Drawing.Size(107, 21)
+        Me.AmountBox.TabIndex = 27
+        Me.AmountBox.TextDataType = CustomTextBox.ContextMenuTextBox.TextKind.小数
         '
         'Label3
         '
@@ -455,15 +455,15 @@ Partial Class PaymentForm
     Friend WithEvents Tyje As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents NoteBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ItemCodeBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents CodeBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ItemNameBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents NameBox As CustomTextBox.ContextMenuTextBox
-    Friend WithEvents QuantityBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents RemarkBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents AmountBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
     Friend WithEvents Button1 As System.Windows.Forms.Button

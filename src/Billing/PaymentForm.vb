@@ -124,7 +124,7 @@ Friend Class PaymentForm
         End If
 
         ' Clears the amount input after each refresh.
-        Me.QuantityBox.Text = StringTable.pjp(21974)
+        Me.AmountBox.Text = StringTable.pjp(21974)
     End Sub
 
 #End Region
@@ -141,22 +141,22 @@ Friend Class PaymentForm
 
     Private Sub TreeView1_AfterSelect(sender As System.Object, e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         Dim Dtb As DataTable
-        Dim CK As Integer
+        Dim level As Integer
 
         Dtb = New DataTable
         ' Level 0 is the root; 1 to 4 are the category levels built by LoadTree.
-        CK = Me.TreeView1.SelectedNode.Level
+        level = Me.TreeView1.SelectedNode.Level
 
-        If CK = 0 Then
-            Me.NoteBox.Text = ""
-            Me.CodeBox.Text = ""
+        If level = 0 Then
+            Me.ItemCodeBox.Text = ""
+            Me.ItemNameBox.Text = ""
             ' An empty filter lists entries of every category.
             Me.nodeFilter = ""
-        ElseIf CK >= 1 AndAlso CK <= 4 Then
+        ElseIf level >= 1 AndAlso level <= 4 Then
             ' Expects at least one row for the node key, since row 0 is read directly.
             Dtb = CType(ReportGateway.LoadTable(StringTable.pjp(22362) & Me.TreeView1.SelectedNode.Name & StringTable.pjp(6766)), DataTable)
-            Me.NoteBox.Text = Dtb.Rows(0).Item(StringTable.pjp(21540)).ToString
-            Me.CodeBox.Text = Dtb.Rows(0).Item(StringTable.pjp(21552)).ToString
+            Me.ItemCodeBox.Text = Dtb.Rows(0).Item(StringTable.pjp(21540)).ToString
+            Me.ItemNameBox.Text = Dtb.Rows(0).Item(StringTable.pjp(21552)).ToString
             Me.nodeFilter = StringTable.pjp(22436) & Me.TreeView1.SelectedNode.Name & StringTable.pjp(22472)
         End If
 
@@ -180,30 +180,30 @@ Friend Class PaymentForm
         Dim amountDialog As WelcomeDialog
         Dim confirmForm As ExitConfirmationForm
 
-        ' CodeBox is read-only and filled only by selecting a category, so empty means none is
+        ' ItemNameBox is read-only and filled only by selecting a category, so empty means none is
         ' chosen.
-        If Me.CodeBox.Text = "" Then
+        If Me.ItemNameBox.Text = "" Then
             codeDialog = New WelcomeDialog(StringTable.pjp(22596), StringTable.pjp(4044))
             codeDialog.ShowDialog()
             Exit Sub
-        ElseIf Val(Me.QuantityBox.Text) = 0 Then
+        ElseIf Val(Me.AmountBox.Text) = 0 Then
             amountDialog = New WelcomeDialog(StringTable.pjp(22618), StringTable.pjp(4044))
             amountDialog.ShowDialog()
-            Me.QuantityBox.Focus()
+            Me.AmountBox.Focus()
             Exit Sub
         End If
 
         record = New AuditRecord
         record.CreatedOn = CDate(Format(Me.DateTimePicker1.Value, StringTable.pjp(3940)))
-        record.Name = Me.NoteBox.Text
-        record.Code = Me.CodeBox.Text
+        record.Name = Me.ItemCodeBox.Text
+        record.Code = Me.ItemNameBox.Text
         record.Width = 0
         ' The amount is stored in Height; Width and Weight stay 0.
-        record.Height = Val(Me.QuantityBox.Text)
+        record.Height = Val(Me.AmountBox.Text)
         record.Weight = 0
         record.Remark = ""
         record.Description = StringTable.pjp(21866)
-        record.Status = Me.NameBox.Text
+        record.Status = Me.RemarkBox.Text
 
         If DataAccess3.ReportGateway.InsertRecord(record) Then
             Call Me.RefreshGrid()
@@ -220,7 +220,7 @@ Friend Class PaymentForm
     End Sub
 
     '金额只允许输入数字、小数点和退格
-    Private Sub QuantityBox_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles QuantityBox.KeyPress
+    Private Sub AmountBox_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles AmountBox.KeyPress
         Dim keyCode As Integer
 
         ' Allows digits (48-57), backspace (8) and '.' (46). Several dots can be typed, and Val

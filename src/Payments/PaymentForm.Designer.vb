@@ -42,15 +42,15 @@ Partial Class PaymentForm
         Me.Tyje = New CustomTextBox.ContextMenuTextBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
-        Me.StartDateBox = New CustomTextBox.ContextMenuTextBox()
+        Me.ItemCodeBox = New CustomTextBox.ContextMenuTextBox()
         Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
-        Me.AmountBox = New CustomTextBox.ContextMenuTextBox()
+        Me.ItemNameBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.RemarkBox = New CustomTextBox.ContextMenuTextBox()
-        Me.NameBox = New CustomTextBox.ContextMenuTextBox()
+        Me.AmountBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.CheckBox1 = New System.Windows.Forms.CheckBox()
         Me.Button1 = New System.Windows.Forms.Button()
@@ -224,15 +224,15 @@ Partial Class PaymentForm
         Me.TabPage2.Controls.Add(Me.Tyje)
         Me.TabPage2.Controls.Add(Me.Label5)
         Me.TabPage2.Controls.Add(Me.Label8)
-        Me.TabPage2.Controls.Add(Me.StartDateBox)
+        Me.TabPage2.Controls.Add(Me.ItemCodeBox)
         Me.TabPage2.Controls.Add(Me.DateTimePicker1)
         Me.TabPage2.Controls.Add(Me.Label1)
         Me.TabPage2.Controls.Add(Me.Label2)
         Me.TabPage2.Controls.Add(Me.Label7)
-        Me.TabPage2.Controls.Add(Me.AmountBox)
+        Me.TabPage2.Controls.Add(Me.ItemNameBox)
         Me.TabPage2.Controls.Add(Me.Label4)
         Me.TabPage2.Controls.Add(Me.RemarkBox)
-        Me.TabPage2.Controls.Add(Me.NameBox)
+        Me.TabPage2.Controls.Add(Me.AmountBox)
         Me.TabPage2.Controls.Add(Me.Label3)
         Me.TabPage2.Controls.Add(Me.CheckBox1)
         Me.TabPage2.Controls.Add(Me.Button1)
@@ -281,16 +281,16 @@ Partial Class PaymentForm
         Me.Label8.TabIndex = 36
         Me.Label8.Text = eh.StringTable.pjp(21646)
         '
-        'StartDateBox
+        'ItemCodeBox
         '
-        Me.StartDateBox.Location = New System.Drawing.Point(84, 23)
-        Me.StartDateBox.MaxLength = 200
-        Me.StartDateBox.Name = "StartDateBox"
-        Me.StartDateBox.ReadOnly = True
-        Me.StartDateBox.PromptText = ""
-        Me.StartDateBox.ShowCustomMenu = True
-        Me.StartDateBox.Size = New System.Drawing.Size(107, 21)
-        Me.StartDateBox.TabIndex = 1
+        Me.ItemCodeBox.Location = New System.Drawing.Point(84, 23)
+        Me.ItemCodeBox.MaxLength = 200
+        Me.ItemCodeBox.Name = "ItemCodeBox"
+        Me.ItemCodeBox.ReadOnly = True
+        Me.ItemCodeBox.PromptText = ""
+        Me.ItemCodeBox.ShowCustomMenu = True
+        Me.ItemCodeBox.Size = New System.Drawing.Size(107, 21)
+        Me.ItemCodeBox.TabIndex = 1
         '
         'DateTimePicker1
         '
@@ -326,16 +326,16 @@ Partial Class PaymentForm
         Me.Label7.TabIndex = 32
         Me.Label7.Text = eh.StringTable.pjp(21612)
         '
-        'AmountBox
+        'ItemNameBox
         '
-        Me.AmountBox.Location = New System.Drawing.Point(264, 23)
-        Me.AmountBox.MaxLength = 200
-        Me.AmountBox.Name = "AmountBox"
-        Me.AmountBox.ReadOnly = True
-        Me.AmountBox.PromptText = ""
-        Me.AmountBox.ShowCustomMenu = True
-        Me.AmountBox.Size = New System.Drawing.Size(186, 21)
-        Me.AmountBox.TabIndex = 3
+        Me.ItemNameBox.Location = New System.Drawing.Point(264, 23)
+        Me.ItemNameBox.MaxLength = 200
+        Me.ItemNameBox.Name = "ItemNameBox"
+        Me.ItemNameBox.ReadOnly = True
+        Me.ItemNameBox.PromptText = ""
+        Me.ItemNameBox.ShowCustomMenu = True
+        Me.ItemNameBox.Size = New System.Drawing.Size(186, 21)
+        Me.ItemNameBox.TabIndex = 3
         '
         'Label4
         '
@@ -357,16 +357,16 @@ Partial Class PaymentForm
         Me.RemarkBox.Size = New System.Drawing.Size(366, 86)
         Me.RemarkBox.TabIndex = 7
         '
-        'NameBox
+        'AmountBox
         '
-        Me.NameBox.Location = New System.Drawing.Point(84, 139)
-        Me.NameBox.MaxLength = 20
-        Me.NameBox.Name = "NameBox"
-        Me.NameBox.PromptText = ""
-        Me.NameBox.ShowCustomMenu = True
-        Me.NameBox.Size = New System.Drawing.Size(107, 21)
-        Me.NameBox.TabIndex = 6
-        Me.NameBox.TextDataType = CustomTextBox.ContextMenuTextBox.TextKind.Number
+        Me.AmountBox.Location = New System.Drawing.Point(84, 139)
+        Me.AmountBox.MaxLength = 20
+        Me.AmountBox.Name = "AmountBox"
+        Me.AmountBox.PromptText = ""
+        Me.AmountBox.ShowCustomMenu = True
+        Me.AmountBox.Size = New System.Drawing.Size(107, 21)
+        Me.AmountBox.TabIndex = 6
+        Me.AmountBox.TextDataType = CustomTextBox.ContextMenuTextBox.TextKind.Number
         '
         'Label3
         '
@@ -452,15 +452,15 @@ Partial Class PaymentForm
     Friend WithEvents Tyje As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents StartDateBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ItemCodeBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents AmountBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ItemNameBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents RemarkBox As CustomTextBox.ContextMenuTextBox
-    Friend WithEvents NameBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents AmountBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
     Friend WithEvents Button1 As System.Windows.Forms.Button

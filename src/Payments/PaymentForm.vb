@@ -11,8 +11,8 @@ Class PaymentForm
         InitializeComponent()
     End Sub
 
-    Dim DataTable1 As Object = New DataTable
-    Dim stud_select As Object = ""
+    Dim gridData As Object = New DataTable
+    Dim nodeFilter As Object = ""
 
     Private Sub LoadTree()
         Dim root As New TreeNode
@@ -70,7 +70,7 @@ Class PaymentForm
         ' the inputs are reset.
         TreeView1.SelectedNode = TreeView1.Nodes(0)
         Call ResetInputs()
-        NameBox.Focus()
+        AmountBox.Focus()
     End Sub
 
     Private Sub ResetInputs()
@@ -82,7 +82,7 @@ Class PaymentForm
             Tyje.ReadOnly = False
             Tyje.Text = StringTable.pjp(21974)
         End If
-        NameBox.Text = StringTable.pjp(21974)
+        AmountBox.Text = StringTable.pjp(21974)
     End Sub
 
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
@@ -93,31 +93,31 @@ Class PaymentForm
 
 #Region "窗体输入"
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        If AmountBox.Text = "" Then
+        If ItemNameBox.Text = "" Then
             Dim dialog As New Messages.WelcomeDialog(StringTable.pjp(24502), StringTable.pjp(4044))
             dialog.ShowDialog()
             Exit Sub
         End If
         ' Val returns 0 for empty or non-numeric text, so a zero amount is rejected as well.
-        If Val(NameBox.Text) = 0 Then
+        If Val(AmountBox.Text) = 0 Then
             Dim dialog2 As New Messages.WelcomeDialog(StringTable.pjp(24524), StringTable.pjp(4044))
             dialog2.ShowDialog()
-            NameBox.Focus()
+            AmountBox.Focus()
             Exit Sub
         End If
-        Dim Ksid As New AuditRecord
-        With Ksid
+        Dim record As New AuditRecord
+        With record
             .CreatedOn = CDate(Format(DateTimePicker1.Value, StringTable.pjp(3940)))
-            .Name = StartDateBox.Text
-            .Code = AmountBox.Text
+            .Name = ItemCodeBox.Text
+            .Code = ItemNameBox.Text
             .Width = 0
-            .Height = Val(NameBox.Text)
+            .Height = Val(AmountBox.Text)
             .Weight = 0
             .Remark = ""
             .Description = StringTable.pjp(23908)
             .Status = RemarkBox.Text
         End With
-        If DataAccess3.ReportGateway.InsertRecord(Ksid) Then
+        If DataAccess3.ReportGateway.InsertRecord(record) Then
             Call RefreshGrid()
             ' When unchecked, the user is asked after every save, and answering No closes the
             ' form.
@@ -134,30 +134,30 @@ Class PaymentForm
 
     Private Sub TreeView1_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles TreeView1.AfterSelect
         Dim dt As New DataTable
-        Dim i1 As Integer = TreeView1.SelectedNode.Level
-        If i1 = 0 Then
-            StartDateBox.Text = ""
-            AmountBox.Text = ""
-            stud_select = ""
-        ElseIf i1 >= 1 AndAlso i1 <= 4 Then
+        Dim level As Integer = TreeView1.SelectedNode.Level
+        If level = 0 Then
+            ItemCodeBox.Text = ""
+            ItemNameBox.Text = ""
+            nodeFilter = ""
+        ElseIf level >= 1 AndAlso level <= 4 Then
             ' Single quotes are doubled so the node key stays inside a quoted literal in the query
             ' text.
             Dim nodeName As String = TreeView1.SelectedNode.Name.Replace("'", "''")
             dt = ReportGateway.LoadTable(StringTable.pjp(24312) & nodeName & StringTable.pjp(6766))
             ' This expects the lookup to return at least one row for every item node. Rows(0)
             ' throws on an empty result.
-            StartDateBox.Text = dt.Rows(0)("项目编号").ToString
-            AmountBox.Text = dt.Rows(0)("项目名称").ToString
-            ' stud_select is appended as-is to the grid query in RefreshGrid. It is empty for the
+            ItemCodeBox.Text = dt.Rows(0)("项目编号").ToString
+            ItemNameBox.Text = dt.Rows(0)("项目名称").ToString
+            ' nodeFilter is appended as-is to the grid query in RefreshGrid. It is empty for the
             ' root.
-            stud_select = StringTable.pjp(22436) & nodeName & StringTable.pjp(22472)
+            nodeFilter = StringTable.pjp(22436) & nodeName & StringTable.pjp(22472)
         End If
         Call RefreshGrid()
     End Sub
 
     Private Sub RefreshGrid()
-        DataTable1 = ReportGateway.LoadTable(StringTable.pjp(24386) & stud_select)
-        DataGridView1.DataSource = DataTable1
+        gridData = ReportGateway.LoadTable(StringTable.pjp(24386) & nodeFilter)
+        DataGridView1.DataSource = gridData
         ' The edit menu is attached only when there are rows, so its handler always has a current
         ' row to read.
         If DataGridView1.RowCount > 0 Then
@@ -175,7 +175,7 @@ Class PaymentForm
         End If
     End Sub
 
-    Private Sub NameBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles NameBox.KeyPress
+    Private Sub AmountBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles AmountBox.KeyPress
         Select Case Asc(e.KeyChar)
             ' Enter is swallowed and a key sequence is sent in its place.
             Case 13
@@ -189,16 +189,16 @@ Class PaymentForm
     End Sub
 
     Private Sub 付款ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 付款ToolStripMenuItem.Click
-        Dim Ksid As New AuditRecord
+        Dim record As New AuditRecord
         ' The hidden columns 项目编号 and 序号 carry the item code and record id for the current row.
-        Ksid.Name = DataGridView1("项目编号", DataGridView1.CurrentCellAddress.Y).Value.ToString
-        Ksid.Status = DataGridView1("备注", DataGridView1.CurrentCellAddress.Y).Value.ToString
+        record.Name = DataGridView1("项目编号", DataGridView1.CurrentCellAddress.Y).Value.ToString
+        record.Status = DataGridView1("备注", DataGridView1.CurrentCellAddress.Y).Value.ToString
         ' CDbl throws if the amount cell is empty or non-numeric. Val on the next field yields 0
         ' instead.
-        Ksid.Height = CDbl(DataGridView1("金额", DataGridView1.CurrentCellAddress.Y).Value.ToString)
-        Ksid.Code = DataGridView1("项目名称", DataGridView1.CurrentCellAddress.Y).Value.ToString
-        Ksid.Id = CLng(Val(DataGridView1("序号", DataGridView1.CurrentCellAddress.Y).Value.ToString))
-        Dim form As New EntryDialogs.EntryForm(Ksid)
+        record.Height = CDbl(DataGridView1("金额", DataGridView1.CurrentCellAddress.Y).Value.ToString)
+        record.Code = DataGridView1("项目名称", DataGridView1.CurrentCellAddress.Y).Value.ToString
+        record.Id = CLng(Val(DataGridView1("序号", DataGridView1.CurrentCellAddress.Y).Value.ToString))
+        Dim form As New EntryDialogs.EntryForm(record)
         If form.ShowDialog() = DialogResult.OK Then
             Call RefreshGrid()
         End If
