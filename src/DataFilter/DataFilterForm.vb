@@ -7,7 +7,7 @@ Namespace DataFilter
 Partial Class DataFilterForm
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle 'where Me = your form
-        Call sz()
+        Call LoadTree()
         Call ShowTotal()
         Me.Tje.Focus()
     End Sub
@@ -16,59 +16,59 @@ Partial Class DataFilterForm
     ''' 生成树
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub sz()
-        Dim e As TreeNode
-        Dim o As TreeNode
-        Dim s As TreeNode
-        Dim as1 As TreeNode
-        Dim ns As TreeNode
-        Dim as2 As DataTable
-        Dim ks As DataView
-        Dim lj As DataView
-        Dim lk As DataView
-        Dim lk2 As DataTable
-        Dim a, b, cx, cy As Integer
+    Private Sub LoadTree()
+        Dim root As TreeNode
+        Dim level1 As TreeNode
+        Dim level2 As TreeNode
+        Dim level3 As TreeNode
+        Dim level4 As TreeNode
+        Dim dt As DataTable
+        Dim view3 As DataView
+        Dim view1 As DataView
+        Dim view2 As DataView
+        Dim itemTable As DataTable
+        Dim i, m, j, k As Integer
         '增加根节点/成员（Add）
-        e = New TreeNode()
-        o = New TreeNode()
-        s = New TreeNode()
-        as1 = New TreeNode()
-        ns = New TreeNode()
-        as2 = New DataTable()
-        lj = New DataView
-        lk = New DataView
-        ks = New DataView
+        root = New TreeNode()
+        level1 = New TreeNode()
+        level2 = New TreeNode()
+        level3 = New TreeNode()
+        level4 = New TreeNode()
+        dt = New DataTable()
+        view1 = New DataView
+        view2 = New DataView
+        view3 = New DataView
         TreeView1.Nodes.Clear()
         ' 增加TreeNode  
-        e = TreeView1.Nodes.Add("", "当前账号文件夹")
+        root = TreeView1.Nodes.Add("", "当前账号文件夹")
         '查询数据库
-        as2 = DataAccess3.ReportGateway.LoadTable("select * from tyje where len(id)=2")
-        lk2 = New DataTable
+        dt = DataAccess3.ReportGateway.LoadTable("select * from tyje where len(id)=2")
+        itemTable = New DataTable
         ' The full table is loaded once, and the three views below filter it in memory for levels
         ' two to four.
-        lk2 = DataAccess3.ReportGateway.LoadTable("select * from tyje")
-        lj.Table = lk2
-        lk.Table = lk2
-        ks.Table = lk2
-        For a = 0 To as2.Rows.Count - 1
+        itemTable = DataAccess3.ReportGateway.LoadTable("select * from tyje")
+        view1.Table = itemTable
+        view2.Table = itemTable
+        view3.Table = itemTable
+        For i = 0 To dt.Rows.Count - 1
             ' Keeps the window responsive while a large tree is built.
             My.Application.DoEvents()
             ' Create the node.  
-            o = e.Nodes.Add(CStr(as2.Rows(a)(0)), CStr(as2.Rows(a)(1)))
+            level1 = root.Nodes.Add(CStr(dt.Rows(i)(0)), CStr(dt.Rows(i)(1)))
             '筛选二级数据
-            lj.RowFilter = "id like '" & as2.Rows(a)(0) & "%' and len(id)=" & as2.Rows(a)(0).ToString().Length + 4
-            For cx = 0 To lj.Count - 1
+            view1.RowFilter = "id like '" & dt.Rows(i)(0) & "%' and len(id)=" & dt.Rows(i)(0).ToString().Length + 4
+            For j = 0 To view1.Count - 1
                 My.Application.DoEvents()
                 ' Create the node.
-                s = o.Nodes.Add(lj(cx)(0).ToString(), lj(cx)(1).ToString())
-                lk.RowFilter = "id like '" & lj(cx)(0) & "%' and len(id)=" & lj(cx)(0).ToString().Length + 4
-                For cy = 0 To lk.Count - 1
+                level2 = level1.Nodes.Add(view1(j)(0).ToString(), view1(j)(1).ToString())
+                view2.RowFilter = "id like '" & view1(j)(0) & "%' and len(id)=" & view1(j)(0).ToString().Length + 4
+                For k = 0 To view2.Count - 1
                     My.Application.DoEvents()
-                    as1 = s.Nodes.Add(lk(cy)(0).ToString(), lk(cy)(1).ToString())
-                    ks.RowFilter = "id like '" & lk(cy)(0) & "%' and len(id)=" & lk(cy)(0).ToString().Length + 4
-                    For b = 0 To ks.Count - 1
+                    level3 = level2.Nodes.Add(view2(k)(0).ToString(), view2(k)(1).ToString())
+                    view3.RowFilter = "id like '" & view2(k)(0) & "%' and len(id)=" & view2(k)(0).ToString().Length + 4
+                    For m = 0 To view3.Count - 1
                         My.Application.DoEvents()
-                        ns = as1.Nodes.Add(ks(b)(0).ToString(), ks(b)(1).ToString())
+                        level4 = level3.Nodes.Add(view3(m)(0).ToString(), view3(m)(1).ToString())
                     Next
                 Next
             Next
@@ -78,9 +78,9 @@ Partial Class DataFilterForm
 
     '选中新增
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
-        Dim aa As DataTable
+        Dim dt As DataTable
         Dim level As Integer
-        aa = New DataTable
+        dt = New DataTable
         level = Me.TreeView1.SelectedNode.Level
         ' The root holds no record, so the fields are cleared instead of queried.
         If level = 0 Then
@@ -90,9 +90,9 @@ Partial Class DataFilterForm
             If (1 <= level AndAlso level <= 4) Then
                 ' The node's Name holds its id. Single quotes are doubled so the id stays inside
                 ' the SQL literal.
-                aa = DataAccess3.ReportGateway.LoadTable("select * from tyje where id='" & Me.TreeView1.SelectedNode.Name.Replace("'", "''") & "'")
-                Me.Tbh.Text = aa.Rows(0)("tjename").ToString()
-                Me.Tmc.Text = aa.Rows(0)("mingxi").ToString()
+                dt = DataAccess3.ReportGateway.LoadTable("select * from tyje where id='" & Me.TreeView1.SelectedNode.Name.Replace("'", "''") & "'")
+                Me.Tbh.Text = dt.Rows(0)("tjename").ToString()
+                Me.Tmc.Text = dt.Rows(0)("mingxi").ToString()
             End If
         End If
     End Sub
@@ -101,7 +101,7 @@ Partial Class DataFilterForm
         Dim frm As New PageBrowserForm
         frm.ShowDialog()
         ' Rebuilds the tree so that changes made in the dialog appear.
-        Call sz()
+        Call LoadTree()
     End Sub
 
     Private Sub ShowTotal()
@@ -148,21 +148,21 @@ Partial Class DataFilterForm
         End If
     End Sub
 
-    Private Sub KeyEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Tje.KeyPress
+    Private Sub Tje_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Tje.KeyPress
 
-        Dim s, as1 As Integer
+        Dim s, keyAsc As Integer
         s = Asc(e.KeyChar)
-        as1 = s
+        keyAsc = s
         ' Enter moves to the next field. Only digits, backspace (8) and the period (46) are typed
         ' through.
-        If as1 = 13 Then
+        If keyAsc = 13 Then
             SendKeys.Send("{TAB}")
             e.Handled = True
-        ElseIf as1 >= 48 AndAlso as1 <= 57 Then
+        ElseIf keyAsc >= 48 AndAlso keyAsc <= 57 Then
             e.Handled = False
-        ElseIf as1 = 8 Then
+        ElseIf keyAsc = 8 Then
             e.Handled = False
-        ElseIf as1 = 46 Then
+        ElseIf keyAsc = 46 Then
             e.Handled = False
         Else
             e.Handled = True

@@ -33,20 +33,20 @@ Partial Class RecordBrowserForm
         Me.MtSplitter1 = New BS.NavigationBar.MTSplitter()
         Me.MyPanel2 = New App.Panels2.DoubleBufferedPanel()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.NameBox = New CustomTextBox.ContextMenuTextBox()
+        Me.BalanceBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.PathBox = New CustomTextBox.ContextMenuTextBox()
+        Me.ItemCodeBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.KeywordBox = New CustomTextBox.ContextMenuTextBox()
+        Me.ItemNameBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.SearchBox = New CustomTextBox.ContextMenuTextBox()
+        Me.AmountBox = New CustomTextBox.ContextMenuTextBox()
         Me.CheckBox1 = New System.Windows.Forms.CheckBox()
         Me.Button1 = New System.Windows.Forms.Button()
-        Me.FilterBox = New CustomTextBox.ContextMenuTextBox()
+        Me.RemarkBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.MyPanel1.SuspendLayout()
         Me.ToolStrip1.SuspendLayout()
@@ -125,20 +125,20 @@ Partial Class RecordBrowserForm
         'MyPanel2
         '
         Me.MyPanel2.Controls.Add(Me.Label6)
-        Me.MyPanel2.Controls.Add(Me.NameBox)
+        Me.MyPanel2.Controls.Add(Me.BalanceBox)
         Me.MyPanel2.Controls.Add(Me.Label5)
-        Me.MyPanel2.Controls.Add(Me.PathBox)
+        Me.MyPanel2.Controls.Add(Me.ItemCodeBox)
         Me.MyPanel2.Controls.Add(Me.Label1)
         Me.MyPanel2.Controls.Add(Me.Label2)
-        Me.MyPanel2.Controls.Add(Me.KeywordBox)
+        Me.MyPanel2.Controls.Add(Me.ItemNameBox)
         Me.MyPanel2.Controls.Add(Me.Label8)
         Me.MyPanel2.Controls.Add(Me.DateTimePicker1)
         Me.MyPanel2.Controls.Add(Me.Label7)
         Me.MyPanel2.Controls.Add(Me.Label4)
-        Me.MyPanel2.Controls.Add(Me.SearchBox)
+        Me.MyPanel2.Controls.Add(Me.AmountBox)
         Me.MyPanel2.Controls.Add(Me.CheckBox1)
         Me.MyPanel2.Controls.Add(Me.Button1)
-        Me.MyPanel2.Controls.Add(Me.FilterBox)
+        Me.MyPanel2.Controls.Add(Me.RemarkBox)
         Me.MyPanel2.Controls.Add(Me.Label3)
         Me.MyPanel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MyPanel2.Location = New System.Drawing.Point(207, 0)
@@ -155,17 +155,17 @@ Partial Class RecordBrowserForm
         Me.Label6.TabIndex = 50
         Me.Label6.Text = "标签③"
         '
-        'NameBox
+        'BalanceBox
         '
-        Me.NameBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.NameBox.Location = New System.Drawing.Point(97, 65)
-        Me.NameBox.MaxLength = 200
-        Me.NameBox.Name = "NameBox"
-        Me.NameBox.ReadOnly = True
-        Me.NameBox.PromptText = ""
-        Me.NameBox.ShowCustomMenu = True
-        Me.NameBox.Size = New System.Drawing.Size(107, 21)
-        Me.NameBox.TabIndex = 2
+        Me.BalanceBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.BalanceBox.Location = New System.Drawing.Point(97, 65)
+        Me.BalanceBox.MaxLength = 200
+        Me.BalanceBox.Name = "BalanceBox"
+        Me.BalanceBox.ReadOnly = True
+        Me.BalanceBox.PromptText = ""
+        Me.BalanceBox.ShowCustomMenu = True
+        Me.BalanceBox.Size = New System.Drawing.Size(107, 21)
+        Me.BalanceBox.TabIndex = 2
         '
         'Label5
         '
@@ -176,17 +176,17 @@ Partial Class RecordBrowserForm
         Me.Label5.TabIndex = 49
         Me.Label5.Text = "标签②"
         '
-        'PathBox
+        'ItemCodeBox
         '
-        Me.PathBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PathBox.Location = New System.Drawing.Point(96, 24)
-        Me.PathBox.MaxLength = 200
-        Me.PathBox.Name = "PathBox"
-        Me.PathBox.ReadOnly = True
-        Me.PathBox.PromptText = ""
-        Me.PathBox.ShowCustomMenu = True
-        Me.PathBox.Size = New System.Drawing.Size(107, 21)
-        Me.PathBox.TabIndex = 0
+        Me.ItemCodeBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ItemCodeBox.Location = New System.Drawing.Point(96, 24)
+        Me.ItemCodeBox.MaxLength = 200
+        Me.ItemCodeBox.Name = "ItemCodeBox"
+        Me.ItemCodeBox.ReadOnly = True
+        Me.ItemCodeBox.PromptText = ""
+        Me.ItemCodeBox.ShowCustomMenu = True
+        Me.ItemCodeBox.Size = New System.Drawing.Size(107, 21)
+        Me.ItemCodeBox.TabIndex = 0
         '
         'Label1
         '
@@ -206,17 +206,17 @@ Partial Class RecordBrowserForm
         Me.Label2.TabIndex = 46
         Me.Label2.Text = "标签的测试"
         '
-        'KeywordBox
+        'ItemNameBox
         '
-        Me.KeywordBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.KeywordBox.Location = New System.Drawing.Point(276, 25)
-        Me.KeywordBox.MaxLength = 200
-        Me.KeywordBox.Name = "KeywordBox"
-        Me.KeywordBox.ReadOnly = True
-        Me.KeywordBox.PromptText = ""
-        Me.KeywordBox.ShowCustomMenu = True
-        Me.KeywordBox.Size = New System.Drawing.Size(186, 21)
-        Me.KeywordBox.TabIndex = 1
+        Me.ItemNameBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ItemNameBox.Location = New System.Drawing.Point(276, 25)
+        Me.ItemNameBox.MaxLength = 200
+        Me.ItemNameBox.Name = "ItemNameBox"
+        Me.ItemNameBox.ReadOnly = True
+        Me.ItemNameBox.PromptText = ""
+        Me.ItemNameBox.ShowCustomMenu = True
+        Me.ItemNameBox.Size = New System.Drawing.Size(186, 21)
+        Me.ItemNameBox.TabIndex = 1
         '
         'Label8
         '
@@ -252,18 +252,18 @@ Partial Class RecordBrowserForm
         Me.Label4.TabIndex = 40
         Me.Label4.Text = "标签的名称"
         '
-        'SearchBox
+        'AmountBox
         '
-        Me.SearchBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SearchBox.Font = New System.Drawing.Font(eh.StringTable.pjp(7218), 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.SearchBox.Location = New System.Drawing.Point(96, 146)
-        Me.SearchBox.MaxLength = 20
-        Me.SearchBox.Name = "SearchBox"
-        Me.SearchBox.PromptText = ""
-        Me.SearchBox.ShowCustomMenu = True
-        Me.SearchBox.Size = New System.Drawing.Size(107, 29)
-        Me.SearchBox.TabIndex = 4
-        Me.SearchBox.TextDataType = CustomTextBox.ContextMenuTextBox.TextKind.Number
+        Me.AmountBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.AmountBox.Font = New System.Drawing.Font(eh.StringTable.pjp(7218), 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.AmountBox.Location = New System.Drawing.Point(96, 146)
+        Me.AmountBox.MaxLength = 20
+        Me.AmountBox.Name = "AmountBox"
+        Me.AmountBox.PromptText = ""
+        Me.AmountBox.ShowCustomMenu = True
+        Me.AmountBox.Size = New System.Drawing.Size(107, 29)
+        Me.AmountBox.TabIndex = 4
+        Me.AmountBox.TextDataType = CustomTextBox.ContextMenuTextBox.TextKind.Number
         '
         'CheckBox1
         '
@@ -286,17 +286,17 @@ Partial Class RecordBrowserForm
         Me.Button1.Text = "保存"
         Me.Button1.UseVisualStyleBackColor = True
         '
-        'FilterBox
+        'RemarkBox
         '
-        Me.FilterBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.FilterBox.Location = New System.Drawing.Point(33, 215)
-        Me.FilterBox.MaxLength = 200
-        Me.FilterBox.Multiline = True
-        Me.FilterBox.Name = "FilterBox"
-        Me.FilterBox.PromptText = ""
-        Me.FilterBox.ShowCustomMenu = True
-        Me.FilterBox.Size = New System.Drawing.Size(429, 77)
-        Me.FilterBox.TabIndex = 5
+        Me.RemarkBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.RemarkBox.Location = New System.Drawing.Point(33, 215)
+        Me.RemarkBox.MaxLength = 200
+        Me.RemarkBox.Multiline = True
+        Me.RemarkBox.Name = "RemarkBox"
+        Me.RemarkBox.PromptText = ""
+        Me.RemarkBox.ShowCustomMenu = True
+        Me.RemarkBox.Size = New System.Drawing.Size(429, 77)
+        Me.RemarkBox.TabIndex = 5
         '
         'Label3
         '
@@ -342,20 +342,20 @@ Partial Class RecordBrowserForm
     Friend WithEvents MtSplitter1 As BS.NavigationBar.MTSplitter
     Friend WithEvents MyPanel2 As App.Panels2.DoubleBufferedPanel
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents NameBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents BalanceBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents PathBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ItemCodeBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents KeywordBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ItemNameBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents SearchBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents AmountBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents FilterBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents RemarkBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
 
 End Class

@@ -6,11 +6,11 @@ Partial Class RecordBrowserForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Loadwin1(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub RecordBrowserForm_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         reflash_TreeView() '刷新类别树
         show_Total()
-        Me.SearchBox.Focus()
+        Me.AmountBox.Focus()
     End Sub
 
     ''' <summary>
@@ -65,7 +65,7 @@ Partial Class RecordBrowserForm
     End Sub
 
     Private Sub show_Total()
-        Me.NameBox.Text = CStr(DataAccess3.ReportGateway.ReadTotal())
+        Me.BalanceBox.Text = CStr(DataAccess3.ReportGateway.ReadTotal())
     End Sub
 
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
@@ -73,13 +73,13 @@ Partial Class RecordBrowserForm
         Dim N_Level As Integer = Me.TreeView1.SelectedNode.Level
         ' Level 0 is the root added with an empty key, so it has no row to look up.
         If N_Level = 0 Then
-            Me.PathBox.Text = ""
-            Me.KeywordBox.Text = ""
+            Me.ItemCodeBox.Text = ""
+            Me.ItemNameBox.Text = ""
         ElseIf N_Level >= 1 AndAlso N_Level <= 4 Then
             DT = DataAccess3.ReportGateway.LoadTable(eh.StringTable.pjp(22362) & Me.TreeView1.SelectedNode.Name & eh.StringTable.pjp(6766))
             ' Rows(0) requires the query to return a row for the selected node's key.
-            Me.PathBox.Text = DT.Rows(0)(eh.StringTable.pjp(21540)).ToString
-            Me.KeywordBox.Text = DT.Rows(0)(eh.StringTable.pjp(21552)).ToString
+            Me.ItemCodeBox.Text = DT.Rows(0)(eh.StringTable.pjp(21540)).ToString
+            Me.ItemNameBox.Text = DT.Rows(0)(eh.StringTable.pjp(21552)).ToString
         End If
     End Sub
 
@@ -94,38 +94,38 @@ Partial Class RecordBrowserForm
 
     '添加信息
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
-        If Me.KeywordBox.Text = "" Then
+        If Me.ItemNameBox.Text = "" Then
             Dim Msg1 As New Messages.WelcomeDialog(eh.StringTable.pjp(22596), eh.StringTable.pjp(4044))
             Msg1.ShowDialog()
             Msg1.Dispose()
-        ElseIf Val(Me.SearchBox.Text) = 0 Then
+        ElseIf Val(Me.AmountBox.Text) = 0 Then
             Dim Msg2 As New Messages.WelcomeDialog(eh.StringTable.pjp(22618), eh.StringTable.pjp(4044))
             Msg2.ShowDialog()
             Msg2.Dispose()
-            Me.SearchBox.Focus()
+            Me.AmountBox.Focus()
         Else
-            Dim MY_part_s As New Models.AuditRecord
-            MY_part_s.CreatedOn = CDate(Format(Me.DateTimePicker1.Value, eh.StringTable.pjp(3940)))
-            MY_part_s.Name = Me.PathBox.Text
-            MY_part_s.Code = Me.KeywordBox.Text
-            ' Width is read back from NameBox, which show_Total fills. The balance is therefore
+            Dim record As New Models.AuditRecord
+            record.CreatedOn = CDate(Format(Me.DateTimePicker1.Value, eh.StringTable.pjp(3940)))
+            record.Name = Me.ItemCodeBox.Text
+            record.Code = Me.ItemNameBox.Text
+            ' Width is read back from BalanceBox, which show_Total fills. The balance is therefore
             ' only as current as the last show_Total call.
-            MY_part_s.Width = Val(Me.NameBox.Text)
+            record.Width = Val(Me.BalanceBox.Text)
             ' Height stores the amount negated, so the entry is saved as an expense. Weight is the
-            ' new balance: with NameBox showing 500 and an amount of 120, Height is -120 and
+            ' new balance: with BalanceBox showing 500 and an amount of 120, Height is -120 and
             ' Weight is 380.
-            MY_part_s.Height = -1 * Val(Me.SearchBox.Text)
-            MY_part_s.Weight = MY_part_s.Width + MY_part_s.Height
-            MY_part_s.Remark = ""
-            MY_part_s.Description = eh.StringTable.pjp(2880)
-            MY_part_s.Status = Me.FilterBox.Text
-            If DataAccess3.ReportGateway.InsertRecord(MY_part_s) Then
+            record.Height = -1 * Val(Me.AmountBox.Text)
+            record.Weight = record.Width + record.Height
+            record.Remark = ""
+            record.Description = eh.StringTable.pjp(2880)
+            record.Status = Me.RemarkBox.Text
+            If DataAccess3.ReportGateway.InsertRecord(record) Then
                 If Not Me.CheckBox1.Checked Then
-                    Dim xg_tr As New ExitDialogs.ExitConfirmationForm(eh.StringTable.pjp(22636), eh.StringTable.pjp(7242))
-                    If xg_tr.ShowDialog() = DialogResult.No Then
+                    Dim confirm As New ExitDialogs.ExitConfirmationForm(eh.StringTable.pjp(22636), eh.StringTable.pjp(7242))
+                    If confirm.ShowDialog() = DialogResult.No Then
                         Me.Close()
                     End If
-                    xg_tr.Dispose()
+                    confirm.Dispose()
                     show_Total()
                 Else
                     show_Total()
@@ -135,12 +135,12 @@ Partial Class RecordBrowserForm
                 End If
             End If
             ' This runs whether or not SaveRecord returned True.
-            Me.SearchBox.Text = ""
+            Me.AmountBox.Text = ""
         End If
     End Sub
     'Button1_Click-结束——————————————————————————————
 
-    Private Sub SearchBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles SearchBox.KeyPress
+    Private Sub AmountBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles AmountBox.KeyPress
         ' Digits, backspace and "." pass. Repeated points are not blocked, and Val("1.2.3") reads
         ' 1.2.
         Select Case Asc(e.KeyChar)
@@ -157,6 +157,6 @@ Partial Class RecordBrowserForm
                 e.Handled = True
         End Select
     End Sub
-    'SearchBox_KeyPress-结束——————————————————————————————
+    'AmountBox_KeyPress-结束——————————————————————————————
 End Class
 End Namespace
