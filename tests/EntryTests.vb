@@ -152,11 +152,11 @@ Public Class EntryTests
         Using answers As New DialogAnswers(DialogResult.OK)
             Dim entry As New EntryDialogs.EntryForm(part)
             entry.Show()
-            entry.ReferenceField.Text = "30"
+            entry.AmountField.Text = "30"
             entry.OK_Button.PerformClick()
             entry = New EntryDialogs.EntryForm(full)
             entry.Show()
-            entry.ReferenceField.Text = "40"
+            entry.AmountField.Text = "40"
             entry.OK_Button.PerformClick()
             Assert.Equal({"保存成功", "保存成功"}, answers.Shown)
         End Using

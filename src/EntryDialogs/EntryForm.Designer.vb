@@ -31,16 +31,16 @@ Partial Class EntryForm
         Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.NameField = New CustomTextBox.ContextMenuTextBox()
+        Me.ItemCodeField = New CustomTextBox.ContextMenuTextBox()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.AddressField = New CustomTextBox.ContextMenuTextBox()
+        Me.ItemNameField = New CustomTextBox.ContextMenuTextBox()
         Me.TextBox1 = New CustomTextBox.ContextMenuTextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.CodeField = New CustomTextBox.ContextMenuTextBox()
+        Me.ReasonField = New CustomTextBox.ContextMenuTextBox()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.ReferenceField = New CustomTextBox.ContextMenuTextBox()
+        Me.AmountField = New CustomTextBox.ContextMenuTextBox()
         Me.MyPanel3.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -75,16 +75,16 @@ Partial Class EntryForm
         Me.MyPanel3.Controls.Add(Me.DateTimePicker1)
         Me.MyPanel3.Controls.Add(Me.Label7)
         Me.MyPanel3.Controls.Add(Me.Label5)
-        Me.MyPanel3.Controls.Add(Me.NameField)
+        Me.MyPanel3.Controls.Add(Me.ItemCodeField)
         Me.MyPanel3.Controls.Add(Me.Label6)
-        Me.MyPanel3.Controls.Add(Me.AddressField)
+        Me.MyPanel3.Controls.Add(Me.ItemNameField)
         Me.MyPanel3.Controls.Add(Me.TextBox1)
         Me.MyPanel3.Controls.Add(Me.Label2)
         Me.MyPanel3.Controls.Add(Me.Label4)
         Me.MyPanel3.Controls.Add(Me.Label1)
-        Me.MyPanel3.Controls.Add(Me.CodeField)
+        Me.MyPanel3.Controls.Add(Me.ReasonField)
         Me.MyPanel3.Controls.Add(Me.Label3)
-        Me.MyPanel3.Controls.Add(Me.ReferenceField)
+        Me.MyPanel3.Controls.Add(Me.AmountField)
         Me.MyPanel3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MyPanel3.Location = New System.Drawing.Point(0, 0)
         Me.MyPanel3.Name = "MyPanel3"
@@ -125,17 +125,17 @@ Partial Class EntryForm
         Me.Label5.TabIndex = 60
         Me.Label5.Text = "总金额"
         '
-        'NameField
+        'ItemCodeField
         '
-        Me.NameField.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.NameField.Location = New System.Drawing.Point(107, 30)
-        Me.NameField.MaxLength = 200
-        Me.NameField.Name = "NameField"
-        Me.NameField.ReadOnly = True
-        Me.NameField.PromptText = ""
-        Me.NameField.ShowCustomMenu = True
-        Me.NameField.Size = New System.Drawing.Size(186, 21)
-        Me.NameField.TabIndex = 0
+        Me.ItemCodeField.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ItemCodeField.Location = New System.Drawing.Point(107, 30)
+        Me.ItemCodeField.MaxLength = 200
+        Me.ItemCodeField.Name = "ItemCodeField"
+        Me.ItemCodeField.ReadOnly = True
+        Me.ItemCodeField.PromptText = ""
+        Me.ItemCodeField.ShowCustomMenu = True
+        Me.ItemCodeField.Size = New System.Drawing.Size(186, 21)
+        Me.ItemCodeField.TabIndex = 0
         '
         'Label6
         '
@@ -146,17 +146,17 @@ Partial Class EntryForm
         Me.Label6.TabIndex = 59
         Me.Label6.Text = "编号："
         '
-        'AddressField
+        'ItemNameField
         '
-        Me.AddressField.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.AddressField.Location = New System.Drawing.Point(107, 62)
-        Me.AddressField.MaxLength = 200
-        Me.AddressField.Name = "AddressField"
-        Me.AddressField.ReadOnly = True
-        Me.AddressField.PromptText = ""
-        Me.AddressField.ShowCustomMenu = True
-        Me.AddressField.Size = New System.Drawing.Size(186, 21)
-        Me.AddressField.TabIndex = 1
+        Me.ItemNameField.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ItemNameField.Location = New System.Drawing.Point(107, 62)
+        Me.ItemNameField.MaxLength = 200
+        Me.ItemNameField.Name = "ItemNameField"
+        Me.ItemNameField.ReadOnly = True
+        Me.ItemNameField.PromptText = ""
+        Me.ItemNameField.ShowCustomMenu = True
+        Me.ItemNameField.Size = New System.Drawing.Size(186, 21)
+        Me.ItemNameField.TabIndex = 1
         '
         'TextBox1
         '
@@ -197,17 +197,17 @@ Partial Class EntryForm
         Me.Label1.TabIndex = 48
         Me.Label1.Text = "体重(g)："
         '
-        'CodeField
+        'ReasonField
         '
-        Me.CodeField.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.CodeField.Location = New System.Drawing.Point(107, 199)
-        Me.CodeField.MaxLength = 200
-        Me.CodeField.Multiline = True
-        Me.CodeField.Name = "CodeField"
-        Me.CodeField.PromptText = ""
-        Me.CodeField.ShowCustomMenu = True
-        Me.CodeField.Size = New System.Drawing.Size(186, 81)
-        Me.CodeField.TabIndex = 5
+        Me.ReasonField.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ReasonField.Location = New System.Drawing.Point(107, 199)
+        Me.ReasonField.MaxLength = 200
+        Me.ReasonField.Multiline = True
+        Me.ReasonField.Name = "ReasonField"
+        Me.ReasonField.PromptText = ""
+        Me.ReasonField.ShowCustomMenu = True
+        Me.ReasonField.Size = New System.Drawing.Size(186, 81)
+        Me.ReasonField.TabIndex = 5
         '
         'Label3
         '
@@ -218,17 +218,17 @@ Partial Class EntryForm
         Me.Label3.TabIndex = 52
         Me.Label3.Text = "单价："
         '
-        'ReferenceField
+        'AmountField
         '
-        Me.ReferenceField.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReferenceField.Location = New System.Drawing.Point(107, 163)
-        Me.ReferenceField.MaxLength = 20
-        Me.ReferenceField.Name = "ReferenceField"
-        Me.ReferenceField.PromptText = ""
-        Me.ReferenceField.ShowCustomMenu = True
-        Me.ReferenceField.Size = New System.Drawing.Size(107, 21)
-        Me.ReferenceField.TabIndex = 4
-        Me.ReferenceField.TextDataType = CustomTextBox.ContextMenuTextBox.TextKind.Decimal
+        Me.AmountField.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.AmountField.Location = New System.Drawing.Point(107, 163)
+        Me.AmountField.MaxLength = 20
+        Me.AmountField.Name = "AmountField"
+        Me.AmountField.PromptText = ""
+        Me.AmountField.ShowCustomMenu = True
+        Me.AmountField.Size = New System.Drawing.Size(107, 21)
+        Me.AmountField.TabIndex = 4
+        Me.AmountField.TextDataType = CustomTextBox.ContextMenuTextBox.TextKind.Decimal
         '
         'EntryForm
         '
@@ -257,15 +257,15 @@ Partial Class EntryForm
     Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents NameField As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ItemCodeField As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents AddressField As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ItemNameField As CustomTextBox.ContextMenuTextBox
     Friend WithEvents TextBox1 As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents CodeField As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ReasonField As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents ReferenceField As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents AmountField As CustomTextBox.ContextMenuTextBox
 End Class
 End Namespace

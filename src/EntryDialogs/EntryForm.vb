@@ -19,36 +19,36 @@ Partial Friend Class EntryForm
 
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
-        NameField.Text = CType(shuj, AuditRecord).Name
-        AddressField.Text = CType(shuj, AuditRecord).Code
+        ItemCodeField.Text = CType(shuj, AuditRecord).Name
+        ItemNameField.Text = CType(shuj, AuditRecord).Code
         TextBox1.Text = CStr(CType(shuj, AuditRecord).Height)
-        ReferenceField.Text = CStr(CType(shuj, AuditRecord).Height)
-        ReferenceField.Focus()
+        AmountField.Text = CStr(CType(shuj, AuditRecord).Height)
+        AmountField.Focus()
     End Sub
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Dim s As Double
-        Dim f As String
+        Dim total As Double
+        Dim statusPrefix As String
         Dim mdshuju As AuditRecord
-        Dim jl As Double
+        Dim difference As Double
         Dim charuA As WelcomeDialog
         Dim kz As Boolean
         Dim charua1 As WelcomeDialog
-        s = DataAccess3.ReportGateway.ReadTotal()
-        f = ""
+        total = DataAccess3.ReportGateway.ReadTotal()
+        statusPrefix = ""
         ' Positive means the amount went down. For example, stored 100 and entered 80 gives 20,
         ' and 20 is what SaveAmount receives. Val reads an empty field as 0, so a blank entry
         ' counts as reducing the whole amount.
-        jl = CType(shuj, AuditRecord).Height - Val(ReferenceField.Text)
-        If jl = 0 Then
+        difference = CType(shuj, AuditRecord).Height - Val(AmountField.Text)
+        If difference = 0 Then
             ReportGateway.ExecuteCommandText(CType(shuj, AuditRecord).Id.ToString())
-            If CodeField.Text = "" Then
+            If ReasonField.Text = "" Then
                 ' The "unchanged" prefix is added only when no reason was typed.
-                f = Label6.Text.ToString().Trim("："c) & "无变化"
+                statusPrefix = Label6.Text.ToString().Trim("："c) & "无变化"
             End If
-        ElseIf jl > 0 Then
-            ReportGateway.SaveAmount(CType(shuj, AuditRecord).Height - Val(ReferenceField.Text), CType(shuj, AuditRecord).Id)
-            f = Label6.Text.ToString().Trim("："c) & "减少"
-        ElseIf jl < 0 Then
+        ElseIf difference > 0 Then
+            ReportGateway.SaveAmount(CType(shuj, AuditRecord).Height - Val(AmountField.Text), CType(shuj, AuditRecord).Id)
+            statusPrefix = Label6.Text.ToString().Trim("："c) & "减少"
+        ElseIf difference < 0 Then
             charuA = New WelcomeDialog("增加会员款", "提交")
             charuA.ShowDialog()
             Exit Sub
@@ -56,15 +56,15 @@ Partial Friend Class EntryForm
         mdshuju = New AuditRecord
         ' Formatting to a date-only string and parsing it back drops the time of day.
         mdshuju.CreatedOn = CDate(Format(DateTimePicker1.Value, "yyyy-MM-dd"))
-        mdshuju.Name = NameField.Text
-        mdshuju.Code = AddressField.Text
-        mdshuju.Width = s
-        mdshuju.Height = Val(ReferenceField.Text)
+        mdshuju.Name = ItemCodeField.Text
+        mdshuju.Code = ItemNameField.Text
+        mdshuju.Width = total
+        mdshuju.Height = Val(AmountField.Text)
         ' Weight is the scalar read above plus the new amount, e.g. 50 + 80 = 130.
         mdshuju.Weight = mdshuju.Width + mdshuju.Height
         mdshuju.Remark = ""
         mdshuju.Description = "记录修改"
-        mdshuju.Status = f & "记录被修改了：" & CType(shuj, AuditRecord).Status & "原因:" & CodeField.Text
+        mdshuju.Status = statusPrefix & "记录被修改了：" & CType(shuj, AuditRecord).Status & "原因:" & ReasonField.Text
         kz = DataAccess3.ReportGateway.InsertRecord(mdshuju)
         If kz Then
             charua1 = New WelcomeDialog("保存成功", "提交")
@@ -78,8 +78,8 @@ Partial Friend Class EntryForm
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
-    Private Sub TextBox_mc(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
-   Handles ReferenceField.KeyPress
+    Private Sub AmountField_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
+   Handles AmountField.KeyPress
         Dim keyAsc As Integer
         keyAsc = Asc(e.KeyChar)
         ' Enter moves focus on. Only digits, backspace and the period are let through.
