@@ -10,12 +10,12 @@ Public Class EntryTests
         editor.Show()
         editor.TreeView1.SelectedNode = editor.TreeView1.Nodes(0)
         editor.ToolStripButton1.PerformClick()
-        Assert.Equal("0001", editor.PageNoBox.Text)
-        editor.CountBox.Text = "办公"
+        Assert.Equal("0001", editor.CodeBox.Text)
+        editor.NameBox.Text = "办公"
         editor.CheckBox1.Checked = False
         editor.Button1.PerformClick()
         editor.TreeView1.SelectedNode = Node(editor.TreeView1, "0001")
-        editor.CountBox.Text = "差旅"
+        editor.NameBox.Text = "差旅"
         editor.Button1.PerformClick()
         Assert.Equal("差旅", Node(editor.TreeView1, "0001").Text)
         editor.Close()
@@ -36,7 +36,7 @@ Public Class EntryTests
         editor.CheckBox1.Checked = False
         editor.TreeView1.SelectedNode = Node(editor.TreeView1, "0001")
         editor.ToolStripButton1.PerformClick()
-        editor.CountBox.Text = "纸张"
+        editor.NameBox.Text = "纸张"
         editor.Button1.PerformClick()
         Return editor
     End Function

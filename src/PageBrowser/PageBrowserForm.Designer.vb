@@ -28,21 +28,21 @@ Partial Class PageBrowserForm
         Me.MtSplitter1 = New BS.NavigationBar.MTSplitter()
         Me.MyPanel4 = New App.Panels2.DoubleBufferedPanel()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.CodeBox = New CustomTextBox.ContextMenuTextBox()
-        Me.NameBox = New CustomTextBox.ContextMenuTextBox()
+        Me.ParentCodeBox = New CustomTextBox.ContextMenuTextBox()
+        Me.ParentNameBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.CheckBox1 = New System.Windows.Forms.CheckBox()
-        Me.RemarkBox = New CustomTextBox.ContextMenuTextBox()
+        Me.SerialBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Button1 = New System.Windows.Forms.Button()
-        Me.PageNoBox = New CustomTextBox.ContextMenuTextBox()
-        Me.PageTitleBox = New CustomTextBox.ContextMenuTextBox()
+        Me.CodeBox = New CustomTextBox.ContextMenuTextBox()
+        Me.RemarkBox = New CustomTextBox.ContextMenuTextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
-        Me.CountBox = New CustomTextBox.ContextMenuTextBox()
+        Me.NameBox = New CustomTextBox.ContextMenuTextBox()
         Me.MyPanel3 = New App.Panels2.DoubleBufferedPanel()
         Me.TreeView1 = New System.Windows.Forms.TreeView()
         Me.Splitter2 = New System.Windows.Forms.Splitter()
@@ -85,8 +85,8 @@ Partial Class PageBrowserForm
         '
         'GroupBox2
         '
-        Me.GroupBox2.Controls.Add(Me.CodeBox)
-        Me.GroupBox2.Controls.Add(Me.NameBox)
+        Me.GroupBox2.Controls.Add(Me.ParentCodeBox)
+        Me.GroupBox2.Controls.Add(Me.ParentNameBox)
         Me.GroupBox2.Controls.Add(Me.Label5)
         Me.GroupBox2.Controls.Add(Me.Label1)
         Me.GroupBox2.Location = New System.Drawing.Point(21, 12)
@@ -96,27 +96,27 @@ Partial Class PageBrowserForm
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "摘要"
         '
-        'CodeBox
+        'ParentCodeBox
         '
-        Me.CodeBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.CodeBox.Location = New System.Drawing.Point(123, 20)
-        Me.CodeBox.Name = "CodeBox"
-        Me.CodeBox.ReadOnly = True
-        Me.CodeBox.PromptText = ""
-        Me.CodeBox.ShowCustomMenu = True
-        Me.CodeBox.Size = New System.Drawing.Size(199, 21)
-        Me.CodeBox.TabIndex = 0
+        Me.ParentCodeBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ParentCodeBox.Location = New System.Drawing.Point(123, 20)
+        Me.ParentCodeBox.Name = "ParentCodeBox"
+        Me.ParentCodeBox.ReadOnly = True
+        Me.ParentCodeBox.PromptText = ""
+        Me.ParentCodeBox.ShowCustomMenu = True
+        Me.ParentCodeBox.Size = New System.Drawing.Size(199, 21)
+        Me.ParentCodeBox.TabIndex = 0
         '
-        'NameBox
+        'ParentNameBox
         '
-        Me.NameBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.NameBox.Location = New System.Drawing.Point(122, 57)
-        Me.NameBox.Name = "NameBox"
-        Me.NameBox.ReadOnly = True
-        Me.NameBox.PromptText = ""
-        Me.NameBox.ShowCustomMenu = True
-        Me.NameBox.Size = New System.Drawing.Size(200, 21)
-        Me.NameBox.TabIndex = 1
+        Me.ParentNameBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ParentNameBox.Location = New System.Drawing.Point(122, 57)
+        Me.ParentNameBox.Name = "ParentNameBox"
+        Me.ParentNameBox.ReadOnly = True
+        Me.ParentNameBox.PromptText = ""
+        Me.ParentNameBox.ShowCustomMenu = True
+        Me.ParentNameBox.Size = New System.Drawing.Size(200, 21)
+        Me.ParentNameBox.TabIndex = 1
         '
         'Label5
         '
@@ -139,15 +139,15 @@ Partial Class PageBrowserForm
         'GroupBox1
         '
         Me.GroupBox1.Controls.Add(Me.CheckBox1)
-        Me.GroupBox1.Controls.Add(Me.RemarkBox)
+        Me.GroupBox1.Controls.Add(Me.SerialBox)
         Me.GroupBox1.Controls.Add(Me.Label4)
         Me.GroupBox1.Controls.Add(Me.Button1)
-        Me.GroupBox1.Controls.Add(Me.PageNoBox)
-        Me.GroupBox1.Controls.Add(Me.PageTitleBox)
+        Me.GroupBox1.Controls.Add(Me.CodeBox)
+        Me.GroupBox1.Controls.Add(Me.RemarkBox)
         Me.GroupBox1.Controls.Add(Me.Label2)
         Me.GroupBox1.Controls.Add(Me.Label3)
         Me.GroupBox1.Controls.Add(Me.Label7)
-        Me.GroupBox1.Controls.Add(Me.CountBox)
+        Me.GroupBox1.Controls.Add(Me.NameBox)
         Me.GroupBox1.Location = New System.Drawing.Point(21, 119)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(375, 272)
@@ -167,16 +167,16 @@ Partial Class PageBrowserForm
         Me.CheckBox1.Text = "同类交易序号/編號排序"
         Me.CheckBox1.UseVisualStyleBackColor = True
         '
-        'RemarkBox
+        'SerialBox
         '
-        Me.RemarkBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.RemarkBox.Location = New System.Drawing.Point(99, 27)
-        Me.RemarkBox.Name = "RemarkBox"
-        Me.RemarkBox.ReadOnly = True
-        Me.RemarkBox.PromptText = ""
-        Me.RemarkBox.ShowCustomMenu = True
-        Me.RemarkBox.Size = New System.Drawing.Size(223, 21)
-        Me.RemarkBox.TabIndex = 2
+        Me.SerialBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.SerialBox.Location = New System.Drawing.Point(99, 27)
+        Me.SerialBox.Name = "SerialBox"
+        Me.SerialBox.ReadOnly = True
+        Me.SerialBox.PromptText = ""
+        Me.SerialBox.ShowCustomMenu = True
+        Me.SerialBox.Size = New System.Drawing.Size(223, 21)
+        Me.SerialBox.TabIndex = 2
         '
         'Label4
         '
@@ -197,27 +197,27 @@ Partial Class PageBrowserForm
         Me.Button1.Text = "查找交易明細"
         Me.Button1.UseVisualStyleBackColor = True
         '
-        'PageNoBox
+        'CodeBox
         '
-        Me.PageNoBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PageNoBox.Location = New System.Drawing.Point(99, 65)
-        Me.PageNoBox.Name = "PageNoBox"
-        Me.PageNoBox.ReadOnly = True
-        Me.PageNoBox.PromptText = ""
-        Me.PageNoBox.ShowCustomMenu = True
-        Me.PageNoBox.Size = New System.Drawing.Size(223, 21)
-        Me.PageNoBox.TabIndex = 3
+        Me.CodeBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeBox.Location = New System.Drawing.Point(99, 65)
+        Me.CodeBox.Name = "CodeBox"
+        Me.CodeBox.ReadOnly = True
+        Me.CodeBox.PromptText = ""
+        Me.CodeBox.ShowCustomMenu = True
+        Me.CodeBox.Size = New System.Drawing.Size(223, 21)
+        Me.CodeBox.TabIndex = 3
         '
-        'PageTitleBox
+        'RemarkBox
         '
-        Me.PageTitleBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PageTitleBox.Location = New System.Drawing.Point(99, 135)
-        Me.PageTitleBox.Multiline = True
-        Me.PageTitleBox.Name = "PageTitleBox"
-        Me.PageTitleBox.PromptText = ""
-        Me.PageTitleBox.ShowCustomMenu = True
-        Me.PageTitleBox.Size = New System.Drawing.Size(223, 75)
-        Me.PageTitleBox.TabIndex = 5
+        Me.RemarkBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.RemarkBox.Location = New System.Drawing.Point(99, 135)
+        Me.RemarkBox.Multiline = True
+        Me.RemarkBox.Name = "RemarkBox"
+        Me.RemarkBox.PromptText = ""
+        Me.RemarkBox.ShowCustomMenu = True
+        Me.RemarkBox.Size = New System.Drawing.Size(223, 75)
+        Me.RemarkBox.TabIndex = 5
         '
         'Label2
         '
@@ -246,15 +246,15 @@ Partial Class PageBrowserForm
         Me.Label7.TabIndex = 2
         Me.Label7.Text = "收入金额："
         '
-        'CountBox
+        'NameBox
         '
-        Me.CountBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.CountBox.Location = New System.Drawing.Point(99, 101)
-        Me.CountBox.Name = "CountBox"
-        Me.CountBox.PromptText = ""
-        Me.CountBox.ShowCustomMenu = True
-        Me.CountBox.Size = New System.Drawing.Size(223, 21)
-        Me.CountBox.TabIndex = 4
+        Me.NameBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameBox.Location = New System.Drawing.Point(99, 101)
+        Me.NameBox.Name = "NameBox"
+        Me.NameBox.PromptText = ""
+        Me.NameBox.ShowCustomMenu = True
+        Me.NameBox.Size = New System.Drawing.Size(223, 21)
+        Me.NameBox.TabIndex = 4
         '
         'MyPanel3
         '
@@ -369,21 +369,21 @@ Partial Class PageBrowserForm
     Friend WithEvents MtSplitter1 As BS.NavigationBar.MTSplitter
     Friend WithEvents MyPanel4 As App.Panels2.DoubleBufferedPanel
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents CodeBox As CustomTextBox.ContextMenuTextBox
-    Friend WithEvents NameBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ParentCodeBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents ParentNameBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
-    Friend WithEvents RemarkBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents SerialBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents PageNoBox As CustomTextBox.ContextMenuTextBox
-    Friend WithEvents PageTitleBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents CodeBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents RemarkBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents CountBox As CustomTextBox.ContextMenuTextBox
+    Friend WithEvents NameBox As CustomTextBox.ContextMenuTextBox
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
     Friend WithEvents Splitter2 As System.Windows.Forms.Splitter
 End Class

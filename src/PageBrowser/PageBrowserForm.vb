@@ -74,23 +74,23 @@ Friend Class PageBrowserForm
         Dim g As Integer = TreeView1.SelectedNode.Level
         Dim a3 As Boolean = (g = 0)
         If a3 = True Then
+            ParentCodeBox.Text = ""
+            ParentNameBox.Text = ""
             CodeBox.Text = ""
+            SerialBox.Text = ""
             NameBox.Text = ""
-            PageNoBox.Text = ""
             RemarkBox.Text = ""
-            CountBox.Text = ""
-            PageTitleBox.Text = ""
             ToolStripButton2.Enabled = False
         Else
             a3 = (g >= 1 AndAlso g <= 4)
             If a3 = True Then
-                CodeBox.Text = TreeView1.SelectedNode.Parent.Name
-                NameBox.Text = TreeView1.SelectedNode.Parent.Text
+                ParentCodeBox.Text = TreeView1.SelectedNode.Parent.Name
+                ParentNameBox.Text = TreeView1.SelectedNode.Parent.Text
                 dt2 = DirectCast(DataAccess2.RecordGateway.ReadTable("select * from b002 where id='" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "'"), DataTable)
-                PageNoBox.Text = dt2.Rows(0)("id").ToString
-                RemarkBox.Text = dt2.Rows(0)("xh").ToString
-                CountBox.Text = dt2.Rows(0)("mc").ToString
-                PageTitleBox.Text = dt2.Rows(0)("bz").ToString
+                CodeBox.Text = dt2.Rows(0)("id").ToString
+                SerialBox.Text = dt2.Rows(0)("xh").ToString
+                NameBox.Text = dt2.Rows(0)("mc").ToString
+                RemarkBox.Text = dt2.Rows(0)("bz").ToString
                 ' ToolStripButton2 runs the delete handler, so only leaf entries can be removed.
                 Dim hasChildren As Boolean = (TreeView1.SelectedNode.Nodes.Count > 0)
                 If hasChildren = True Then
@@ -145,12 +145,12 @@ Friend Class PageBrowserForm
                 ' name is "", so the code is "0001".
                 newCode = TreeView1.SelectedNode.Name & "0001"
             End If
-            CodeBox.Text = TreeView1.SelectedNode.Name
-            NameBox.Text = TreeView1.SelectedNode.Text
-            PageNoBox.Text = newCode
-            PageTitleBox.Text = ""
-            CountBox.Text = ""
-            CountBox.Focus()
+            ParentCodeBox.Text = TreeView1.SelectedNode.Name
+            ParentNameBox.Text = TreeView1.SelectedNode.Text
+            CodeBox.Text = newCode
+            RemarkBox.Text = ""
+            NameBox.Text = ""
+            NameBox.Focus()
         Catch ex As Exception
         End Try
     End Sub
@@ -189,14 +189,14 @@ Friend Class PageBrowserForm
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim s As Boolean = (CountBox.Text = "")
+        Dim s As Boolean = (NameBox.Text = "")
         If s = True Then
             Dim dialog1 As Messages.WelcomeDialog = New Messages.WelcomeDialog("名称不能为空！", "提示")
             dialog1.ShowDialog()
-            CountBox.Focus()
+            NameBox.Focus()
             Exit Sub
         End If
-        Dim e1 As Boolean = (PageNoBox.Text = "")
+        Dim e1 As Boolean = (CodeBox.Text = "")
         If e1 = True Then
             Dim dialog2 As Messages.WelcomeDialog = New Messages.WelcomeDialog("编号不能为空！", "提示")
             dialog2.ShowDialog()
@@ -204,27 +204,27 @@ Friend Class PageBrowserForm
         End If
         ' An existing id goes to InsertRecord and renames the node with that id. A new id goes to
         ' SaveRecord and is added as a child of the selected node.
-        Dim ggg As Boolean = (DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where id='" & Replace(PageNoBox.Text, "'", "''") & "'"), DataTable).Rows.Count > 0)
+        Dim ggg As Boolean = (DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where id='" & Replace(CodeBox.Text, "'", "''") & "'"), DataTable).Rows.Count > 0)
         If ggg = True Then
             Dim rec1 As Records.Record = New Records.Record
-            rec1.Title = CountBox.Text
-            rec1.Note = PageTitleBox.Text
+            rec1.Title = NameBox.Text
+            rec1.Note = RemarkBox.Text
             rec1.Code = ""
-            rec1.Name = PageNoBox.Text
+            rec1.Name = CodeBox.Text
             DataAccess2.RecordGateway.InsertRecord(rec1)
             ' After a new child is saved the selected node is still its parent, so the node is
             ' found by its id.
-            For Each saved As System.Windows.Forms.TreeNode In TreeView1.Nodes.Find(PageNoBox.Text, True)
-                saved.Text = CountBox.Text
+            For Each saved As System.Windows.Forms.TreeNode In TreeView1.Nodes.Find(CodeBox.Text, True)
+                saved.Text = NameBox.Text
             Next
         Else
             Dim rec2 As Records.Record = New Records.Record
-            rec2.Title = CountBox.Text
-            rec2.Note = PageTitleBox.Text
+            rec2.Title = NameBox.Text
+            rec2.Note = RemarkBox.Text
             rec2.Code = ""
-            rec2.Name = PageNoBox.Text
+            rec2.Name = CodeBox.Text
             DataAccess2.RecordGateway.SaveRecord(rec2)
-            Dim newNode As System.Windows.Forms.TreeNode = TreeView1.SelectedNode.Nodes.Add(PageNoBox.Text, CountBox.Text)
+            Dim newNode As System.Windows.Forms.TreeNode = TreeView1.SelectedNode.Nodes.Add(CodeBox.Text, NameBox.Text)
             ' The selected node now has a child, so it is no longer a leaf that may be deleted.
             ToolStripButton2.Enabled = False
         End If
