@@ -31,9 +31,9 @@ Friend Class PageBrowserForm
 
         TreeView1.Nodes.Clear()
         rootNode = TreeView1.Nodes.Add("", "全部")
-        dt1 = DirectCast(DataAccess2.RecordGateway.ReadTable("select * from b002 where len(id)=4 order by id"), DataTable)
+        dt1 = DataAccess2.RecordGateway.ReadTable("select * from b002 where len(id)=4 order by id")
         Dim dtAll As DataTable = New DataTable
-        dtAll = DirectCast(DataAccess2.RecordGateway.ReadTable("select * from b002"), DataTable)
+        dtAll = DataAccess2.RecordGateway.ReadTable("select * from b002")
         d2.Table = dtAll
         ' Each level needs its own view. Changing a view's RowFilter would replace the rows that
         ' the enclosing loop is still indexing.
@@ -71,9 +71,8 @@ Friend Class PageBrowserForm
     ''' </summary>
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         Dim dt2 As DataTable = New DataTable
-        Dim g As Integer = TreeView1.SelectedNode.Level
-        Dim a3 As Boolean = (g = 0)
-        If a3 = True Then
+        Dim level As Integer = TreeView1.SelectedNode.Level
+        If level = 0 Then
             ParentCodeBox.Text = ""
             ParentNameBox.Text = ""
             CodeBox.Text = ""
@@ -82,18 +81,16 @@ Friend Class PageBrowserForm
             RemarkBox.Text = ""
             ToolStripButton2.Enabled = False
         Else
-            a3 = (g >= 1 AndAlso g <= 4)
-            If a3 = True Then
+            If level >= 1 AndAlso level <= 4 Then
                 ParentCodeBox.Text = TreeView1.SelectedNode.Parent.Name
                 ParentNameBox.Text = TreeView1.SelectedNode.Parent.Text
-                dt2 = DirectCast(DataAccess2.RecordGateway.ReadTable("select * from b002 where id='" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "'"), DataTable)
+                dt2 = DataAccess2.RecordGateway.ReadTable("select * from b002 where id='" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "'")
                 CodeBox.Text = dt2.Rows(0)("id").ToString
                 SerialBox.Text = dt2.Rows(0)("xh").ToString
                 NameBox.Text = dt2.Rows(0)("mc").ToString
                 RemarkBox.Text = dt2.Rows(0)("bz").ToString
                 ' ToolStripButton2 runs the delete handler, so only leaf entries can be removed.
-                Dim hasChildren As Boolean = (TreeView1.SelectedNode.Nodes.Count > 0)
-                If hasChildren = True Then
+                If TreeView1.SelectedNode.Nodes.Count > 0 Then
                     ToolStripButton2.Enabled = False
                 Else
                     ToolStripButton2.Enabled = True
@@ -101,8 +98,7 @@ Friend Class PageBrowserForm
             End If
         End If
         ' New codes under a level-4 node would be five levels deep, past what LoadTree shows.
-        Dim r1 As Boolean = (TreeView1.SelectedNode.Level > 3)
-        If r1 = True Then
+        If TreeView1.SelectedNode.Level > 3 Then
             ToolStripButton1.Enabled = False
         Else
             ToolStripButton1.Enabled = True
@@ -115,28 +111,22 @@ Friend Class PageBrowserForm
     ''' </summary>
     Private Sub ToolStripButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         Dim dt As DataTable
-        Dim isRoot As Boolean
-        Dim hasRows As Boolean
         Dim zeros As String
-        Dim last As Integer
         Dim i As Integer
         Try
             Dim newCode As String = ""
             dt = New DataTable
-            isRoot = (TreeView1.SelectedNode.Level = 0)
-            If isRoot = True Then
-                dt = DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where len(id)=4 order by id desc"), DataTable)
+            If TreeView1.SelectedNode.Level = 0 Then
+                dt = DataAccess2.RecordGateway.ReadTable("select id from b002 where len(id)=4 order by id desc")
             Else
                 ' "____" matches exactly four more characters, so only direct children are read.
-                dt = DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where id like '" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "____' order by id desc"), DataTable)
+                dt = DataAccess2.RecordGateway.ReadTable("select id from b002 where id like '" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "____' order by id desc")
             End If
-            hasRows = (dt.Rows.Count > 0)
-            If hasRows = True Then
+            If dt.Rows.Count > 0 Then
                 zeros = ""
                 ' The format mask is as long as the highest id, which keeps leading zeros.
                 ' "00010007" becomes 10007 + 1, written as "00010008".
-                last = dt.Rows(0)("id").ToString.Length - 1
-                For i = 0 To last
+                For i = 0 To dt.Rows(0)("id").ToString.Length - 1
                     zeros = zeros & "0"
                 Next
                 newCode = Format(Val(dt.Rows(0)("id")) + 1, zeros)
@@ -160,20 +150,15 @@ Friend Class PageBrowserForm
     ''' shown in a message box.
     ''' </summary>
     Private Sub ToolStripButton2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
-        Dim g As Integer
-        Dim e1 As Boolean
-        Dim q As Boolean
+        Dim level As Integer
         Dim dialog As Messages.WelcomeDialog
         Try
             Dim dt As DataTable = New DataTable
-            g = TreeView1.SelectedNode.Level
-            e1 = (g = 0)
-            If e1 = False Then
-                e1 = (g >= 1 AndAlso g <= 4)
-                If e1 = True Then
-                    dt = DirectCast(DataAccess2.RecordGateway.ReadTable("select id from y_bb2 where id='" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "'"), DataTable)
-                    q = (dt.Rows.Count > 0)
-                    If q = True Then
+            level = TreeView1.SelectedNode.Level
+            If level <> 0 Then
+                If level >= 1 AndAlso level <= 4 Then
+                    dt = DataAccess2.RecordGateway.ReadTable("select id from y_bb2 where id='" & Replace(TreeView1.SelectedNode.Name, "'", "''") & "'")
+                    If dt.Rows.Count > 0 Then
                         dialog = New Messages.WelcomeDialog("该编号已有交易记录，不能删除！", "提示")
                         dialog.ShowDialog()
                     Else
@@ -189,23 +174,20 @@ Friend Class PageBrowserForm
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim s As Boolean = (NameBox.Text = "")
-        If s = True Then
+        If NameBox.Text = "" Then
             Dim dialog1 As Messages.WelcomeDialog = New Messages.WelcomeDialog("名称不能为空！", "提示")
             dialog1.ShowDialog()
             NameBox.Focus()
             Exit Sub
         End If
-        Dim e1 As Boolean = (CodeBox.Text = "")
-        If e1 = True Then
+        If CodeBox.Text = "" Then
             Dim dialog2 As Messages.WelcomeDialog = New Messages.WelcomeDialog("编号不能为空！", "提示")
             dialog2.ShowDialog()
             Exit Sub
         End If
         ' An existing id goes to InsertRecord and renames the node with that id. A new id goes to
         ' SaveRecord and is added as a child of the selected node.
-        Dim ggg As Boolean = (DirectCast(DataAccess2.RecordGateway.ReadTable("select id from b002 where id='" & Replace(CodeBox.Text, "'", "''") & "'"), DataTable).Rows.Count > 0)
-        If ggg = True Then
+        If DataAccess2.RecordGateway.ReadTable("select id from b002 where id='" & Replace(CodeBox.Text, "'", "''") & "'").Rows.Count > 0 Then
             Dim rec1 As Records.Record = New Records.Record
             rec1.Title = NameBox.Text
             rec1.Note = RemarkBox.Text
@@ -230,8 +212,7 @@ Friend Class PageBrowserForm
         End If
         ' Proposes the next code under the selected node. PerformClick does nothing while that
         ' button is disabled.
-        Dim b1 As Boolean = CheckBox1.Checked
-        If b1 = True Then
+        If CheckBox1.Checked Then
             ToolStripButton1.PerformClick()
         End If
     End Sub
