@@ -55,9 +55,9 @@ Friend Class PaymentForm
 
         Me.TreeView1.Nodes.Clear()
         rootNode = Me.TreeView1.Nodes.Add("", StringTable.pjp(21986))
-        topTable = CType(ReportGateway.LoadTable(StringTable.pjp(21998)), DataTable)
+        topTable = ReportGateway.LoadTable(StringTable.pjp(21998))
         allTable = New DataTable
-        allTable = CType(ReportGateway.LoadTable(StringTable.pjp(22146)), DataTable)
+        allTable = ReportGateway.LoadTable(StringTable.pjp(22146))
         ' All three views share one table but keep their own RowFilter, so setting a deeper filter
         ' never disturbs the rows an outer loop is still walking.
         secondView.Table = allTable
@@ -114,7 +114,7 @@ Friend Class PaymentForm
         Dim Dtb As DataTable
 
         Dtb = New DataTable
-        Dtb = CType(ReportGateway.LoadTable(StringTable.pjp(21876)), DataTable)
+        Dtb = ReportGateway.LoadTable(StringTable.pjp(21876))
 
         If Dtb.Rows.Count > 0 Then
             Me.Tyje.Text = Format(Val(Dtb.Rows(0).Item(0).ToString), StringTable.pjp(21974))
@@ -154,7 +154,7 @@ Friend Class PaymentForm
             Me.nodeFilter = ""
         ElseIf level >= 1 AndAlso level <= 4 Then
             ' Expects at least one row for the node key, since row 0 is read directly.
-            Dtb = CType(ReportGateway.LoadTable(StringTable.pjp(22362) & Me.TreeView1.SelectedNode.Name & StringTable.pjp(6766)), DataTable)
+            Dtb = ReportGateway.LoadTable(StringTable.pjp(22362) & Me.TreeView1.SelectedNode.Name & StringTable.pjp(6766))
             Me.ItemCodeBox.Text = Dtb.Rows(0).Item(StringTable.pjp(21540)).ToString
             Me.ItemNameBox.Text = Dtb.Rows(0).Item(StringTable.pjp(21552)).ToString
             Me.nodeFilter = StringTable.pjp(22436) & Me.TreeView1.SelectedNode.Name & StringTable.pjp(22472)

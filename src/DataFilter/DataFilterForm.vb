@@ -150,9 +150,8 @@ Partial Class DataFilterForm
 
     Private Sub Tje_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Tje.KeyPress
 
-        Dim s, keyAsc As Integer
-        s = Asc(e.KeyChar)
-        keyAsc = s
+        Dim keyAsc As Integer
+        keyAsc = Asc(e.KeyChar)
         ' Enter moves to the next field. Only digits, backspace (8) and the period (46) are typed
         ' through.
         If keyAsc = 13 Then

@@ -31,7 +31,6 @@ Partial Friend Class EntryForm
         Dim mdshuju As AuditRecord
         Dim difference As Double
         Dim charuA As WelcomeDialog
-        Dim kz As Boolean
         Dim charua1 As WelcomeDialog
         total = DataAccess3.ReportGateway.ReadTotal()
         statusPrefix = ""
@@ -65,8 +64,7 @@ Partial Friend Class EntryForm
         mdshuju.Remark = ""
         mdshuju.Description = "记录修改"
         mdshuju.Status = statusPrefix & "记录被修改了：" & CType(shuj, AuditRecord).Status & "原因:" & ReasonField.Text
-        kz = DataAccess3.ReportGateway.InsertRecord(mdshuju)
-        If kz Then
+        If DataAccess3.ReportGateway.InsertRecord(mdshuju) Then
             charua1 = New WelcomeDialog("保存成功", "提交")
             charua1.ShowDialog()
         Else
