@@ -1,13 +1,13 @@
 Namespace LedgerViews
 Friend Class RecordsForm
     ''' <summary>
-    ''' Declared As Object, so the property sets in New are late-bound; cs1 and cs2 give typed
+    ''' Declared As Object, so the property sets in New are late-bound; Dtp1Date and Dtp2Date give typed
     ''' access to the same two pickers.
     ''' </summary>
     Dim Dtp1 As Object = New DateTimePicker
     Dim Dtp2 As Object = New DateTimePicker
-    Dim cs1 As DateTimePicker
-    Dim cs2 As DateTimePicker
+    Dim Dtp1Date As DateTimePicker
+    Dim Dtp2Date As DateTimePicker
     Public Sub New()
         ' 此调用是设计器所必需的。
         InitializeComponent()
@@ -33,22 +33,20 @@ Friend Class RecordsForm
         Dtp1.Value = time & " 00:00:00"
         Dtp2.Value = time & " 23:59:59"
         '日期选择器
-        cs1 = Dtp1
-        cs2 = Dtp2
+        Dtp1Date = Dtp1
+        Dtp2Date = Dtp2
         BsDataGridView1.SetConnection(ad.ConnectionConfig.Connector.GetOleDbConnection())
         BsDataGridView1.SelectClause = "SELECT_CLAUSE"
         BsDataGridView1.DisplayColumns = "DISPLAY_COLUMNS"
         BsDataGridView1.KeyField = "KEY_FIELD"
-        BsDataGridView1.WhereClause = "WHERE_START" & Format(cs1.Value, "yyyy-MM-dd HH:mm:ss") & "', '" & Format(cs2.Value, "yyyy-MM-dd HH:mm:ss") & "WHERE_END"
+        BsDataGridView1.WhereClause = "WHERE_START" & Format(Dtp1Date.Value, "yyyy-MM-dd HH:mm:ss") & "', '" & Format(Dtp2Date.Value, "yyyy-MM-dd HH:mm:ss") & "WHERE_END"
         BsDataGridView1.ReloadData()
     End Sub
 
     Private Sub 查询全部ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 查询全部ToolStripMenuItem.Click
-        Dim bl As Boolean
-        bl = 查询全部ToolStripMenuItem.Checked
         ' CheckOnClick has already flipped the item, so unchecking it falls back to 查询全部 and
         ' exactly one filter stays checked.
-        If (bl = True) Then
+        If (查询全部ToolStripMenuItem.Checked = True) Then
             收入记录ToolStripMenuItem.Checked = False
             支出记录ToolStripMenuItem.Checked = False
         Else
@@ -57,9 +55,7 @@ Friend Class RecordsForm
     End Sub
 
     Private Sub 收入记录ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 收入记录ToolStripMenuItem.Click
-        Dim bl As Boolean
-        bl = 收入记录ToolStripMenuItem.Checked
-        If (bl = True) Then
+        If (收入记录ToolStripMenuItem.Checked = True) Then
             查询全部ToolStripMenuItem.Checked = False
             支出记录ToolStripMenuItem.Checked = False
         Else
@@ -68,9 +64,7 @@ Friend Class RecordsForm
     End Sub
 
     Private Sub 支出记录ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 支出记录ToolStripMenuItem.Click
-        Dim bl As Boolean
-        bl = 支出记录ToolStripMenuItem.Checked
-        If (bl = True) Then
+        If (支出记录ToolStripMenuItem.Checked = True) Then
             收入记录ToolStripMenuItem.Checked = False
             查询全部ToolStripMenuItem.Checked = False
         Else
@@ -79,21 +73,15 @@ Friend Class RecordsForm
     End Sub
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         Dim filter As String
-        Dim isAll As Boolean
-        Dim isIncome As Boolean
-        Dim isExpense As Boolean
         filter = ""
-        isAll = 查询全部ToolStripMenuItem.Checked
         ' Precedence is all, then income, then expense.
-        If (isAll = True) Then
+        If (查询全部ToolStripMenuItem.Checked = True) Then
             filter = "FILTER_ALL"
         Else
-            isIncome = 收入记录ToolStripMenuItem.Checked
-            If (isIncome = True) Then
+            If (收入记录ToolStripMenuItem.Checked = True) Then
                 filter = "FILTER_INCOME"
             Else
-                isExpense = 支出记录ToolStripMenuItem.Checked
-                If (isExpense = True) Then
+                If (支出记录ToolStripMenuItem.Checked = True) Then
                     filter = "FILTER_EXPENSE"
                 End If
             End If
@@ -101,7 +89,7 @@ Friend Class RecordsForm
 
         ' The pickers are read again on every click, so times changed since Load apply here; an
         ' empty filter adds no join.
-        BsDataGridView1.WhereClause = ("QUERY_WHERE_START" & Format(cs1.Value, "yyyy-MM-dd HH:mm:ss") & "', '" & Format(cs2.Value, "yyyy-MM-dd HH:mm:ss") & "WHERE_END") + IIf(filter = "", "", "FILTER_JOIN" & filter)
+        BsDataGridView1.WhereClause = ("QUERY_WHERE_START" & Format(Dtp1Date.Value, "yyyy-MM-dd HH:mm:ss") & "', '" & Format(Dtp2Date.Value, "yyyy-MM-dd HH:mm:ss") & "WHERE_END") + IIf(filter = "", "", "FILTER_JOIN" & filter)
         BsDataGridView1.ReloadData()
     End Sub
     Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click

@@ -92,19 +92,19 @@ Friend Class RecordsForm
 #Region "查询"
 
     Private Sub ToolStripButton1_Click(sender As Object, e As System.EventArgs) Handles ToolStripButton1.Click
-        Dim Dval_ = ""
+        Dim filter = ""
 
         ' The first checked item wins. If none is checked, only the date filter applies.
         If Me.查询全部ToolStripMenuItem.Checked Then
-            Dval_ = "AccountTable.RecordKind IN ('收入','支出')"
+            filter = "AccountTable.RecordKind IN ('收入','支出')"
         ElseIf Me.收入记录ToolStripMenuItem.Checked Then
-            Dval_ = "AccountTable.RecordKind = '收入'"
+            filter = "AccountTable.RecordKind = '收入'"
         ElseIf Me.支出记录ToolStripMenuItem.Checked Then
-            Dval_ = "AccountTable.RecordKind = '支出'"
+            filter = "AccountTable.RecordKind = '支出'"
         End If
 
         BsDataGridView1.SetConnection(ConnectionConfig.Connector.GetOleDbConnection())
-        BsDataGridView1.WhereClause = ("AccountTable.RecordTime BETWEEN #" & Format(DateTimePicker1date.Value, "yyyy/MM/dd") & "# AND #" & Format(DateTimePicker2date.Value, "yyyy/MM/dd") & "#") + IIf(Dval_ = "", "", " AND " & Dval_)
+        BsDataGridView1.WhereClause = ("AccountTable.RecordTime BETWEEN #" & Format(DateTimePicker1date.Value, "yyyy/MM/dd") & "# AND #" & Format(DateTimePicker2date.Value, "yyyy/MM/dd") & "#") + IIf(filter = "", "", " AND " & filter)
         BsDataGridView1.ReloadData()
 
     End Sub
