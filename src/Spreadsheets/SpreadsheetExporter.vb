@@ -5,11 +5,11 @@ Imports NPOI.XSSF.UserModel
 Namespace Spreadsheets
 Friend Class SpreadsheetExporter
 
-    Public Shared Function ExportWithDialog(ByVal dgb As Object, Optional ByVal 标题 As String = "导出数据") As Boolean
+    Public Shared Function ExportWithDialog(ByVal grid As Object, Optional ByVal 标题 As String = "导出数据") As Boolean
         Dim dt1 As New DataTable
         Dim dialog1 As New SaveFileDialog
         ' DataSource must be a DataTable, otherwise CType throws.
-        dt1 = CType(CType(dgb, DataGridView).DataSource, DataTable)
+        dt1 = CType(CType(grid, DataGridView).DataSource, DataTable)
         If dt1 Is Nothing Then
             Dim tip As New Messages.WelcomeDialog(eh.StringTable.pjp(6214), eh.StringTable.pjp(4044))
             tip.ShowDialog()
@@ -42,7 +42,7 @@ Friend Class SpreadsheetExporter
             End If
 
             If extension = ".xls" Or extension = eh.StringTable.pjp(6318) Then
-                Return WriteXlsSheet(CType(CType(dgb, DataGridView).DataSource, DataTable), path1)
+                Return WriteXlsSheet(CType(CType(grid, DataGridView).DataSource, DataTable), path1)
             End If
             Return False
         Else
@@ -52,27 +52,27 @@ Friend Class SpreadsheetExporter
         End If
     End Function
 
-    Public Shared Function WriteGridToXls(ByVal dgb As Object, ByVal savepath As Object) As Boolean
-        Return WriteXlsSheet(CType(CType(dgb, DataGridView).DataSource, DataTable), savepath)
+    Public Shared Function WriteGridToXls(ByVal grid As Object, ByVal savepath As Object) As Boolean
+        Return WriteXlsSheet(CType(CType(grid, DataGridView).DataSource, DataTable), savepath)
     End Function
 
-    Public Shared Function WriteXlsSheet(ByVal w1 As Object, ByVal savepath As Object) As Boolean
+    Public Shared Function WriteXlsSheet(ByVal table As Object, ByVal savepath As Object) As Boolean
         ' A single sheet holds up to 60,000 data rows plus the header, which stays below the .xls
         ' limit of 65,536 rows. At 60,001 rows or more the table is split into several files.
-        If CType(w1, DataTable).Rows.Count - 1 < 60000 Then
+        If CType(table, DataTable).Rows.Count - 1 < 60000 Then
             Dim workbook As New HSSFWorkbook
             Dim sheet As HSSFSheet = CType(workbook.CreateSheet(eh.StringTable.pjp(6330)), HSSFSheet)
             Dim headerRow As HSSFRow = CType(sheet.CreateRow(0), HSSFRow)
-            For i As Integer = 0 To CType(w1, DataTable).Columns.Count - 1
-                headerRow.CreateCell(i).SetCellValue(CType(w1, DataTable).Columns(i).ColumnName)
+            For i As Integer = 0 To CType(table, DataTable).Columns.Count - 1
+                headerRow.CreateCell(i).SetCellValue(CType(table, DataTable).Columns(i).ColumnName)
             Next
 
-            For n As Integer = 0 To CType(w1, DataTable).Rows.Count - 1
+            For n As Integer = 0 To CType(table, DataTable).Rows.Count - 1
                 Dim dataRow As HSSFRow = CType(sheet.CreateRow(n + 1), HSSFRow)
-                For j As Integer = 0 To CType(w1, DataTable).Columns.Count - 1
+                For j As Integer = 0 To CType(table, DataTable).Columns.Count - 1
                     ' Every value is written as a text cell through ToString, so numbers and dates
                     ' lose their type in the file.
-                    dataRow.CreateCell(j).SetCellValue(CType(w1, DataTable).Rows(n).Item(j).ToString())
+                    dataRow.CreateCell(j).SetCellValue(CType(table, DataTable).Rows(n).Item(j).ToString())
                 Next
             Next
 
@@ -86,24 +86,24 @@ Friend Class SpreadsheetExporter
             ms.Dispose()
             Return True
         Else
-            Return WriteMinuteSheet(w1, savepath)
+            Return WriteSplitSheets(table, savepath)
         End If
     End Function
 
-    Public Shared Function WriteMinuteSheet(ByVal w1 As Object, ByVal savepath As Object) As Boolean
+    Public Shared Function WriteSplitSheets(ByVal table As Object, ByVal savepath As Object) As Boolean
         Dim totalRows As Long = 0
         Dim pageCount As Long = 0
         ' "\" is integer division, so this is the last page index. For example, 150,001 rows gives
         ' 150000 \ 60000 = 2, so pages 0, 1 and 2 are written, and 100,000 rows give pages 0 and 1.
-        pageCount = CLng((CType(w1, DataTable).Rows.Count - 1) \ 60000)
-        totalRows = CType(w1, DataTable).Rows.Count
+        pageCount = CLng((CType(table, DataTable).Rows.Count - 1) \ 60000)
+        totalRows = CType(table, DataTable).Rows.Count
 
         For pageIndex As Long = 0 To pageCount
             Dim workbook As New HSSFWorkbook
             Dim sheet As HSSFSheet = CType(workbook.CreateSheet(eh.StringTable.pjp(6330)), HSSFSheet)
             Dim headerRow As HSSFRow = CType(sheet.CreateRow(0), HSSFRow)
-            For i As Integer = 0 To CType(w1, DataTable).Columns.Count - 1
-                headerRow.CreateCell(i).SetCellValue(CType(w1, DataTable).Columns(i).ColumnName)
+            For i As Integer = 0 To CType(table, DataTable).Columns.Count - 1
+                headerRow.CreateCell(i).SetCellValue(CType(table, DataTable).Columns(i).ColumnName)
             Next
 
             Dim rowIndex As Long = 0
@@ -115,8 +115,8 @@ Friend Class SpreadsheetExporter
                     Exit For
                 End If
                 Dim dataRow As HSSFRow = CType(sheet.CreateRow(CInt(rowIndex + 1)), HSSFRow)
-                For j As Integer = 0 To CType(w1, DataTable).Columns.Count - 1
-                    dataRow.CreateCell(j).SetCellValue(CType(w1, DataTable).Rows(CInt(n)).Item(j).ToString())
+                For j As Integer = 0 To CType(table, DataTable).Columns.Count - 1
+                    dataRow.CreateCell(j).SetCellValue(CType(table, DataTable).Rows(CInt(n)).Item(j).ToString())
                 Next
                 rowIndex = rowIndex + 1
             Next
@@ -145,19 +145,19 @@ Friend Class SpreadsheetExporter
         Return True
     End Function
 
-    Public Shared Function LoadGridSafely(ByVal dgb As Object, ByVal fileName As Object) As Boolean
+    Public Shared Function LoadGridSafely(ByVal grid As Object, ByVal fileName As Object) As Boolean
         Dim loaded As Boolean
         Dim retryLoaded As Boolean
         ' If the first load throws, it is tried once more with a fresh flag. A second exception
         ' goes to the caller.
         Try
-            CType(dgb, DataGridView).DataSource = ReadTableFromFile(fileName, loaded)
+            CType(grid, DataGridView).DataSource = ReadTableFromFile(fileName, loaded)
             LoadGridSafely = loaded
         Catch ex As Exception
-            CType(dgb, DataGridView).DataSource = ReadTableFromFile(fileName, retryLoaded)
+            CType(grid, DataGridView).DataSource = ReadTableFromFile(fileName, retryLoaded)
             LoadGridSafely = retryLoaded
         End Try
-        dgb = Nothing
+        grid = Nothing
     End Function
 
     Public Shared Function ReadTableFromFile(ByVal fileName As Object, ByRef succeeded As Boolean) As DataTable
@@ -261,27 +261,27 @@ Friend Class SpreadsheetExporter
     ''' Columns take each grid column's Name, not its header text. Every value becomes a string, and
     ''' Nothing becomes "".
     ''' </summary>
-    Public Function ConvertGridToTable(ByVal dgb As DataGridView) As DataTable
+    Public Function ConvertGridToTable(ByVal grid As DataGridView) As DataTable
         Dim dt As New DataTable
         Dim dcc As DataColumn  '创建列
         Dim n As Integer
         Dim m As Integer
 
-        For m = 0 To dgb.Columns.Count - 1 '创建Datatable列头
-            dcc = New DataColumn(dgb.Columns(m).Name.ToString)
+        For m = 0 To grid.Columns.Count - 1 '创建Datatable列头
+            dcc = New DataColumn(grid.Columns(m).Name.ToString)
             dt.Columns.Add(dcc)
         Next
 
         Dim dr As DataRow
 
-        For n = 0 To dgb.Rows.Count - 1
+        For n = 0 To grid.Rows.Count - 1
             ' The grid's placeholder for a new row holds no data and is not copied.
-            If dgb.Rows(n).IsNewRow Then Continue For
+            If grid.Rows(n).IsNewRow Then Continue For
 
             dr = dt.NewRow()
 
-            For m = 0 To dgb.Columns.Count - 1
-                dr.Item(m) = Convert.ToString(dgb.Rows(n).Cells(m).Value)
+            For m = 0 To grid.Columns.Count - 1
+                dr.Item(m) = Convert.ToString(grid.Rows(n).Cells(m).Value)
             Next
 
             dt.Rows.Add(dr)
