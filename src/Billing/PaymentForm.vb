@@ -228,12 +228,12 @@ Friend Class PaymentForm
         keyCode = Asc(e.KeyChar)
         Select Case keyCode
             ' Enter is swallowed and replaced by the sent keys.
-            Case 13
+            Case Keys.Enter
                 SendKeys.Send(StringTable.pjp(22668))
                 e.Handled = True
-            Case 48 To 57
+            Case Keys.D0 To Keys.D9
                 e.Handled = False
-            Case 8
+            Case Keys.Back
                 e.Handled = False
             Case 46
                 e.Handled = False

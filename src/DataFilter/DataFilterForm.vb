@@ -154,12 +154,12 @@ Partial Class DataFilterForm
         keyAsc = Asc(e.KeyChar)
         ' Enter moves to the next field. Only digits, backspace (8) and the period (46) are typed
         ' through.
-        If keyAsc = 13 Then
+        If keyAsc = Keys.Enter Then
             SendKeys.Send("{TAB}")
             e.Handled = True
-        ElseIf keyAsc >= 48 AndAlso keyAsc <= 57 Then
+        ElseIf keyAsc >= Keys.D0 AndAlso keyAsc <= Keys.D9 Then
             e.Handled = False
-        ElseIf keyAsc = 8 Then
+        ElseIf keyAsc = Keys.Back Then
             e.Handled = False
         ElseIf keyAsc = 46 Then
             e.Handled = False

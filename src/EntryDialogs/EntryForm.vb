@@ -82,12 +82,12 @@ Partial Friend Class EntryForm
         keyAsc = Asc(e.KeyChar)
         ' Enter moves focus on. Only digits, backspace and the period are let through.
         Select Case keyAsc
-            Case 13
+            Case Keys.Enter
                 SendKeys.Send("{TAB}")
                 e.Handled = True
-            Case 48 To 57
+            Case Keys.D0 To Keys.D9
                 e.Handled = False
-            Case 8
+            Case Keys.Back
                 e.Handled = False
             Case 46
                 e.Handled = False

@@ -178,10 +178,10 @@ Class PaymentForm
     Private Sub AmountBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles AmountBox.KeyPress
         Select Case Asc(e.KeyChar)
             ' Enter is swallowed and a key sequence is sent in its place.
-            Case 13
+            Case Keys.Enter
                 SendKeys.Send(StringTable.pjp(22668))
                 e.Handled = True
-            Case 48 To 57, 8, 46
+            Case Keys.D0 To Keys.D9, Keys.Back, 46
                 e.Handled = False      '数字键、退格键和小数点，不做处理
             Case Else
                 e.Handled = True        '否则不处理该字符

@@ -144,12 +144,12 @@ Partial Class RecordBrowserForm
         ' Digits, backspace and "." pass. Repeated points are not blocked, and Val("1.2.3") reads
         ' 1.2.
         Select Case Asc(e.KeyChar)
-            Case 13 ' 回车
+            Case Keys.Enter ' 回车
                 SendKeys.Send(eh.StringTable.pjp(22668))
                 e.Handled = True
-            Case 48 To 57 ' “0”到“9”数字
+            Case Keys.D0 To Keys.D9 ' “0”到“9”数字
                 e.Handled = False
-            Case 8 ' 退格
+            Case Keys.Back ' 退格
                 e.Handled = False
             Case 46 ' “.” 小数点
                 e.Handled = False
