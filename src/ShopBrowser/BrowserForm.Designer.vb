@@ -11,8 +11,8 @@ Partial Class BrowserForm
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
-            If disposing AndAlso _pendingResource IsNot Nothing Then
-                _pendingResource.Dispose()
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
             End If
         Finally
             MyBase.Dispose(disposing)
@@ -20,7 +20,7 @@ Partial Class BrowserForm
     End Sub
 
     'Windows 窗体设计器所必需的
-    Private _pendingResource As System.ComponentModel.IContainer
+    Private components As System.ComponentModel.IContainer
     Private _dataHost As Object = New App.Licensing.LicenseRecord()
 End Class
 End Namespace

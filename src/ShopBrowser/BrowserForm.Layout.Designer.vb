@@ -6,7 +6,7 @@ Partial Class BrowserForm
     ' middle over the payment page, the order button on the right and a busy panel over all.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        _pendingResource = New System.ComponentModel.Container()
+        components = New System.ComponentModel.Container()
         Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
         Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
         Me.Panel1 = New System.Windows.Forms.Panel()
@@ -25,7 +25,7 @@ Partial Class BrowserForm
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
-        Me.ToolTip1 = New System.Windows.Forms.ToolTip(_pendingResource)
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
         Me.MyPanel1 = New App.Panels2.DoubleBufferedPanel()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.LoadingCircle2 = New cz.LoadingCircle()
