@@ -89,47 +89,6 @@ Namespace dw
             End Set
         End Property
 
-        Public Property pvi As String
-            Get
-                Return Caption
-            End Get
-            Set(ByVal value As String)
-                Caption = value
-            End Set
-        End Property
-        Public Property pvj As Boolean
-            Get
-                Return Highlight
-            End Get
-            Set(ByVal value As Boolean)
-                Highlight = value
-            End Set
-        End Property
-        Public Property pvk As String
-            Get
-                Return Information
-            End Get
-            Set(ByVal value As String)
-                Information = value
-            End Set
-        End Property
-        Public Property pvl As Image
-            Get
-                Return Picture
-            End Get
-            Set(ByVal value As Image)
-                Picture = value
-            End Set
-        End Property
-        Public Property pvm As Size
-            Get
-                Return IconSize
-            End Get
-            Set(ByVal value As Size)
-                IconSize = value
-            End Set
-        End Property
-
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
             If _note <> "" Then TextRenderer.DrawText(e.Graphics, _note, SystemFonts.DefaultFont, New Rectangle(0, Height - 14, Width, 14), Color.DimGray)

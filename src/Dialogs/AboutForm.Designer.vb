@@ -112,12 +112,12 @@ Partial Class AboutForm
         'CommandLink1
         '
         Me.CommandLink1.BackColor = System.Drawing.Color.Transparent
-        Me.CommandLink1.pvj = True
-        Me.CommandLink1.pvk = ""
+        Me.CommandLink1.Highlight = True
+        Me.CommandLink1.Information = ""
         Me.CommandLink1.Font = New System.Drawing.Font("宋体", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.CommandLink1.pvi = ""
-        Me.CommandLink1.pvl = Nothing
-        Me.CommandLink1.pvm = New System.Drawing.Size(16, 16)
+        Me.CommandLink1.Caption = ""
+        Me.CommandLink1.Picture = Nothing
+        Me.CommandLink1.IconSize = New System.Drawing.Size(16, 16)
         Me.CommandLink1.Location = New System.Drawing.Point(398, 245)
         Me.CommandLink1.Name = "CommandLink1"
         Me.CommandLink1.Size = New System.Drawing.Size(81, 29)

@@ -130,11 +130,11 @@ Partial Friend Class RegistrationForm
         'CommandLink1
         '
         Me.CommandLink1.BackColor = System.Drawing.Color.LightSkyBlue
-        Me.CommandLink1.pvj = True
-        Me.CommandLink1.pvk = eh.StringTable.pjp(14770)
+        Me.CommandLink1.Highlight = True
+        Me.CommandLink1.Information = eh.StringTable.pjp(14770)
         Me.CommandLink1.Font = New System.Drawing.Font("黑体", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CommandLink1.pvi = "立刻注册"
-        Me.CommandLink1.pvl = Nothing
+        Me.CommandLink1.Caption = "立刻注册"
+        Me.CommandLink1.Picture = Nothing
         Me.CommandLink1.Location = New System.Drawing.Point(125, 298)
         Me.CommandLink1.Name = "CommandLink1"
         Me.CommandLink1.Size = New System.Drawing.Size(181, 39)

@@ -67,7 +67,7 @@ Partial Friend Class RegistrationForm
                             MyTextBox3.Enabled = False
                             MyTextBox4.Enabled = False
                             MyTextBox5.Enabled = False
-                            CommandLink1.pvi = eh.StringTable.pjp(14946)
+                            CommandLink1.Caption = eh.StringTable.pjp(14946)
                             BackgroundWorker1.RunWorkerAsync(New String() {MyTextBox1.Text, MyTextBox3.Text})
                         End If
                     End If
@@ -189,7 +189,7 @@ Partial Friend Class RegistrationForm
         MyTextBox4.Enabled = True
         MyTextBox5.Enabled = True
         ' This must match the caption set in the designer, since 337 replaced it.
-        CommandLink1.pvi = "立刻注册"
+        CommandLink1.Caption = "立刻注册"
         ' On the error text the form closes without drawing a new captcha.
         If CStr(_registerResult) = eh.StringTable.pjp(15044) Then
             Dim errorDialog As New Messages.WelcomeDialog(eh.StringTable.pjp(15044), eh.StringTable.pjp(4044))

@@ -134,13 +134,13 @@ Partial Class UpdateForm
         '
         'CommandLink1
         '
-        Me.CommandLink1.pvj = True
-        Me.CommandLink1.pvk = ""
+        Me.CommandLink1.Highlight = True
+        Me.CommandLink1.Information = ""
         Me.CommandLink1.Enabled = False
         Me.CommandLink1.Font = New System.Drawing.Font(eh.StringTable.pjp(7218), 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.CommandLink1.pvi = eh.StringTable.pjp(27592)
-        Me.CommandLink1.pvl = AppResources.ImageResources.LoadBitmap726()
-        Me.CommandLink1.pvm = New System.Drawing.Size(16, 16)
+        Me.CommandLink1.Caption = eh.StringTable.pjp(27592)
+        Me.CommandLink1.Picture = AppResources.ImageResources.LoadBitmap726()
+        Me.CommandLink1.IconSize = New System.Drawing.Size(16, 16)
         Me.CommandLink1.Location = New System.Drawing.Point(336, 6)
         Me.CommandLink1.Name = "CommandLink1"
         Me.CommandLink1.Size = New System.Drawing.Size(81, 29)
