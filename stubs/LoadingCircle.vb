@@ -1,6 +1,5 @@
 ' Stand-in for an outside spinner: spokes drawn round a circle, the brightest one turning every
-' RotationSpeed milliseconds while Active. The obfuscated names (pth, ptd, ...) set the same
-' settings.
+' RotationSpeed milliseconds while Active.
 Imports System.Drawing.Drawing2D
 
 Namespace cz
@@ -44,71 +43,6 @@ Namespace cz
             End Get
             Set(ByVal value As Integer)
                 _timer.Interval = Math.Max(1, value)
-            End Set
-        End Property
-
-        Public Property pth As Boolean
-            Get
-                Return Active
-            End Get
-            Set(ByVal value As Boolean)
-                Active = value
-            End Set
-        End Property
-        Public Property ptd As Color
-            Get
-                Return Color
-            End Get
-            Set(ByVal value As Color)
-                Color = value
-            End Set
-        End Property
-        Public Property ptf As Integer
-            Get
-                Return InnerCircleRadius
-            End Get
-            Set(ByVal value As Integer)
-                InnerCircleRadius = value
-            End Set
-        End Property
-        Public Property ptg As Integer
-            Get
-                Return NumberSpoke
-            End Get
-            Set(ByVal value As Integer)
-                NumberSpoke = value
-            End Set
-        End Property
-        Public Property pte As Integer
-            Get
-                Return OuterCircleRadius
-            End Get
-            Set(ByVal value As Integer)
-                OuterCircleRadius = value
-            End Set
-        End Property
-        Public Property ptj As Integer
-            Get
-                Return RotationSpeed
-            End Get
-            Set(ByVal value As Integer)
-                RotationSpeed = value
-            End Set
-        End Property
-        Public Property pti As Integer
-            Get
-                Return SpokeThickness
-            End Get
-            Set(ByVal value As Integer)
-                SpokeThickness = value
-            End Set
-        End Property
-        Public Property ptk As LoadingCircleStyle
-            Get
-                Return StylePreset
-            End Get
-            Set(ByVal value As LoadingCircleStyle)
-                StylePreset = value
             End Set
         End Property
 

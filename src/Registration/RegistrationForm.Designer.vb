@@ -201,18 +201,18 @@ Partial Friend Class RegistrationForm
         '
         'LoadingCircle1
         '
-        Me.LoadingCircle1.pth = False
+        Me.LoadingCircle1.Active = False
         Me.LoadingCircle1.BackColor = System.Drawing.Color.Transparent
-        Me.LoadingCircle1.ptd = System.Drawing.Color.DarkGray
-        Me.LoadingCircle1.ptf = 5
+        Me.LoadingCircle1.Color = System.Drawing.Color.DarkGray
+        Me.LoadingCircle1.InnerCircleRadius = 5
         Me.LoadingCircle1.Location = New System.Drawing.Point(314, 304)
         Me.LoadingCircle1.Name = "LoadingCircle1"
-        Me.LoadingCircle1.ptg = 12
-        Me.LoadingCircle1.pte = 11
-        Me.LoadingCircle1.ptj = 100
+        Me.LoadingCircle1.NumberSpoke = 12
+        Me.LoadingCircle1.OuterCircleRadius = 11
+        Me.LoadingCircle1.RotationSpeed = 100
         Me.LoadingCircle1.Size = New System.Drawing.Size(56, 29)
-        Me.LoadingCircle1.pti = 2
-        Me.LoadingCircle1.ptk = cz.LoadingCircle.LoadingCircleStyle.MacOSX
+        Me.LoadingCircle1.SpokeThickness = 2
+        Me.LoadingCircle1.StylePreset = cz.LoadingCircle.LoadingCircleStyle.MacOSX
         Me.LoadingCircle1.TabIndex = 102
         Me.LoadingCircle1.Text = "LoadingCircle1"
         Me.LoadingCircle1.Visible = False

@@ -60,7 +60,7 @@ Partial Friend Class RegistrationForm
                         ' InvalidOperationException.
                         If BackgroundWorker1.IsBusy <> True Then
                             LoadingCircle1.Visible = True
-                            LoadingCircle1.pth = True
+                            LoadingCircle1.Active = True
                             ' The inputs stay disabled until RunWorkerCompleted turns them back
                             ' on.
                             CommandLink1.Enabled = False
@@ -183,7 +183,7 @@ Partial Friend Class RegistrationForm
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         LoadingCircle1.Visible = False
-        LoadingCircle1.pth = False
+        LoadingCircle1.Active = False
         CommandLink1.Enabled = True
         MyTextBox3.Enabled = True
         MyTextBox4.Enabled = True
