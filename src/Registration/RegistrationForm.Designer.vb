@@ -57,7 +57,7 @@ Partial Friend Class RegistrationForm
         Me.MyTextBox1.ShowCustomMenu = True
         Me.MyTextBox1.Size = New System.Drawing.Size(243, 33)
         Me.MyTextBox1.TabIndex = 0
-        Me.validator1.SetType(Me.MyTextBox1, CType(3, Itboy.Components.ValidationType))
+        Me.validator1.SetType(Me.MyTextBox1, Itboy.Components.ValidationType.Required Or Itboy.Components.ValidationType.RegularExpression)
         '
         'MyTextBox3
         '
@@ -74,13 +74,13 @@ Partial Friend Class RegistrationForm
         Me.MyTextBox3.ShowCustomMenu = True
         Me.MyTextBox3.Size = New System.Drawing.Size(243, 33)
         Me.MyTextBox3.TabIndex = 2
-        Me.validator1.SetType(Me.MyTextBox3, CType(3, Itboy.Components.ValidationType))
+        Me.validator1.SetType(Me.MyTextBox3, Itboy.Components.ValidationType.Required Or Itboy.Components.ValidationType.RegularExpression)
         '
         'MyTextBox4
         '
         Me.validator1.SetComparedControl(Me.MyTextBox4, Me.MyTextBox3)
         Me.validator1.SetCompareMessage(Me.MyTextBox4, eh.StringTable.pjp(14692))
-        Me.validator1.SetCompareOperator(Me.MyTextBox4, CType(1, Itboy.Components.ValidationCompareOperator))
+        Me.validator1.SetCompareOperator(Me.MyTextBox4, Itboy.Components.ValidationCompareOperator.Equal)
         Me.MyTextBox4.Font = New System.Drawing.Font("黑体", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.MyTextBox4.ForeColor = System.Drawing.Color.Black
         Me.MyTextBox4.Location = New System.Drawing.Point(127, 184)
@@ -92,7 +92,7 @@ Partial Friend Class RegistrationForm
         Me.MyTextBox4.ShowCustomMenu = True
         Me.MyTextBox4.Size = New System.Drawing.Size(243, 33)
         Me.MyTextBox4.TabIndex = 3
-        Me.validator1.SetType(Me.MyTextBox4, CType(5, Itboy.Components.ValidationType))
+        Me.validator1.SetType(Me.MyTextBox4, Itboy.Components.ValidationType.Required Or Itboy.Components.ValidationType.Compare)
         '
         'Label1
         '
