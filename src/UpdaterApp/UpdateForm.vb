@@ -8,10 +8,10 @@ Friend Class UpdateForm
     Private IsLatestVersion As Boolean = False
     Private CurrentPackNo As Long = 1
     Private ConnectSuccess As Boolean = False
-    Private MyTypeOfPackage(100) As FileChunk
+    Private PackageChunks(100) As FileChunk
     Private TotalLen As Long = 0
     Private m_uploadfile As FileSet
-    Private restriction As UPDataStructure.ImportData = New UPDataStructure.ImportData()
+    Private importSettings As UPDataStructure.ImportData = New UPDataStructure.ImportData()
     Private MyPack As ce.UpdateInfo
 #Region "上传"
     Friend Structure FileRecord
@@ -58,13 +58,13 @@ Friend Class UpdateForm
         CommandLink1.Enabled = False
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub UpdateForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Timer3.Enabled = False
         Timer1.Enabled = False
         Timer2.Enabled = False
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub UpdateForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.FormBorderStyle = FormBorderStyle.FixedSingle
         m_uploadfile.Files = New FileRecord(0) {}
         sqlc.MySqlStore.LoadConnectionSettings(ad.ConnectionConfig.djq)
@@ -101,8 +101,8 @@ Friend Class UpdateForm
         Dim mess As Messages.WelcomeDialog
         hasData = MyPack.UCname <> ""
         If hasData Then
-            MyTypeOfPackage(CInt(CurrentPackNo)).Data = CType(MyPack.File, Byte())
-            TotalLen += MyTypeOfPackage(CInt(CurrentPackNo)).Data.Length
+            PackageChunks(CInt(CurrentPackNo)).Data = CType(MyPack.File, Byte())
+            TotalLen += PackageChunks(CInt(CurrentPackNo)).Data.Length
             Me.Label1.Text = eh.StringTable.pjp(27636) & CurrentPackNo.ToString() & eh.StringTable.pjp(27650)
             Me.ProgressBar1.Value = CInt(CurrentPackNo)
             CurrentPackNo += 1
@@ -112,8 +112,8 @@ Friend Class UpdateForm
                 fileBytes = New Byte(CInt(TotalLen - 1)) {}
                 offset = 0
                 For index = 1 To 100
-                    Array.Copy(MyTypeOfPackage(index).Data, 0L, fileBytes, offset, MyTypeOfPackage(index).Data.Length)
-                    offset += MyTypeOfPackage(index).Data.Length
+                    Array.Copy(PackageChunks(index).Data, 0L, fileBytes, offset, PackageChunks(index).Data.Length)
+                    offset += PackageChunks(index).Data.Length
                 Next
                 Try
                     Dim Fileuri As String = Application.StartupPath & eh.StringTable.pjp(27670) & eh.StringTable.pjp(27624).ToString() & eh.StringTable.pjp(27690)
