@@ -93,21 +93,17 @@ Friend Class UpdateForm
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        Dim hasData As Boolean
-        Dim AllrecvOK As Boolean
         Dim fileBytes As Byte()
         Dim offset As Long
         Dim index As Integer
         Dim mess As Messages.WelcomeDialog
-        hasData = MyPack.UCname <> ""
-        If hasData Then
+        If MyPack.UCname <> "" Then
             PackageChunks(CInt(CurrentPackNo)).Data = CType(MyPack.File, Byte())
             TotalLen += PackageChunks(CInt(CurrentPackNo)).Data.Length
             Me.Label1.Text = eh.StringTable.pjp(27636) & CurrentPackNo.ToString() & eh.StringTable.pjp(27650)
             Me.ProgressBar1.Value = CInt(CurrentPackNo)
             CurrentPackNo += 1
-            AllrecvOK = CurrentPackNo > 100
-            If AllrecvOK Then
+            If CurrentPackNo > 100 Then
                 Me.Label1.Text = eh.StringTable.pjp(27658)
                 fileBytes = New Byte(CInt(TotalLen - 1)) {}
                 offset = 0
@@ -116,7 +112,7 @@ Friend Class UpdateForm
                     offset += PackageChunks(index).Data.Length
                 Next
                 Try
-                    Dim Fileuri As String = Application.StartupPath & eh.StringTable.pjp(27670) & eh.StringTable.pjp(27624).ToString() & eh.StringTable.pjp(27690)
+                    Dim Fileuri As String = Application.StartupPath & eh.StringTable.pjp(27670) & eh.StringTable.pjp(27624) & eh.StringTable.pjp(27690)
                     Dim File1 As FileStream
                     Try
                         Kill(Fileuri)
@@ -153,18 +149,14 @@ Friend Class UpdateForm
         Dim Myresult As ce.UpdateInfo
         Dim command As MySql.Data.MySqlClient.MySqlCommand
         Dim reader As MySql.Data.MySqlClient.MySqlDataReader
-        Dim recvingOk As Boolean
-        Dim connected As Boolean
         Myresult = New ce.UpdateInfo
-        connected = sqlc.HasOpenConnection()
-        If connected Then
+        If sqlc.HasOpenConnection() Then
             connection = sqlc.GetMySqlConnection()
             readString = eh.StringTable.pjp(27760) & PackageTypeName & eh.StringTable.pjp(27862) & Packageno & eh.StringTable.pjp(6766)
             command = New MySql.Data.MySqlClient.MySqlCommand(readString, connection)
             reader = command.ExecuteReader()
             Try
-                recvingOk = reader.Read()
-                If recvingOk Then
+                If reader.Read() Then
                     Myresult.UCPid = CLng(reader.GetValue(0))
                     Myresult.UCname = CStr(reader.GetValue(1))
                     Myresult.UCSize = CLng(reader.GetValue(2))
@@ -183,9 +175,7 @@ Friend Class UpdateForm
     Private Function CheckFile(ByVal Path As String) As Boolean
         Dim result As Boolean
         Try
-            Dim exsit As Boolean
-            exsit = IO.File.Exists(Path)
-            If exsit Then
+            If IO.File.Exists(Path) Then
                 Dim Fileinfo As IO.FileInfo = New IO.FileInfo(Path)
                 If Fileinfo.Length <= 0 Then
                     result = False
@@ -206,10 +196,8 @@ Friend Class UpdateForm
     Private Sub TestCreateDirectory(ByVal FilePath As String)
         Dim urlarr As String()
         Dim urlfullpath As String
-        Dim is_CreatedDirectory As Boolean
         Try
-            is_CreatedDirectory = Not (IO.File.Exists(FilePath))
-            If is_CreatedDirectory Then
+            If Not (IO.File.Exists(FilePath)) Then
                 urlarr = FilePath.Split(New Char() {"\"c})
                 urlfullpath = String.Empty
                 Dim count As Integer
@@ -228,7 +216,7 @@ Friend Class UpdateForm
         Timer2.Enabled = False
         sqlc.CheckConnectionState()
         Try
-            Shell(Application.StartupPath & eh.StringTable.pjp(27886) & eh.StringTable.pjp(27624).ToString() & eh.StringTable.pjp(27690), AppWinStyle.NormalFocus, False, -1)
+            Shell(Application.StartupPath & eh.StringTable.pjp(27886) & eh.StringTable.pjp(27624) & eh.StringTable.pjp(27690), AppWinStyle.NormalFocus, False, -1)
         Catch ex As Exception
         End Try
         End
