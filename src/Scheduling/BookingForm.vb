@@ -13,7 +13,7 @@ Friend Class BookingForm
     Dim str3 As Object
     Dim loginsname As String
 
-    Private Sub BookingForm_Load(ByVal e As Object, ByVal o As EventArgs) Handles MyBase.Load
+    Private Sub BookingForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         '初始化登录页面
         Me.BorderStyle = FormBorderStyle.FixedSingle
         ComboBox1.Text = "启用"
@@ -43,7 +43,7 @@ Friend Class BookingForm
         End Try
     End Function
 
-    Private Sub Timer2_ticK(ByVal e As Object, ByVal o As EventArgs) Handles Timer2.Tick
+    Private Sub Timer2_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer2.Tick
         验证码时间 = 验证码时间 - 1
         CommandLink2.LinkText = "" & 验证码时间.ToString() & ")"
         If 验证码时间 = 0 Then
@@ -53,7 +53,7 @@ Friend Class BookingForm
         End If
     End Sub
 
-    Private Sub Timer2_Diskuai(ByVal e As Object, ByVal o As EventArgs) Handles Timer1.Tick
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
         断线时间 = 断线时间 - 1
         CommandLink1.LinkText = "断线待重连(" & 断线时间.ToString() & ")"
         If 断线时间 = 0 Then
