@@ -103,7 +103,7 @@ Partial Friend Class RegistrationForm
                 currentTime = DateTime.Now
                 ' Taking the ticks mod 2147483647 keeps the seed between 0 and 2147483646, so CInt
                 ' cannot overflow. Every character after the first reseeds from the clock.
-                Dim seed As Integer = CInt(currentTime.Ticks Mod 2147483647L)
+                Dim seed As Integer = CInt(currentTime.Ticks Mod Integer.MaxValue)
                 rand = New Random(seed)
             End If
             ' Draws 1 to 61, so index 0 is never picked. A draw past the list end is clamped to

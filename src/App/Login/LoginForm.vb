@@ -32,7 +32,7 @@ Partial Friend Class LoginForm
                 ' The Mod keeps Ticks inside Integer range so CInt cannot overflow. Calls close
                 ' together can get the same seed and draw the same index again, which the repeat
                 ' check below then retries.
-                seed = CInt(nowTime.Ticks Mod 2147483647L)
+                seed = CInt(nowTime.Ticks Mod Integer.MaxValue)
                 randomGen = New Random(seed)
             End If
             ' Next(61) returns 0..60, so index is 1..61. With 62 entries, "A" at index 0 is never
