@@ -6,18 +6,18 @@ Imports System.Drawing.Drawing2D
 Namespace SkinControls
     Friend NotInheritable Class NativeMethods
         ''' <summary>AnimateWindow: shows or hides without animation.</summary>
-        Public Shared Sub cus(ByVal handle As IntPtr, ByVal time As Integer, ByVal flags As Integer)
+        Public Shared Sub AnimateWindow(ByVal handle As IntPtr, ByVal time As Integer, ByVal flags As Integer)
         End Sub
 
         ''' <summary>ReleaseCapture.</summary>
-        Public Shared Sub cuu()
+        Public Shared Sub ReleaseCapture()
         End Sub
 
         ''' <summary>
         ''' SendMessage(WM_SYSCOMMAND, SC_MOVE + HTCAPTION) or (WM_NCLBUTTONDOWN, HTCAPTION): moves the
         ''' window with the mouse until the button is let go.
         ''' </summary>
-        Public Shared Sub cut(ByVal handle As IntPtr, ByVal message As Integer, ByVal command As Integer, ByVal parameter As Integer)
+        Public Shared Sub SendMessage(ByVal handle As IntPtr, ByVal message As Integer, ByVal command As Integer, ByVal parameter As Integer)
             Dim form As Control = Control.FromHandle(handle)
             If form Is Nothing OrElse Not ((message = 274 AndAlso command = 61457) OrElse (message = &HA1 AndAlso command = 2)) Then Return
             Dim start As Point = Control.MousePosition, origin As Point = form.Location
@@ -31,9 +31,9 @@ Namespace SkinControls
 End Namespace
 
 Namespace q
-    Friend NotInheritable Class gb
+    Friend NotInheritable Class PathHelper
         ''' <summary>A rectangle with corners rounded by radius; the third and fourth arguments are not used.</summary>
-        Public Shared Function cnq(ByVal bounds As Rectangle, ByVal radius As Integer, ByVal unused As Integer, ByVal closed As Boolean) As GraphicsPath
+        Public Shared Function RoundedRectangle(ByVal bounds As Rectangle, ByVal radius As Integer, ByVal unused As Integer, ByVal closed As Boolean) As GraphicsPath
             Dim path As New GraphicsPath
             Dim d As Integer = radius * 2
             path.AddArc(bounds.X, bounds.Y, d, d, 180, 90)

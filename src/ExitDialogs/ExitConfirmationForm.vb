@@ -101,10 +101,10 @@ Friend Class ExitConfirmationForm
     End Sub
 
     Private Sub StartDrag()
-        Call SkinControls.NativeMethods.cuu()
+        Call SkinControls.NativeMethods.ReleaseCapture()
         ' Capture is released first so Windows can treat the press on Panel1 as a press on the
         ' window frame. That starts the system move loop, which drags the dialog.
-        Call SkinControls.NativeMethods.cut(Me.Handle, &HA1, 2, 0)
+        Call SkinControls.NativeMethods.SendMessage(Me.Handle, &HA1, 2, 0)
     End Sub
 End Class
 End Namespace

@@ -83,7 +83,7 @@ Friend Class SkinnedForm
         If Visible Then
             If Not DesignMode Then
                 ' On show, this call runs before the base handler. On hide, it runs after.
-                NativeMethods.cus(Me.Handle, 150, 655360)
+                NativeMethods.AnimateWindow(Me.Handle, 150, 655360)
             End If
             ' Created only once and owned by this form. Later visibility changes reuse it.
             If Not DesignMode And _overlay Is Nothing Then
@@ -93,7 +93,7 @@ Friend Class SkinnedForm
             MyBase.OnVisibleChanged(e)
         Else
             MyBase.OnVisibleChanged(e)
-            NativeMethods.cus(Me.Handle, 150, 589824)
+            NativeMethods.AnimateWindow(Me.Handle, 150, 589824)
         End If
     End Sub
 
@@ -107,7 +107,7 @@ Friend Class SkinnedForm
             _overlay.Close()
         End If
         ' This is the same call as the hide branch, made only when no handler cancelled.
-        NativeMethods.cus(Me.Handle, 150, 589824)
+        NativeMethods.AnimateWindow(Me.Handle, 150, 589824)
 
     End Sub
     Protected Overloads Overrides Sub OnCreateControl()
@@ -117,7 +117,7 @@ Friend Class SkinnedForm
 
     Private Sub SetRegions()
         Dim _boundPath As Drawing2D.GraphicsPath
-        _boundPath = q.gb.cnq(New Rectangle(Point.Empty, Me.Size), 6, 0, True)
+        _boundPath = q.PathHelper.RoundedRectangle(New Rectangle(Point.Empty, Me.Size), 6, 0, True)
         Dim oRegion = New Region(_boundPath)
         ' The 1-pixel pen outline is added to the region, so edge pixels on the curve are not
         ' clipped.
@@ -137,8 +137,8 @@ Friend Class SkinnedForm
         Dim prev = Me.Movable
         ' When not movable, only the normal mouse-down runs.
         If prev Then
-            NativeMethods.cuu()
-            NativeMethods.cut(Me.Handle, 274, 61457, 0)
+            NativeMethods.ReleaseCapture()
+            NativeMethods.SendMessage(Me.Handle, 274, 61457, 0)
             ' Handlers see MouseUp before MouseDown while a drag is started.
             MyBase.OnMouseUp(e)
         End If

@@ -17,10 +17,10 @@ Partial Class GradientPanelForm
     End Sub
     Private Sub DrawTitle()
         '调用系统的API组建使窗体可以移动
-        SkinControls.NativeMethods.cuu()
+        SkinControls.NativeMethods.ReleaseCapture()
         ' &HA1 is WM_NCLBUTTONDOWN and 2 is HTCAPTION, so Windows treats the press as one on a
         ' title bar and runs its own drag loop until the button is released.
-        SkinControls.NativeMethods.cut(Me.Handle, &HA1, 2, 0)
+        SkinControls.NativeMethods.SendMessage(Me.Handle, &HA1, 2, 0)
     End Sub
     '以下为窗体的相关设置
     Private Sub Form_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
