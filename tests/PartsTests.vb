@@ -153,7 +153,7 @@ Public Class PartsTests
 
     <Fact>
     Public Sub GroupingGridFoldsGroupsAndSortsRows()
-        Dim grid As New co.CellPaintInfo
+        Dim grid As New co.GroupingGrid
         grid.Columns.Add("name", "name")
         Dim group As New cp.RowItem("group")
         grid.Rows.Add(New App.Grid.CustomGridRow(group, True))

@@ -40,7 +40,7 @@ Friend Class DataBinder
         If TypeOf m_DataSource Is IList Then
             BindList()
         End If
-        If TypeOf m_DataSource Is co.CellPaintInfo Then
+        If TypeOf m_DataSource Is co.GroupingGrid Then
             BindGrid()
         End If
     End Sub
@@ -69,7 +69,7 @@ Friend Class DataBinder
     Private Sub BindGrid()
         ColumnNames = New ArrayList()
         Collections = New ArrayList()
-        Dim grid As co.CellPaintInfo = CType(m_DataSource, co.CellPaintInfo)
+        Dim grid As co.GroupingGrid = CType(m_DataSource, co.GroupingGrid)
         For Each column As DataGridViewColumn In grid.Columns
             CType(ColumnNames, ArrayList).Add(column.Name)
         Next

@@ -36,13 +36,13 @@ Friend Class CustomGridRow
     Public Sub New()
         Me.New(Nothing, False)
     End Sub
-    Public Sub New(ByVal rst As cp.RowItem)
-        Me.New(rst, False)
+    Public Sub New(ByVal group As cp.RowItem)
+        Me.New(group, False)
     End Sub
-    Public Sub New(ByVal rst As cp.RowItem, ByVal value As Boolean)
+    Public Sub New(ByVal group As cp.RowItem, ByVal marked As Boolean)
         MyBase.New()
-        rowSource = rst
-        isMarked = value
+        rowSource = group
+        isMarked = marked
     End Sub
 
     ''' <summary>
@@ -63,17 +63,15 @@ Friend Class CustomGridRow
 
         ' Header drawing is offset by the row header width and the horizontal scroll, so it moves
         ' with the columns. totalWidth spans only the displayed columns.
-        Dim isGroupRow As Boolean = isMarked
-        If isGroupRow Then
+        If isMarked Then
             ' CType throws if the row sits in a grid of any other type.
-            Dim grid As co.CellPaintInfo = CType(Me.DataGridView, co.CellPaintInfo)
+            Dim grid As co.GroupingGrid = CType(Me.DataGridView, co.GroupingGrid)
             Dim headX As Integer = If(grid.RowHeadersVisible, grid.RowHeadersWidth, 0)
 
             Dim backGroundBrush As Brush = New SolidBrush(grid.DefaultCellStyle.BackColor)
             Dim lineBrush As Brush = New SolidBrush(Color.FromKnownColor(KnownColor.GradientActiveCaption))
 
             Dim totalWidth As Integer = grid.Columns.GetColumnsWidth(DataGridViewElementStates.Displayed)
-            Dim newClipBound As System.Drawing.Rectangle = grid.GetRowDisplayRectangle(Me.Index, True)
 
             graphics.FillRectangle(backGroundBrush, rowBounds.Left + headX - grid.HorizontalScrollingOffset, rowBounds.Top,
                                    totalWidth, rowBounds.Height - 1)
@@ -87,8 +85,7 @@ Friend Class CustomGridRow
                                    rowBounds.Bottom - 2, totalWidth - 1, 2)
 
             ' Only border styles with vertical lines get the closing right edge.
-            Dim continueProcess As Boolean = grid.CellBorderStyle = DataGridViewCellBorderStyle.SingleVertical OrElse grid.CellBorderStyle = DataGridViewCellBorderStyle.Single
-            If continueProcess Then
+            If grid.CellBorderStyle = DataGridViewCellBorderStyle.SingleVertical OrElse grid.CellBorderStyle = DataGridViewCellBorderStyle.Single Then
                 graphics.FillRectangle(lineBrush, rowBounds.Left + headX - grid.HorizontalScrollingOffset + totalWidth - 1, rowBounds.Top, 1, rowBounds.Height)
             End If
 
@@ -118,8 +115,7 @@ Friend Class CustomGridRow
                                        ByVal paintParts As DataGridViewPaintParts)
 
         ' Header rows skip cell painting so cell contents do not cover the header drawn in Paint.
-        Dim paintCellsNeeded As Boolean = Not isMarked
-        If paintCellsNeeded Then
+        If Not isMarked Then
             MyBase.PaintCells(graphics, clipBounds, rowBounds, rowIndex, rowState, isFirstDisplayedRow, isLastVisibleRow, paintParts)
         End If
 
@@ -129,7 +125,7 @@ Friend Class CustomGridRow
 
         If e.ColumnIndex < 0 Then Return False
 
-        Dim grid As co.CellPaintInfo = CType(Me.DataGridView, co.CellPaintInfo)
+        Dim grid As co.GroupingGrid = CType(Me.DataGridView, co.GroupingGrid)
         Dim rowBounds As System.Drawing.Rectangle = grid.GetRowDisplayRectangle(Me.Index, False)
 
         Dim mouseX As Integer = e.X

@@ -19,7 +19,7 @@ Namespace co
 ''' The grouping grid: its rows are App.Grid.CustomGridRow; a marked row is a group's header, and
 ''' a click on its box folds or unfolds the rows of that group.
 ''' </summary>
-Friend Class CellPaintInfo
+Friend Class GroupingGrid
     Inherits DataGridView
 
     Public Property CollapsedImage As Image
