@@ -1,6 +1,6 @@
 Namespace ImageLayout
    Partial Friend Class ImageAlignmentHelper
-      Public Shared HorizontalAlignmentFlags, CenterAlignmentFlags, VerticalAlignmentFlags, RightAlignmentFlags, BottomAlignmentFlags As ContentAlignment
+      Public Shared RightAlignmentFlags, TopAlignmentFlags, BottomAlignmentFlags, CenterAlignmentFlags, MiddleAlignmentFlags As ContentAlignment
 
 #Region "  Constructors  "
       Shared Sub New()
@@ -8,11 +8,11 @@ Namespace ImageLayout
          ' Each field holds one row or column of ContentAlignment values and is used as a mask.
          ' This one holds the right column, which AlignHorizontally treats as right alignment. The
          ' next four hold the top row, the bottom row, the centre column and the middle row.
-         HorizontalAlignmentFlags = ContentAlignment.TopRight Or ContentAlignment.MiddleRight Or ContentAlignment.BottomRight
-         CenterAlignmentFlags = ContentAlignment.TopLeft Or ContentAlignment.TopCenter Or ContentAlignment.TopRight
-         VerticalAlignmentFlags = ContentAlignment.BottomLeft Or ContentAlignment.BottomCenter Or ContentAlignment.BottomRight
-         RightAlignmentFlags = ContentAlignment.TopCenter Or ContentAlignment.MiddleCenter Or ContentAlignment.BottomCenter
-         BottomAlignmentFlags = ContentAlignment.MiddleLeft Or ContentAlignment.MiddleCenter Or ContentAlignment.MiddleRight
+         RightAlignmentFlags = ContentAlignment.TopRight Or ContentAlignment.MiddleRight Or ContentAlignment.BottomRight
+         TopAlignmentFlags = ContentAlignment.TopLeft Or ContentAlignment.TopCenter Or ContentAlignment.TopRight
+         BottomAlignmentFlags = ContentAlignment.BottomLeft Or ContentAlignment.BottomCenter Or ContentAlignment.BottomRight
+         CenterAlignmentFlags = ContentAlignment.TopCenter Or ContentAlignment.MiddleCenter Or ContentAlignment.BottomCenter
+         MiddleAlignmentFlags = ContentAlignment.MiddleLeft Or ContentAlignment.MiddleCenter Or ContentAlignment.MiddleRight
       End Sub
 
       Public Sub New()
@@ -25,10 +25,9 @@ Namespace ImageLayout
       Public Shared Sub DrawAlignedImage(ByVal canvas As Object, ByVal picture As Object, ByVal bounds As Rectangle, ByVal margins As Rectangle, ByVal imageIndex As Integer, ByVal imageCount As Integer)
          Dim sourceRect, destRect As Rectangle
          Dim sourceX, sourceY, destX, destY As Integer
-         Dim noImage, stretchVertical, noVerticalMargins, stretchHorizontal, fitsInside, stretchBoth As Boolean
+         Dim stretchVertical, noVerticalMargins, stretchHorizontal, fitsInside, stretchBoth As Boolean
 
-         noImage = picture Is Nothing
-         If noImage Then Return
+         If picture Is Nothing Then Return
 
          ' Frames are 1-based and sit side by side. A strip 120 pixels wide with 4 frames puts
          ' frame 3 at round(2 * 120 / 4) = 60, and that frame is 30 pixels wide. imageCount must
@@ -135,10 +134,8 @@ Namespace ImageLayout
          Dim frameWidth, frameHeight As Integer
          Dim sourceRect, destRect As Rectangle
          Dim sourceX, sourceY, destX, destY As Integer
-         Dim noImage As Boolean
 
-         noImage = picture Is Nothing
-         If noImage Then Return
+         If picture Is Nothing Then Return
 
          ' Here the frame width is rounded before it is multiplied, so offsets can differ from
          ' DrawAlignedImage. With 100 pixels and 3 frames, frame 3 starts at 66 here and at 67
@@ -161,14 +158,13 @@ Namespace ImageLayout
       ''' negative slack, which moves X to the left of bounds.X.
       ''' </summary>
       Public Shared Function AlignHorizontally(ByVal imageSize As Size, ByVal bounds As Rectangle, ByVal alignment As ContentAlignment) As Rectangle
-         Dim result As Rectangle
          Dim alignRight, alignCenter As Boolean
 
-         alignRight = (alignment And HorizontalAlignmentFlags) <> 0
+         alignRight = (alignment And RightAlignmentFlags) <> 0
          If alignRight Then
             bounds.X = bounds.X + (bounds.Width - imageSize.Width)
          Else
-            alignCenter = (alignment And RightAlignmentFlags) <> 0
+            alignCenter = (alignment And CenterAlignmentFlags) <> 0
             If alignCenter Then
                ' Math.Round rounds halves to even, so the result depends on X. With width 10 and
                ' an image of 6, X 0 gives 2.5 and lands on 2, while X 1 gives 3.5 and lands on 4.
@@ -176,8 +172,7 @@ Namespace ImageLayout
             End If
          End If
          bounds.Width = imageSize.Width
-         result = bounds
-         Return result
+         Return bounds
       End Function
 
       ''' <summary>
@@ -185,21 +180,19 @@ Namespace ImageLayout
       ''' bottom edge and the middle row centres.
       ''' </summary>
       Public Shared Function AlignVertically(ByVal imageSize As Size, ByVal bounds As Rectangle, ByVal alignment As ContentAlignment) As Rectangle
-         Dim result As Rectangle
          Dim alignBottom, alignMiddle As Boolean
 
-         alignBottom = (alignment And VerticalAlignmentFlags) <> 0
+         alignBottom = (alignment And BottomAlignmentFlags) <> 0
          If alignBottom Then
             bounds.Y = bounds.Y + (bounds.Height - imageSize.Height)
          Else
-            alignMiddle = (alignment And BottomAlignmentFlags) <> 0
+            alignMiddle = (alignment And MiddleAlignmentFlags) <> 0
             If alignMiddle Then
                bounds.Y = CInt(RoundValue(bounds.Y + (bounds.Height - imageSize.Height + 1) / 2))
             End If
          End If
          bounds.Height = imageSize.Height
-         result = bounds
-         Return result
+         Return bounds
       End Function
 
       Friend Shared Sub InitializeResources()
