@@ -1,30 +1,30 @@
 Namespace Overlay
     Partial Friend Class OverlayForm
 
-        Private mdi1 As SkinControls.SkinnedForm
+        Private shadowedForm As SkinControls.SkinnedForm
 
-        Public Sub New(ByVal mdi1 As SkinControls.SkinnedForm)
-            Me.mdi1 = mdi1
+        Public Sub New(ByVal shadowedForm As SkinControls.SkinnedForm)
+            Me.shadowedForm = shadowedForm
             InitializeComponent()
-            Me.TopMost = mdi1.TopMost
-            mdi1.BringToFront()
+            Me.TopMost = shadowedForm.TopMost
+            shadowedForm.BringToFront()
             Me.ShowInTaskbar = False
             Me.FormBorderStyle = FormBorderStyle.None
             ' The overlay extends 5 pixels past each edge, e.g. an 800x600 window at (100,100)
             ' gives an 810x610 overlay at (95,95).
-            Me.Location = New System.Drawing.Point(mdi1.Location.X - 5, mdi1.Location.Y - 5)
-            Me.Icon = mdi1.Icon
-            Me.ShowIcon = mdi1.ShowIcon
-            Me.Width = mdi1.Width + 10
-            Me.Height = mdi1.Height + 10
-            Me.Text = mdi1.Text
-            AddHandler mdi1.LocationChanged, New EventHandler(AddressOf formLocationChanged)
+            Me.Location = New System.Drawing.Point(shadowedForm.Location.X - 5, shadowedForm.Location.Y - 5)
+            Me.Icon = shadowedForm.Icon
+            Me.ShowIcon = shadowedForm.ShowIcon
+            Me.Width = shadowedForm.Width + 10
+            Me.Height = shadowedForm.Height + 10
+            Me.Text = shadowedForm.Text
+            AddHandler shadowedForm.LocationChanged, New EventHandler(AddressOf formLocationChanged)
             ' A resize needs a repaint because the bitmap is sized to the window, while a move
             ' only shifts the overlay.
-            AddHandler mdi1.SizeChanged, New EventHandler(AddressOf preview_Tick)
-            AddHandler mdi1.VisibleChanged, New EventHandler(AddressOf formVisibleChanged)
-            preview_Paint()
-            preview_fade()
+            AddHandler shadowedForm.SizeChanged, New EventHandler(AddressOf formSizeChanged)
+            AddHandler shadowedForm.VisibleChanged, New EventHandler(AddressOf formVisibleChanged)
+            RenderShadow()
+            makeClickThrough()
         End Sub
 
         Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
@@ -39,27 +39,27 @@ Namespace Overlay
         End Property
 
         Private Sub formLocationChanged(sender As Object, e As EventArgs)
-            Me.Location = New System.Drawing.Point(mdi1.Left - 5, mdi1.Top - 5)
+            Me.Location = New System.Drawing.Point(shadowedForm.Left - 5, shadowedForm.Top - 5)
         End Sub
 
-        Private Sub preview_Tick(sender As Object, e As EventArgs)
-            Me.Width = mdi1.Width + 10
-            Me.Height = mdi1.Height + 10
-            preview_Paint()
+        Private Sub formSizeChanged(sender As Object, e As EventArgs)
+            Me.Width = shadowedForm.Width + 10
+            Me.Height = shadowedForm.Height + 10
+            RenderShadow()
         End Sub
 
         Private Sub formVisibleChanged(sender As Object, e As EventArgs)
-            Me.Visible = mdi1.Visible
+            Me.Visible = shadowedForm.Visible
         End Sub
 
-        Private Sub preview_fade()
+        Private Sub makeClickThrough()
             Dim exstyle As Integer = y.NativeMethods.GetWindowLong(Me.Handle, -20)
             ' Replaces the extended style (-20) with layered (&H80000) plus transparent (&H20), so
             ' clicks on the shadow pass through to the windows underneath.
             y.NativeMethods.SetWindowLong(Me.Handle, -20, &H20 Or &H80000)
         End Sub
 
-        Public Sub preview_Paint() '渲染窗体
+        Public Sub RenderShadow() '渲染窗体
             Dim bm As Bitmap
             Dim rt As Rectangle
             Dim g As Graphics
@@ -69,7 +69,7 @@ Namespace Overlay
             Dim pblend As y.NativeMethods.BlendFunction
             Dim pptDest As y.NativeMethods.NativePoint
 
-            bm = New Bitmap(mdi1.Width + 10, mdi1.Height + 10)
+            bm = New Bitmap(shadowedForm.Width + 10, shadowedForm.Height + 10)
             rt = New Rectangle(20, 20, 20, 20)
             g = Graphics.FromImage(bm)
             g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality

@@ -134,9 +134,8 @@ Friend Class SkinnedForm
 
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
 
-        Dim prev = Me.Movable
         ' When not movable, only the normal mouse-down runs.
-        If prev Then
+        If Me.Movable Then
             NativeMethods.ReleaseCapture()
             NativeMethods.SendMessage(Me.Handle, 274, 61457, 0)
             ' Handlers see MouseUp before MouseDown while a drag is started.
