@@ -109,8 +109,8 @@ Namespace CustomControls
         Sub New()
             AppHost.StartupHelper.plz()
             InitializeControl(Me)
-            AddHandler Me.GotFocus, AddressOf textfocuse
-            AddHandler Me.LostFocus, AddressOf textEnter
+            AddHandler Me.GotFocus, AddressOf textGotFocus
+            AddHandler Me.LostFocus, AddressOf textLostFocus
             AddHandler Me.HandleCreated, AddressOf textCreated
             AddHandler Me.KeyPress, AddressOf KeyPressInput
             hwEnable = False
@@ -124,7 +124,7 @@ Namespace CustomControls
             ' it to 任意 here also matches the DefaultValue attribute, so the designer does not
             ' write out the default.
             szlx = TextDataType.任意
-            InputMeorStrip = New ContextMenuStrip
+            InputMenuStrip = New ContextMenuStrip
             Zidingyiyouji = False
             Zidingyichaxun = False
 
@@ -155,7 +155,7 @@ Namespace CustomControls
         ''' Clears the box on focus only while it holds the hint, so real input typed earlier
         ''' survives later focus changes.
         ''' </summary>
-        Private Sub textfocuse(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub textGotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
             If Not hwEnable Then Exit Sub
             If hwFocuse Then
                 If Not hasHanzie Then
@@ -170,7 +170,7 @@ Namespace CustomControls
         ''' Runs on LostFocus. A non-empty box is marked as holding real input; an empty one gets
         ''' the hint back in silver.
         ''' </summary>
-        Private Sub textEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub textLostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
             If Not hwEnable Then Exit Sub
             If hwFocuse Then
                 If Len(Me.Text) > 0 Then
@@ -208,18 +208,18 @@ Namespace CustomControls
         ''' </summary>
         Private Sub ZidingyiyoujiFunc(ByVal isShow As Boolean)
             If isShow Then
-                InputMeorStrip.Items.Clear()
+                InputMenuStrip.Items.Clear()
                 AddHandler MenuItem1.Click, AddressOf MenuItem1_Click
-                InputMeorStrip.Items.Add(MenuItem1)
+                InputMenuStrip.Items.Add(MenuItem1)
                 AddHandler MenuItem2.Click, AddressOf MenuItem2_Click
-                InputMeorStrip.Items.Add(MenuItem2)
+                InputMenuStrip.Items.Add(MenuItem2)
                 AddHandler MenuItem3.Click, AddressOf MenuItem3_Click
-                InputMeorStrip.Items.Add(MenuItem3)
+                InputMenuStrip.Items.Add(MenuItem3)
                 AddHandler MenuItem4.Click, AddressOf MenuItem4_Click
-                InputMeorStrip.Items.Add(MenuItem4)
+                InputMenuStrip.Items.Add(MenuItem4)
                 AddHandler MenuItem5.Click, AddressOf MenuItem5_Click
-                InputMeorStrip.Items.Add(MenuItem5)
-                Me.ContextMenuStrip = InputMeorStrip
+                InputMenuStrip.Items.Add(MenuItem5)
+                Me.ContextMenuStrip = InputMenuStrip
             Else
                 RemoveHandler MenuItem1.Click, AddressOf MenuItem1_Click
                 RemoveHandler MenuItem2.Click, AddressOf MenuItem2_Click
@@ -235,7 +235,7 @@ Namespace CustomControls
         Private MenuItem3 As ToolStripMenuItem
         Private MenuItem4 As ToolStripMenuItem
         Private MenuItem5 As ToolStripMenuItem
-        Private InputMeorStrip As ContextMenuStrip
+        Private InputMenuStrip As ContextMenuStrip
 
         ''' <summary>
         ''' Each menu action works by sending keystrokes, so they reach whichever control has
@@ -269,7 +269,7 @@ Namespace CustomControls
             Dim str As String
             Select Case Me.DataType
                 Case TextDataType.数字
-                    If Char.IsDigit(e.KeyChar) Or e.KeyChar = ChrW(8) Or CStr(e.KeyChar) = StringTable.pjp(8442) Then
+                    If Char.IsDigit(e.KeyChar) Or e.KeyChar = ChrW(Keys.Back) Or CStr(e.KeyChar) = StringTable.pjp(8442) Then
                         ' This key is accepted only as the first character of the text.
                         If CStr(e.KeyChar) = StringTable.pjp(8442) And Me.Text.Length > 0 Then
                             e.Handled = True
@@ -290,7 +290,7 @@ Namespace CustomControls
                         e.Handled = True
                     End If
                 Case TextDataType.数字含汉字
-                    If Char.IsDigit(e.KeyChar) Or e.KeyChar = ChrW(8) Or CStr(e.KeyChar) = StringTable.pjp(28958) Or CStr(e.KeyChar) = StringTable.pjp(8442) Then
+                    If Char.IsDigit(e.KeyChar) Or e.KeyChar = ChrW(Keys.Back) Or CStr(e.KeyChar) = StringTable.pjp(28958) Or CStr(e.KeyChar) = StringTable.pjp(8442) Then
                         If CStr(e.KeyChar) = StringTable.pjp(8442) And Me.Text.Length > 0 Then
                             e.Handled = True
                         ElseIf CStr(e.KeyChar) = StringTable.pjp(28958) And InStr(Me.Text, StringTable.pjp(28958), CompareMethod.Binary) > 0 Then
@@ -321,7 +321,7 @@ Namespace CustomControls
                             e.Handled = True
                         End If
                     Else
-                        If Char.IsDigit(e.KeyChar) Or e.KeyChar = ChrW(8) Or CStr(e.KeyChar) = StringTable.pjp(28958) Then
+                        If Char.IsDigit(e.KeyChar) Or e.KeyChar = ChrW(Keys.Back) Or CStr(e.KeyChar) = StringTable.pjp(28958) Then
                             If CStr(e.KeyChar) = StringTable.pjp(28958) Then
                                 If Me.Text.Length > 0 Then
                                     e.Handled = False
@@ -345,19 +345,15 @@ Namespace CustomControls
         ''' </summary>
         ''' <param name="str"></param>
         Private Function CheckInput(ByVal str As String) As Boolean
-            Dim rBoo As Boolean
             Dim ArrStr() As String
             Dim i As Integer = 0
             Dim maxI As Integer = 0
-            rBoo = True
             If str = "" Then
-                rBoo = True
-                Return rBoo
+                Return True
             End If
             ArrStr = str.Split(New Char() {"."c})
             If ArrStr.Length > 4 Then
-                rBoo = False
-                Return rBoo
+                Return False
             End If
             maxI = ArrStr.Length - 1
             For i = 0 To maxI
@@ -365,21 +361,18 @@ Namespace CustomControls
                 ' parts pass the 255 limit.
                 If ArrStr(i) = "" Or Val(ArrStr(i)) > 255 Then
                     If Val(ArrStr(i)) > 255 Then
-                        rBoo = False
-                        Return rBoo
+                        Return False
                     End If
                     If i > 0 Then
                         If ArrStr(i - 1) = "" Then
-                            rBoo = False
-                            Return rBoo
+                            Return False
                         End If
                     Else
-                        rBoo = False
-                        Return rBoo
+                        Return False
                     End If
                 End If
             Next
-            Return rBoo
+            Return True
         End Function
 
     End Class
