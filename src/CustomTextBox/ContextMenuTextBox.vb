@@ -102,12 +102,10 @@ Partial Friend Class ContextMenuTextBox
     Private Sub OnTextGotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Focus is tracked even when the prompt is turned off, because GetInputText relies on it.
         m_isFocused = True
-        Dim enabled As Boolean = m_promptEnabled
-        If Not enabled Then
+        If Not m_promptEnabled Then
             Return
         End If
-        Dim active As Boolean = m_promptActive
-        If active Then
+        If m_promptActive Then
             Dim showingPrompt As Boolean = Not m_hasInput And CompareText(GetText(Me), m_promptText, False) = 0
             If showingPrompt Then
                 ' The text is cleared only when no input has been recorded and it is the prompt, so
@@ -122,12 +120,10 @@ Partial Friend Class ContextMenuTextBox
     Private Sub OnTextLostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Focus is cleared before the prompt check for the same reason as in OnTextGotFocus.
         m_isFocused = False
-        Dim enabled As Boolean = m_promptEnabled
-        If Not enabled Then
+        If Not m_promptEnabled Then
             Return
         End If
-        Dim active As Boolean = m_promptActive
-        If active Then
+        If m_promptActive Then
             ' The box records input only here, on loss of focus. An empty box gets the prompt and
             ' the grey colour back.
             Dim hasText As Boolean = GetLength(GetText(Me)) > 0
@@ -147,8 +143,7 @@ Partial Friend Class ContextMenuTextBox
     ''' box next loses focus.
     ''' </summary>
     Private Sub OnTextHandleCreated(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim enabled As Boolean = m_promptEnabled
-        If Not enabled Then
+        If Not m_promptEnabled Then
             Return
         End If
         ' Len returns 0 for Nothing, so a Nothing prompt counts as no prompt.
@@ -209,7 +204,7 @@ Partial Friend Class ContextMenuTextBox
     ''' 构造函数
     ''' </summary>
     Public Sub New()
-        ShowHelp()
+        InitializeRuntime()
         mvh(Me)
 
         AddGotFocusHandler(Me, New EventHandler(AddressOf OnTextGotFocus))
@@ -274,8 +269,7 @@ Partial Friend Class ContextMenuTextBox
     End Sub
 
     Private Sub OnTextKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        Dim kind As TextKind = TextDataType
-        Select Case kind
+        Select Case TextDataType
             Case TextKind.Text
 
             Case TextKind.Numeric
@@ -419,17 +413,13 @@ Partial Friend Class ContextMenuTextBox
     ''' "256" and fails.
     ''' </summary>
     Private Function IsValidAddress(ByVal text As String) As Boolean
-        Dim result As Boolean = True
-
         If CompareText(text, "", False) = 0 Then
-            result = True
-            Return result
+            Return True
         End If
 
         Dim parts As String() = DirectCast(SplitText(text, New Char() {"."c}), String())
         If parts.Length > 4 Then
-            result = False
-            Return result
+            Return False
         End If
 
         For i As Integer = 0 To parts.Length - 1
@@ -440,159 +430,156 @@ Partial Friend Class ContextMenuTextBox
             If suspect Then
                 Dim tooLarge As Boolean = ParseNumber(parts(i)) > 255
                 If tooLarge Then
-                    result = False
-                    Return result
+                    Return False
                 End If
                 ' An empty first group means the text starts with '.', so ".5" is refused.
                 Dim notFirst As Boolean = i > 0
                 If Not notFirst Then
-                    result = False
-                    Return result
+                    Return False
                 End If
                 ' Two dots in a row, as in "192..1", produce adjacent empty groups and are
                 ' refused.
                 Dim previousEmpty As Boolean = CompareText(parts(i - 1), "", False) = 0
                 If previousEmpty Then
-                    result = False
-                    Return result
+                    Return False
                 End If
             End If
         Next
 
-        Return result
+        Return True
     End Function
 
-    Friend Shared Function GetText(ByVal e As Object) As Object
-        Return DirectCast(e, TextBox).Text
+    Friend Shared Function GetText(ByVal target As Object) As Object
+        Return DirectCast(target, TextBox).Text
     End Function
 
-    Friend Shared Sub SetText(ByVal e As Object,
-        ByVal o As Object)
-        DirectCast(e, TextBox).Text = DirectCast(o, String)
+    Friend Shared Sub SetText(ByVal target As Object,
+        ByVal value As Object)
+        DirectCast(target, TextBox).Text = DirectCast(value, String)
     End Sub
 
     Friend Shared Function GetActiveColor() As Color
         Return Color.Black
     End Function
-    Friend Shared Sub SetForeColor(ByVal e As Object,
-        ByVal o As Color)
-        DirectCast(e, TextBoxBase).ForeColor = o
+    Friend Shared Sub SetForeColor(ByVal target As Object,
+        ByVal value As Color)
+        DirectCast(target, TextBoxBase).ForeColor = value
     End Sub
-    Friend Shared Function GetLength(ByVal e As Object) As Integer
-        Return Len(DirectCast(e, String))
+    Friend Shared Function GetLength(ByVal value As Object) As Integer
+        Return Len(DirectCast(value, String))
     End Function
     Friend Shared Function GetInactiveColor() As Color
         Return Color.Silver
     End Function
-    Friend Shared Function GetTextValue(ByVal e As Object) As Object
-        Return DirectCast(e, TextBox).Text
+    Friend Shared Function GetTextValue(ByVal target As Object) As Object
+        Return DirectCast(target, TextBox).Text
     End Function
 
-    Friend Shared Function GetItems(ByVal e As Object) As Object
-        Return DirectCast(e, ToolStrip).Items
+    Friend Shared Function GetItems(ByVal target As Object) As Object
+        Return DirectCast(target, ToolStrip).Items
     End Function
-    Friend Shared Sub ClearItems(ByVal e As Object)
-        DirectCast(e, ToolStripItemCollection).Clear()
+    Friend Shared Sub ClearItems(ByVal target As Object)
+        DirectCast(target, ToolStripItemCollection).Clear()
     End Sub
-    Friend Shared Sub AddClickHandler(ByVal e As Object,
-        ByVal o As Object)
-        AddHandler DirectCast(e, ToolStripItem).Click,
-            DirectCast(o, EventHandler)
+    Friend Shared Sub AddClickHandler(ByVal target As Object,
+        ByVal handler As Object)
+        AddHandler DirectCast(target, ToolStripItem).Click,
+            DirectCast(handler, EventHandler)
     End Sub
-    Friend Shared Function AddItem(ByVal e As Object,
-        ByVal o As Object) As Integer
-        Return DirectCast(e, ToolStripItemCollection).Add(DirectCast(o, ToolStripItem))
+    Friend Shared Function AddItem(ByVal target As Object,
+        ByVal item As Object) As Integer
+        Return DirectCast(target, ToolStripItemCollection).Add(DirectCast(item, ToolStripItem))
     End Function
 
-    Friend Shared Sub SetContextMenu(ByVal e As Object, ByVal o As Object)
-        DirectCast(e, Control).ContextMenuStrip = DirectCast(o, ContextMenuStrip)
+    Friend Shared Sub SetContextMenu(ByVal target As Object, ByVal menu As Object)
+        DirectCast(target, Control).ContextMenuStrip = DirectCast(menu, ContextMenuStrip)
     End Sub
-    Friend Shared Sub RemoveClickHandler(ByVal e As Object,
-        ByVal o As Object)
-        RemoveHandler DirectCast(e, ToolStripItem).Click,
-            DirectCast(o, EventHandler)
+    Friend Shared Sub RemoveClickHandler(ByVal target As Object,
+        ByVal handler As Object)
+        RemoveHandler DirectCast(target, ToolStripItem).Click,
+            DirectCast(handler, EventHandler)
     End Sub
-    Friend Shared Sub ShowHelp()
+    Friend Shared Sub InitializeRuntime()
         AppHost.StartupHelper.plz()
     End Sub
-    Friend Shared Sub AddGotFocusHandler(ByVal e As Object, ByVal o As Object)
-        AddHandler DirectCast(e, Control).GotFocus, DirectCast(o, EventHandler)
+    Friend Shared Sub AddGotFocusHandler(ByVal target As Object, ByVal handler As Object)
+        AddHandler DirectCast(target, Control).GotFocus, DirectCast(handler, EventHandler)
     End Sub
-    Friend Shared Sub AddLostFocusHandler(ByVal e As Object, ByVal o As Object)
-        AddHandler DirectCast(e, Control).LostFocus, DirectCast(o, EventHandler)
+    Friend Shared Sub AddLostFocusHandler(ByVal target As Object, ByVal handler As Object)
+        AddHandler DirectCast(target, Control).LostFocus, DirectCast(handler, EventHandler)
     End Sub
-    Friend Shared Sub AddHandleCreatedHandler(ByVal e As Object, ByVal o As Object)
-        AddHandler DirectCast(e, Control).HandleCreated, DirectCast(o, EventHandler)
+    Friend Shared Sub AddHandleCreatedHandler(ByVal target As Object, ByVal handler As Object)
+        AddHandler DirectCast(target, Control).HandleCreated, DirectCast(handler, EventHandler)
     End Sub
-    Friend Shared Sub AddKeyPressHandler(ByVal e As Object, ByVal o As Object)
-        AddHandler DirectCast(e, Control).KeyPress, DirectCast(o, KeyPressEventHandler)
+    Friend Shared Sub AddKeyPressHandler(ByVal target As Object, ByVal handler As Object)
+        AddHandler DirectCast(target, Control).KeyPress, DirectCast(handler, KeyPressEventHandler)
     End Sub
-    Friend Shared Sub SetItemName(ByVal e As Object, ByVal o As Object)
-        DirectCast(e, ToolStripItem).Name = DirectCast(o, String)
+    Friend Shared Sub SetItemName(ByVal target As Object, ByVal value As Object)
+        DirectCast(target, ToolStripItem).Name = DirectCast(value, String)
     End Sub
-    Friend Shared Sub SetItemText(ByVal e As Object, ByVal o As Object)
-        DirectCast(e, ToolStripItem).Text = DirectCast(o, String)
+    Friend Shared Sub SetItemText(ByVal target As Object, ByVal value As Object)
+        DirectCast(target, ToolStripItem).Text = DirectCast(value, String)
     End Sub
-    Friend Shared Sub SendKeys(ByVal e As Object)
+    Friend Shared Sub SendKeys(ByVal keys As Object)
         ' SendKeys.Send sends the keys to the active window and needs a running message loop.
-        System.Windows.Forms.SendKeys.Send(DirectCast(e, String))
+        System.Windows.Forms.SendKeys.Send(DirectCast(keys, String))
     End Sub
-    Friend Shared Function GetKeyChar(ByVal e As Object) As Char
-        Return DirectCast(e, KeyPressEventArgs).KeyChar
+    Friend Shared Function GetKeyChar(ByVal args As Object) As Char
+        Return DirectCast(args, KeyPressEventArgs).KeyChar
     End Function
-    Friend Shared Function IsDigitChar(ByVal e As Char) As Boolean
-        Return Char.IsDigit(e)
+    Friend Shared Function IsDigitChar(ByVal c As Char) As Boolean
+        Return Char.IsDigit(c)
     End Function
-    Friend Shared Function ToStringValue(ByVal e As Char) As Object
-        Return CStr(e)
+    Friend Shared Function ToStringValue(ByVal c As Char) As Object
+        Return CStr(c)
     End Function
-    Friend Shared Function CompareText(ByVal e As Object,
-        ByVal o As Object, ByVal s As Boolean) As Integer
-        ' When s is False the comparison is binary, so it is case-sensitive; 0 means equal.
-        Return StrComp(DirectCast(e, String), DirectCast(o, String), If(s, CompareMethod.Text, CompareMethod.Binary))
+    Friend Shared Function CompareText(ByVal first As Object,
+        ByVal second As Object, ByVal ignoreCase As Boolean) As Integer
+        ' When ignoreCase is False the comparison is binary, so it is case-sensitive; 0 means equal.
+        Return StrComp(DirectCast(first, String), DirectCast(second, String), If(ignoreCase, CompareMethod.Text, CompareMethod.Binary))
     End Function
-    Friend Shared Function GetStringLength(ByVal e As Object) As Integer
-        Return DirectCast(e, String).Length
+    Friend Shared Function GetStringLength(ByVal value As Object) As Integer
+        Return DirectCast(value, String).Length
     End Function
-    Friend Shared Sub SetHandled(ByVal e As Object,
-        ByVal o As Boolean)
-        DirectCast(e, KeyPressEventArgs).Handled = o
+    Friend Shared Sub SetHandled(ByVal args As Object,
+        ByVal value As Boolean)
+        DirectCast(args, KeyPressEventArgs).Handled = value
     End Sub
-    Friend Shared Function FindText(ByVal e As Object, ByVal o As Object, ByVal s As CompareMethod) As Integer
-        Return InStr(DirectCast(e, String), DirectCast(o, String), s)
+    Friend Shared Function FindText(ByVal text As Object, ByVal search As Object, ByVal compare As CompareMethod) As Integer
+        Return InStr(DirectCast(text, String), DirectCast(search, String), compare)
     End Function
-    Friend Shared Function IsLowerChar(ByVal e As Char) As Boolean
-        Return Char.IsLower(e)
+    Friend Shared Function IsLowerChar(ByVal c As Char) As Boolean
+        Return Char.IsLower(c)
     End Function
-    Friend Shared Function IsNumberChar(ByVal e As Char) As Boolean
-        Return Char.IsNumber(e)
+    Friend Shared Function IsNumberChar(ByVal c As Char) As Boolean
+        Return Char.IsNumber(c)
     End Function
-    Friend Shared Function IsPunctuationChar(ByVal e As Char) As Boolean
-        Return Char.IsPunctuation(e)
+    Friend Shared Function IsPunctuationChar(ByVal c As Char) As Boolean
+        Return Char.IsPunctuation(c)
     End Function
-    Friend Shared Function IsSeparatorChar(ByVal e As Char) As Boolean
-        Return Char.IsSeparator(e)
+    Friend Shared Function IsSeparatorChar(ByVal c As Char) As Boolean
+        Return Char.IsSeparator(c)
     End Function
-    Friend Shared Function IsSymbolChar(ByVal e As Char) As Boolean
-        Return Char.IsSymbol(e)
+    Friend Shared Function IsSymbolChar(ByVal c As Char) As Boolean
+        Return Char.IsSymbol(c)
     End Function
-    Friend Shared Function IsUpperChar(ByVal e As Char) As Boolean
-        Return Char.IsUpper(e)
+    Friend Shared Function IsUpperChar(ByVal c As Char) As Boolean
+        Return Char.IsUpper(c)
     End Function
-    Friend Shared Function IsWhiteSpaceChar(ByVal e As Char) As Boolean
-        Return Char.IsWhiteSpace(e)
+    Friend Shared Function IsWhiteSpaceChar(ByVal c As Char) As Boolean
+        Return Char.IsWhiteSpace(c)
     End Function
-    Friend Shared Function ConcatText(ByVal e As Object, ByVal o As Object) As Object
-        Return String.Concat(DirectCast(e, String), DirectCast(o, String))
+    Friend Shared Function ConcatText(ByVal first As Object, ByVal second As Object) As Object
+        Return String.Concat(DirectCast(first, String), DirectCast(second, String))
     End Function
-    Friend Shared Function SplitText(ByVal e As Object,
-        ByVal o As Object) As Object
-        Return DirectCast(e, String).Split(DirectCast(o, Char()))
+    Friend Shared Function SplitText(ByVal text As Object,
+        ByVal separators As Object) As Object
+        Return DirectCast(text, String).Split(DirectCast(separators, Char()))
     End Function
-    Friend Shared Function ParseNumber(ByVal e As Object) As Double
+    Friend Shared Function ParseNumber(ByVal value As Object) As Double
         ' Val stops at the first character it cannot read as part of a number and returns 0 for an
         ' empty string.
-        Return Val(DirectCast(e, String))
+        Return Val(DirectCast(value, String))
     End Function
 End Class
 End Namespace
