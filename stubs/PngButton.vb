@@ -1,6 +1,5 @@
 ' Stand-in for an outside image button: a flat WinForms button that shows its normal, hover,
-' pressed or disabled image. Each setting has the names its callers use, and the obfuscated
-' setter methods (mwu, mww, mws, mxa, mwy, mwq) set the same settings.
+' pressed or disabled image. Each setting has the names its callers use.
 Namespace dp
     Friend Class PngButton
         Inherits Button
@@ -89,25 +88,6 @@ Namespace dp
                 TransparentColor = value
             End Set
         End Property
-
-        Public Sub mwu(ByVal value As Image)
-            NormalImage = value
-        End Sub
-        Public Sub mww(ByVal value As String)
-            Caption = value
-        End Sub
-        Public Sub mws(ByVal value As Image)
-            HoverImage = value
-        End Sub
-        Public Sub mxa(ByVal value As Integer)
-            Alpha = value
-        End Sub
-        Public Sub mwy(ByVal value As Color)
-            TransparentColor = value
-        End Sub
-        Public Sub mwq(ByVal value As Image)
-            DisabledImage = value
-        End Sub
 
         Private Sub ShowImage(ByVal picture As Image)
             If picture IsNot Nothing Then Image = picture

@@ -40,12 +40,12 @@ Partial Class AboutForm
         Me.PngButton1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PngButton1.BackColor = System.Drawing.Color.Transparent
         Me.PngButton1.BackgroundImage = AppResources.ImageResources.LoadBitmap1518()
-        Me.PngButton1.mwu(AppResources.ImageResources.LoadBitmap1586())
-        Me.PngButton1.mww("")
-        Me.PngButton1.mws(AppResources.ImageResources.LoadBitmap1552())
-        Me.PngButton1.mxa(255)
-        Me.PngButton1.mwy(System.Drawing.Color.White)
-        Me.PngButton1.mwq(AppResources.ImageResources.LoadBitmap1518())
+        Me.PngButton1.NormalImage = AppResources.ImageResources.LoadBitmap1586()
+        Me.PngButton1.Caption = ""
+        Me.PngButton1.HoverImage = AppResources.ImageResources.LoadBitmap1552()
+        Me.PngButton1.Alpha = 255
+        Me.PngButton1.TransparentColor = System.Drawing.Color.White
+        Me.PngButton1.DisabledImage = AppResources.ImageResources.LoadBitmap1518()
         Me.PngButton1.Location = New System.Drawing.Point(452, 0)
         Me.PngButton1.Name = "PngButton1"
         Me.PngButton1.Size = New System.Drawing.Size(43, 23)

@@ -79,12 +79,12 @@ Partial Class PanelEditorControl
         '
         Me.PngButton1.BackColor = System.Drawing.Color.Transparent
         Me.PngButton1.BackgroundImage = AppResources.ImageResources.LoadBitmap1694()
-        Me.PngButton1.mwu(AppResources.ImageResources.LoadBitmap1694())
-        Me.PngButton1.mww("")
-        Me.PngButton1.mws(AppResources.ImageResources.LoadBitmap1714())
-        Me.PngButton1.mxa(255)
-        Me.PngButton1.mwy(System.Drawing.Color.White)
-        Me.PngButton1.mwq(AppResources.ImageResources.LoadBitmap1694())
+        Me.PngButton1.NormalImage = AppResources.ImageResources.LoadBitmap1694()
+        Me.PngButton1.Caption = ""
+        Me.PngButton1.HoverImage = AppResources.ImageResources.LoadBitmap1714()
+        Me.PngButton1.Alpha = 255
+        Me.PngButton1.TransparentColor = System.Drawing.Color.White
+        Me.PngButton1.DisabledImage = AppResources.ImageResources.LoadBitmap1694()
         Me.PngButton1.Cursor = System.Windows.Forms.Cursors.Hand
         Me.PngButton1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PngButton1.Location = New System.Drawing.Point(0, 0)

@@ -97,12 +97,12 @@ Partial Class RecordBrowserForm
         'PngButton1
         '
         Me.PngButton1.BackColor = System.Drawing.Color.Transparent
-        Me.PngButton1.mwu(Nothing)
-        Me.PngButton1.mww("")
-        Me.PngButton1.mws(Nothing)
-        Me.PngButton1.mxa(255)
-        Me.PngButton1.mwy(System.Drawing.Color.White)
-        Me.PngButton1.mwq(Nothing)
+        Me.PngButton1.NormalImage = Nothing
+        Me.PngButton1.Caption = ""
+        Me.PngButton1.HoverImage = Nothing
+        Me.PngButton1.Alpha = 255
+        Me.PngButton1.TransparentColor = System.Drawing.Color.White
+        Me.PngButton1.DisabledImage = Nothing
         Me.PngButton1.Location = New System.Drawing.Point(641, 0)
         Me.PngButton1.Name = "PngButton1"
         Me.PngButton1.Size = New System.Drawing.Size(45, 30)
