@@ -104,7 +104,7 @@ Namespace App.Controls
 
         Friend Event Activated As EventHandler
 
-        Private Sub us_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Private Sub SelectableImageControl_Load(sender As Object, e As EventArgs) Handles Me.Load
             ' Double buffering keeps the background swaps from flickering.
             SetStyle(ControlStyles.AllPaintingInWmPaint, True)
             SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
@@ -115,7 +115,7 @@ Namespace App.Controls
         ''' Label1 covers the whole control, so its mouse events are handled here too. Otherwise the
         ''' hover and press images would never show.
         ''' </summary>
-        Private Sub us_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown
+        Private Sub SelectableImageControl_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown
             Me.BackgroundImage = PressedImage
             ' Screen position of the control's top-left corner, taken as cursor position minus the
             ' click offset. Label1 fills the control from (0,0), so e.X and e.Y mean the same
@@ -125,7 +125,7 @@ Namespace App.Controls
             mousePoint.Y = (System.Windows.Forms.Cursor.Position.Y - e.Y)
         End Sub
 
-        Private Sub us_MouseEnter(sender As Object, e As EventArgs) Handles Me.MouseEnter, Label1.MouseEnter
+        Private Sub SelectableImageControl_MouseEnter(sender As Object, e As EventArgs) Handles Me.MouseEnter, Label1.MouseEnter
             isMouseOn = True
             If Not re_selected Then
                 Me.BackgroundImage = HoverImage
@@ -133,7 +133,7 @@ Namespace App.Controls
                 Me.BackgroundImage = SelectedImage
             End If
         End Sub
-        Private Sub us_MouseLeave(sender As Object, e As EventArgs) Handles Me.MouseLeave, Label1.MouseLeave
+        Private Sub SelectableImageControl_MouseLeave(sender As Object, e As EventArgs) Handles Me.MouseLeave, Label1.MouseLeave
             isMouseOn = False
             If Not re_selected Then
                 Me.BackgroundImage = DefaultImage
@@ -143,7 +143,7 @@ Namespace App.Controls
                 Label1.ForeColor = Color.White
             End If
         End Sub
-        Private Sub us_MouseUp(sender As Object, e As MouseEventArgs) Handles Me.MouseUp, Label1.MouseUp
+        Private Sub SelectableImageControl_MouseUp(sender As Object, e As MouseEventArgs) Handles Me.MouseUp, Label1.MouseUp
             ' A release outside the tile leaves the pressed image in place. Only MouseLeave
             ' restores it.
             If Not MouseIsOn() Then Return
@@ -157,29 +157,29 @@ Namespace App.Controls
         End Sub
 
         Private Function MouseIsOn() As Boolean
-            Dim re As Boolean
+            Dim inside As Boolean
             Dim mouse As Point = System.Windows.Forms.Cursor.Position
             ' Edges are inclusive. With the stored origin at 480 and Width 130, a release at
             ' screen X 610 (offset 130) still counts as inside.
-            Dim xsign As Boolean = ((mouse.X - mousePoint.X) >= 0) And ((mouse.X - mousePoint.X) <= Me.Width)
-            If xsign Then
-                Dim ysign As Boolean = ((mouse.Y - mousePoint.Y) >= 0) And ((mouse.Y - mousePoint.Y) <= Me.Height)
-                If ysign Then
-                    re = True
+            Dim insideX As Boolean = ((mouse.X - mousePoint.X) >= 0) And ((mouse.X - mousePoint.X) <= Me.Width)
+            If insideX Then
+                Dim insideY As Boolean = ((mouse.Y - mousePoint.Y) >= 0) And ((mouse.Y - mousePoint.Y) <= Me.Height)
+                If insideY Then
+                    inside = True
                 Else
-                    re = False
+                    inside = False
                 End If
             Else
-                re = False
+                inside = False
             End If
-            Return re
+            Return inside
         End Function
 
         ''' <summary>
         ''' Text and colour are applied only while painting, so the caption and colour setters call
         ''' Refresh. A selected or hovered tile always shows white text.
         ''' </summary>
-        Private Sub us_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
+        Private Sub SelectableImageControl_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
             If re_selected Or isMouseOn Then
                 Label1.ForeColor = Color.White
             Else
@@ -196,7 +196,7 @@ Namespace App.Controls
             RaiseEvent Activated(sender, e)
         End Sub
 
-        Private Sub us_MouseClick(sender As Object, e As MouseEventArgs) Handles Me.MouseClick
+        Private Sub SelectableImageControl_MouseClick(sender As Object, e As MouseEventArgs) Handles Me.MouseClick
             RaiseEvent Activated(sender, e)
         End Sub
 

@@ -10,16 +10,16 @@ Class SplitView
     ''' <summary>
     ''' 主标题内容
     ''' </summary>
-    Dim _Text As String = ""
+    Dim _Title As String = ""
     ''' <summary>
     ''' 次标题内容
     ''' </summary>
-    Dim _Memo1 As String = ""
-    Dim _Memo2 As String = ""
-    Dim _BackColor As Color = Color.White
-    Dim _ProgressValue As Integer = 255
+    Dim _Subtitle As String = ""
+    Dim _Footer As String = ""
+    Dim _TintColor As Color = Color.White
+    Dim _Alpha As Integer = 255
 
-    Dim _MoveWindow As Point
+    Dim _PressOrigin As Point
 
     Public Property NormalImage As Image
         Get
@@ -70,53 +70,53 @@ Class SplitView
 
     Public Property Title As String
         Get
-            Return _Text
+            Return _Title
         End Get
         Set(value As String)
-            _Text = value
-            Label1.Text = _Text
+            _Title = value
+            Label1.Text = _Title
             Refresh()
         End Set
     End Property
 
     Public Property Subtitle As String
         Get
-            Return _Memo1
+            Return _Subtitle
         End Get
         Set(value As String)
-            _Memo1 = value
-            Label2.Text = _Memo1
+            _Subtitle = value
+            Label2.Text = _Subtitle
             Refresh()
         End Set
     End Property
 
     Public Property Footer As String
         Get
-            Return _Memo2
+            Return _Footer
         End Get
         Set(value As String)
-            _Memo2 = value
-            Label3.Text = _Memo2
+            _Footer = value
+            Label3.Text = _Footer
             Refresh()
         End Set
     End Property
 
     Public Property TintColor As Color
         Get
-            Return _BackColor
+            Return _TintColor
         End Get
         Set(value As Color)
-            _BackColor = value
+            _TintColor = value
             Refresh()
         End Set
     End Property
 
     Public Property Alpha As Integer
         Get
-            Return _ProgressValue
+            Return _Alpha
         End Get
         Set(value As Integer)
-            _ProgressValue = value
+            _Alpha = value
             Refresh()
         End Set
     End Property
@@ -132,27 +132,27 @@ Class SplitView
     ''' Pressing shows DisabledImage and stores the screen position of this control's top-left
     ''' corner, whichever child label or panel was pressed, as IsCursorInside measures from it.
     ''' </summary>
-    Private Sub HideBorderButton_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown, Label1.MouseDown, Panel2.MouseDown, Label2.MouseDown, Label3.MouseDown
+    Private Sub SplitView_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown, Label1.MouseDown, Panel2.MouseDown, Label2.MouseDown, Label3.MouseDown
         BackgroundImage = DisabledImage
-        _MoveWindow.X = PointToScreen(Point.Empty).X
-        _MoveWindow.Y = PointToScreen(Point.Empty).Y
+        _PressOrigin.X = PointToScreen(Point.Empty).X
+        _PressOrigin.Y = PointToScreen(Point.Empty).Y
     End Sub
 
     ''' <summary>
     ''' Entering shows PressedImage, and leaving shows HoverImage.
     ''' </summary>
-    Private Sub hide_MouseEnter(sender As Object, e As System.EventArgs) Handles MyBase.MouseEnter, Label1.MouseEnter, Panel2.MouseEnter, Label2.MouseEnter, Label3.MouseEnter
+    Private Sub SplitView_MouseEnter(sender As Object, e As System.EventArgs) Handles MyBase.MouseEnter, Label1.MouseEnter, Panel2.MouseEnter, Label2.MouseEnter, Label3.MouseEnter
         BackgroundImage = PressedImage
     End Sub
 
-    Private Sub hide_MouseLeave(sender As Object, e As System.EventArgs) Handles MyBase.MouseLeave, Label1.MouseLeave, Panel2.MouseLeave, Label2.MouseLeave, Label3.MouseLeave
+    Private Sub SplitView_MouseLeave(sender As Object, e As System.EventArgs) Handles MyBase.MouseLeave, Label1.MouseLeave, Panel2.MouseLeave, Label2.MouseLeave, Label3.MouseLeave
         BackgroundImage = HoverImage
     End Sub
 
     ''' <summary>
     ''' When released outside, DisabledImage stays until the next enter or leave.
     ''' </summary>
-    Private Sub BottomControl_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp, Label1.MouseUp, Panel2.MouseUp, Label2.MouseUp, Label3.MouseUp
+    Private Sub SplitView_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp, Label1.MouseUp, Panel2.MouseUp, Label2.MouseUp, Label3.MouseUp
         If IsCursorInside() Then
             BackgroundImage = PressedImage
         End If
@@ -165,9 +165,9 @@ Class SplitView
     ''' </summary>
     Private Function IsCursorInside() As Boolean
         Dim p As Point = MousePosition
-        Dim insideX As Boolean = p.X - _MoveWindow.X >= 0 And p.X - _MoveWindow.X <= Width
+        Dim insideX As Boolean = p.X - _PressOrigin.X >= 0 And p.X - _PressOrigin.X <= Width
         If insideX Then
-            If p.Y - _MoveWindow.Y >= 0 And p.Y - _MoveWindow.Y <= Height Then
+            If p.Y - _PressOrigin.Y >= 0 And p.Y - _PressOrigin.Y <= Height Then
                 Return True
             Else
                 Return False
