@@ -13,15 +13,15 @@ Friend Class ExitConfirmationForm
     ''' Paints the header as a gradient with a border and draws the form's Text as the title.
     ''' Changing Text changes the header.
     ''' </summary>
-    Private Sub Paint2(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
-        Dim p As Graphics = e.Graphics
+    Private Sub Panel1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
+        Dim g As Graphics = e.Graphics
         Dim pen As Pen = New Pen(Color.FromArgb(96, 155, 173), 1)
         ' The height is not reduced by one, so the bottom edge of the border falls outside the
         ' panel and is clipped. Panel2's top border then forms the single line between header and
         ' body.
         Dim rec As Rectangle = New Rectangle(0, 0, Panel1.Width - 1, Panel1.Height)
         Dim br As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(rec, Color.FromArgb(166, 197, 227), Color.FromArgb(245, 251, 251), Drawing2D.LinearGradientMode.BackwardDiagonal)
-        With p
+        With g
             .Clear(Color.FromArgb(250, 250, 250))
             .CompositingMode = Drawing2D.CompositingMode.SourceOver
             .CompositingQuality = Drawing2D.CompositingQuality.HighQuality
@@ -48,12 +48,12 @@ Friend Class ExitConfirmationForm
         pen.Dispose()
         br1.Dispose()
     End Sub
-    Private Sub Paint3(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
-        Dim p As Graphics = e.Graphics
+    Private Sub Panel2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
+        Dim g As Graphics = e.Graphics
         Dim pen As Pen = New Pen(Color.FromArgb(96, 155, 173), 1)
         Dim rec As Rectangle = New Rectangle(0, 0, Panel2.Width - 1, Panel2.Height - 1)
         Dim br As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(rec, Color.FromArgb(166, 197, 227), Color.FromArgb(245, 251, 251), Drawing2D.LinearGradientMode.BackwardDiagonal)
-        With p
+        With g
             .Clear(Color.FromArgb(250, 250, 250))
             .CompositingMode = Drawing2D.CompositingMode.SourceOver
             .CompositingQuality = Drawing2D.CompositingQuality.HighQuality
@@ -94,8 +94,7 @@ Friend Class ExitConfirmationForm
 
     Private Sub Panel1_MouseDown(sender As Object, e As MouseEventArgs) Handles Panel1.MouseDown
         ' Dragging starts only with the left button and only while the window is not maximized.
-        Dim canMove As Boolean = (e.Button = System.Windows.Forms.MouseButtons.Left And Me.WindowState <> FormWindowState.Maximized)
-        If canMove = True Then
+        If e.Button = System.Windows.Forms.MouseButtons.Left And Me.WindowState <> FormWindowState.Maximized Then
             Call StartDrag()
         End If
     End Sub

@@ -10,12 +10,11 @@ Partial Class GradientPanelForm
     '使用无边框后，窗体无法移动，通过一下代码可以实现窗体移动
     Private Sub Panel_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel1.MouseDown
         ' A maximized window is not dragged, and only the left button starts a drag.
-        Dim moveForm As Boolean = e.Button = System.Windows.Forms.MouseButtons.Left And Not (Me.WindowState = FormWindowState.Maximized)
-        If moveForm Then
-            Call DrawTitle()
+        If e.Button = System.Windows.Forms.MouseButtons.Left And Not (Me.WindowState = FormWindowState.Maximized) Then
+            Call StartDrag()
         End If
     End Sub
-    Private Sub DrawTitle()
+    Private Sub StartDrag()
         '调用系统的API组建使窗体可以移动
         SkinControls.NativeMethods.ReleaseCapture()
         ' &HA1 is WM_NCLBUTTONDOWN and 2 is HTCAPTION, so Windows treats the press as one on a
@@ -56,7 +55,7 @@ Partial Class GradientPanelForm
 
     End Sub
     Private Sub Panel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
-        Dim g As Graphics = CType(e.Graphics, Graphics)
+        Dim g As Graphics = e.Graphics
         '创建画笔
         Dim p As New Pen(Color.FromArgb(96, 155, 173), 1)
         ' Only the width is reduced here, so the right border line stays visible inside the panel.
