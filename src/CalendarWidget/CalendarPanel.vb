@@ -35,9 +35,9 @@ Partial Class CalendarPanel
             Label1.Text = value
         End Set
     End Property
-    Private Sub Panel1_Paint(ByVal e As Object, ByVal o As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
+    Private Sub Panel1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
         Dim g As Graphics
-        g = o.Graphics
+        g = e.Graphics
 
         Dim oPen As Pen
         oPen = New Pen(OwendColor, 1)
@@ -71,7 +71,7 @@ Partial Class CalendarPanel
     ''' draw. Exceptions are swallowed and that text is simply missing. The date is read at every
     ''' paint, and nothing here triggers a repaint when the day changes.
     ''' </summary>
-    Private Sub Panel2_Paint_mz(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
+    Private Sub Panel2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
         Dim gfx = e.Graphics
 
         Try
@@ -84,8 +84,8 @@ Partial Class CalendarPanel
             InfoFormat1.Alignment = StringAlignment.Center
             InfoFormat1.LineAlignment = StringAlignment.Center
             Dim rc As RectangleF = New RectangleF(xlirun, ylirun, LirunSize.Width, LirunSize.Height)
-            Using redBrush As SolidBrush = New SolidBrush(Color.Black)
-                gfx.DrawString(MonthCaption(), New Font("微软雅黑", 18, FontStyle.Bold), redBrush, rc, InfoFormat1)
+            Using textBrush As SolidBrush = New SolidBrush(Color.Black)
+                gfx.DrawString(MonthCaption(), New Font("微软雅黑", 18, FontStyle.Bold), textBrush, rc, InfoFormat1)
             End Using
         Catch ex As Exception
         End Try
@@ -101,8 +101,8 @@ Partial Class CalendarPanel
             InfoFormat1.Alignment = StringAlignment.Center
             InfoFormat1.LineAlignment = StringAlignment.Center
             Dim rc As RectangleF = New RectangleF(x, y, d.Width, d.Height)
-            Using redBrush As SolidBrush = New SolidBrush(Color.Black)
-                gfx.DrawString(Now.Day.ToString(), New Font("微软雅黑", 40, FontStyle.Bold), redBrush, rc, InfoFormat1)
+            Using textBrush As SolidBrush = New SolidBrush(Color.Black)
+                gfx.DrawString(Now.Day.ToString(), New Font("微软雅黑", 40, FontStyle.Bold), textBrush, rc, InfoFormat1)
             End Using
         Catch ex As Exception
         End Try
@@ -117,8 +117,8 @@ Partial Class CalendarPanel
             InfoFormat1.Alignment = StringAlignment.Center
             InfoFormat1.LineAlignment = StringAlignment.Center
             Dim rc As RectangleF = New RectangleF(xlirun, ylirun, LirunSize.Width, LirunSize.Height)
-            Using redBrush As SolidBrush = New SolidBrush(Color.Black)
-                gfx.DrawString(Now.DayOfWeek.ToString(), New Font("微软雅黑", 15, FontStyle.Bold), redBrush, rc, InfoFormat1)
+            Using textBrush As SolidBrush = New SolidBrush(Color.Black)
+                gfx.DrawString(Now.DayOfWeek.ToString(), New Font("微软雅黑", 15, FontStyle.Bold), textBrush, rc, InfoFormat1)
             End Using
         Catch ex As Exception
         End Try
@@ -161,7 +161,7 @@ Partial Class CalendarPanel
     ''' <summary>
     ''' Text positions depend on the panel size, so a resize must repaint the whole control.
     ''' </summary>
-    Private Sub Panel2_Resize(ByVal e As Object, ByVal o As System.EventArgs) Handles Panel2.Resize
+    Private Sub Panel2_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel2.Resize
         Refresh()
     End Sub
 End Class

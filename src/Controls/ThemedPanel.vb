@@ -111,7 +111,7 @@ End Sub
 
 <System.Diagnostics.DebuggerStepThrough()> _
 Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-Dim r As GraphicsPath, m As Matrix, x As Integer, y As Integer, f As Boolean, showBar As Boolean, pts() As Point, crossPts() As Point, w As Rectangle
+Dim path As GraphicsPath, matrix As Matrix, x As Integer, y As Integer, showBar As Boolean, pts() As Point, crossPts() As Point, w As Rectangle
 pts = {New Point(0, 0), New Point(11, 0),
 	New Point(5, 6)}
 crossPts = {New Point(0, 0), New Point(2, 0),
@@ -122,13 +122,12 @@ crossPts = {New Point(0, 0), New Point(2, 0),
 	New Point(0, 8), New Point(4, 4)}
 w = New Rectangle()
 w.Size = New Size(Me.Width - 1, Me.Height - 1)
-f = Me._isHovering
-If f Then
+If Me._isHovering Then
 	e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
 	e.Graphics.SmoothingMode = SmoothingMode.Default
 End If
-r = New GraphicsPath()
-m = New Matrix()
+path = New GraphicsPath()
+matrix = New Matrix()
 ' Centres the 11-pixel glyph; CInt rounds halves to even, so Width 20 gives (9/2)=4.5 -> 4 and
 ' Width 21 gives 5.
 x = CInt((Me.Width - 11) / 2)
@@ -138,23 +137,23 @@ y = CInt((Me.Height - 11) / 2 + 1)
 showBar = (Me._state = ThemeState.Hover)
 If showBar Then
 	e.Graphics.FillRectangle(New SolidBrush(Me.ForeColor), x, y, 11, 2)
-	r.AddPolygon(pts)
+	path.AddPolygon(pts)
 	' The bar fills rows y and y+1, so the arrow starts one blank row lower at y+3 and its tip
 	' ends at y+9.
-	m.Translate(x, y + 3)
-	r.Transform(m)
-	e.Graphics.FillPolygon(New SolidBrush(Me.ForeColor), r.PathPoints)
+	matrix.Translate(x, y + 3)
+	path.Transform(matrix)
+	e.Graphics.FillPolygon(New SolidBrush(Me.ForeColor), path.PathPoints)
 Else
-	r.AddPolygon(crossPts)
-	m.Translate(x, y)
-	r.Transform(m)
+	path.AddPolygon(crossPts)
+	matrix.Translate(x, y)
+	path.Transform(matrix)
 	' The outline is drawn as well as filled so the polygon's right and bottom edge pixels are
 	' also painted.
-	e.Graphics.DrawPolygon(New Pen(Me.ForeColor), r.PathPoints)
-	e.Graphics.FillPolygon(New SolidBrush(Me.ForeColor), r.PathPoints)
+	e.Graphics.DrawPolygon(New Pen(Me.ForeColor), path.PathPoints)
+	e.Graphics.FillPolygon(New SolidBrush(Me.ForeColor), path.PathPoints)
 End If
-r.Dispose()
-m.Dispose()
+path.Dispose()
+matrix.Dispose()
 End Sub
 
 Private Sub ThemedPanel_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseEnter
