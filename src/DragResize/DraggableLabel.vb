@@ -20,17 +20,15 @@ Namespace DragResize
 
         Private clicked, resizing As Boolean
         Private lastX, lastY As Short
-        Private move_lbl As ToolStripMenuItem
+        Private removeItem As ToolStripMenuItem
         Private lbl_menu As ContextMenuStrip
         Public Host As Object
-        Private lbl_location As DragZone
+        Private lbl_zone As DragZone
 
         Private Sub DraggableLabel_MouseDown(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.MouseEventArgs)
 
-            Dim is_left As Boolean = (e.Button = Windows.Forms.MouseButtons.Left)
-
-            If is_left Then
+            If e.Button = Windows.Forms.MouseButtons.Left Then
                 lastX = CShort(e.X)
                 lastY = CShort(e.Y)
                 clicked = False
@@ -48,7 +46,7 @@ Namespace DragResize
 
         End Sub
 
-        Private Sub Label1_MouseMove(ByVal sender As Object, _
+        Private Sub DraggableLabel_MouseMove(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.MouseEventArgs)
 
             If Me.Zone = DragZone.None Then
@@ -94,12 +92,10 @@ Namespace DragResize
 
         End Sub
 
-        Private Sub Label1_MouseUp(ByVal sender As Object, _
+        Private Sub DraggableLabel_MouseUp(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.MouseEventArgs)
 
-            Dim is_left As Boolean = (e.Button = Windows.Forms.MouseButtons.Left)
-
-            If is_left Then
+            If e.Button = Windows.Forms.MouseButtons.Left Then
                 clicked = False
                 resizing = False
                 ' This also resets the cursor to SizeAll.
@@ -114,15 +110,15 @@ Namespace DragResize
             ' Add any initialization after the InitializeComponent() call.
 
             AddHandler Me.MouseDown, AddressOf Me.DraggableLabel_MouseDown
-            AddHandler Me.MouseMove, AddressOf Me.Label1_MouseMove
-            AddHandler Me.MouseUp, AddressOf Me.Label1_MouseUp
-            ' Registered after Label1_MouseMove, so each move is handled with the zone found on
-            ' the previous event.
+            AddHandler Me.MouseMove, AddressOf Me.DraggableLabel_MouseMove
+            AddHandler Me.MouseUp, AddressOf Me.DraggableLabel_MouseUp
+            ' Registered after DraggableLabel_MouseMove, so each move is handled with the zone found
+            ' on the previous event.
             AddHandler Me.MouseMove, AddressOf Me.UpdateZone_MouseMove
 
             lbl_menu = New ContextMenuStrip
 
-            lbl_location = DragZone.None
+            lbl_zone = DragZone.None
 
             Me.BackColor = Color.Tomato
             Me.Cursor = Cursors.SizeAll
@@ -131,29 +127,29 @@ Namespace DragResize
             Me.Size = New System.Drawing.Size(130, 25)
             Me.TextAlign = ContentAlignment.MiddleLeft
 
-            move_lbl = New ToolStripMenuItem
-            move_lbl.Name = "move_lbl"
-            move_lbl.Text = "移除Lable"
+            removeItem = New ToolStripMenuItem
+            removeItem.Name = "move_lbl"
+            removeItem.Text = "移除Lable"
             lbl_menu.Items.Clear()
-            AddHandler move_lbl.Click, AddressOf Me.move_click
-            lbl_menu.Items.Add(move_lbl)
+            AddHandler removeItem.Click, AddressOf Me.removeItem_Click
+            lbl_menu.Items.Add(removeItem)
             Me.ContextMenuStrip = lbl_menu
 
             Me.AutoSize = False
 
         End Sub
 
-        Private Sub move_click(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub removeItem_Click(ByVal sender As Object, ByVal e As EventArgs)
             Me.Text = "" '将文本清空
             Me.Dispose()
         End Sub
 
         Public Property Zone() As DragZone
             Get
-                Return lbl_location
+                Return lbl_zone
             End Get
             Set(ByVal value As DragZone)
-                lbl_location = value
+                lbl_zone = value
 
                 Select Case value
                     Case DragZone.Left

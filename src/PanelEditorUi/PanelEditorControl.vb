@@ -18,7 +18,7 @@ Friend Class PanelEditorControl
 
     '以下模拟 TextBox
     Private Sub MyTextBox1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyTextBox1.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             ' Marks Enter as handled so the text box does not process the carriage return itself.
             e.Handled = True
             '由于上面处理了回车键

@@ -83,7 +83,7 @@ Friend Class ProgressPanel
             Return Me.ProgressIndicator1.Percentage
         End Get
         Set(value As Single)
-            Me.ProgressIndicator1.Percentage = Convert.ToSingle(value)
+            Me.ProgressIndicator1.Percentage = value
         End Set
     End Property
     ''' <summary>
@@ -159,13 +159,12 @@ Friend Class ProgressPanel
 
     End Sub
     Private Sub ProgressPanel_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
-        Dim paintGraphics As Graphics = e.Graphics
+        Dim g As Graphics = e.Graphics
         Dim mypen As New Pen(Color.FromArgb(96, 155, 173), 1)
         ' The width and height are reduced by one so the border's right and bottom edges stay
         ' inside the control, e.g. 270 x 82 for 271 x 83.
         Dim thisRect As Rectangle = New Rectangle(0, 0, Me.Width - 1, Me.Height - 1)
         Dim lgBrush As New LinearGradientBrush(thisRect, Color.FromArgb(166, 197, 227), Color.FromArgb(245, 251, 251), LinearGradientMode.BackwardDiagonal)
-        Dim g As Graphics = paintGraphics
         '方式一：简约纯色
         g.Clear(Color.FromArgb(250, 250, 250))
         g.CompositingMode = CompositingMode.SourceOver
