@@ -202,7 +202,7 @@ Namespace App.Dialogs
         ''' width is the maximum layout width in pixels. Longer text wraps, and the height grows
         ''' with the number of lines.
         ''' </summary>
-        Friend Shared Function MeasureString2(ByVal target As Object, ByVal text As Object, ByVal fnt As Object, ByVal width As Integer) As SizeF
+        Friend Shared Function MeasureString(ByVal target As Object, ByVal text As Object, ByVal fnt As Object, ByVal width As Integer) As SizeF
             Return DirectCast(target, Graphics).MeasureString(DirectCast(text, String), DirectCast(fnt, Font), width)
         End Function
 

@@ -194,7 +194,7 @@ Namespace App.Dialogs
             Dim measured As SizeF
             Dim result As Size
             g = DirectCast(CreateGraphicsContext(ReadWinMsg()), Graphics)
-            measured = MeasureString2(g, text, fnt, width)
+            measured = MeasureString(g, text, fnt, width)
             DisposeGraphics(g)
             result = New Size(ToShort(measured.Width + 100.0F), ToShort(measured.Height))
             Return result
