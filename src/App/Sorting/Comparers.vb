@@ -17,13 +17,10 @@ Friend Class CellValueComparer
     End Sub
 
     Public Function Compare(x As Object, y As Object) As Integer Implements System.Collections.IComparer.Compare
-        Dim codeX As CustomGridRow = CType(x, CustomGridRow)
-        Dim codey As CustomGridRow = CType(y, CustomGridRow)
-        Dim returnVal As Integer
+        Dim rowX As CustomGridRow = CType(x, CustomGridRow)
+        Dim rowY As CustomGridRow = CType(y, CustomGridRow)
 
-        returnVal = String.Compare(codeX.Cells(columnIndex).Value.ToString(), codey.Cells(columnIndex).Value.ToString()) * If(sortOrder = ListSortDirection.Ascending, 1, -1)
-
-        Return returnVal
+        Return String.Compare(rowX.Cells(columnIndex).Value.ToString(), rowY.Cells(columnIndex).Value.ToString()) * If(sortOrder = ListSortDirection.Ascending, 1, -1)
     End Function
 End Class
 End Namespace
@@ -46,10 +43,8 @@ Friend Class DataRowComparer
     Public Function Compare(x As Object, y As Object) As Integer Implements System.Collections.IComparer.Compare
         Dim a As DataRow = CType(x, DataRow)
         Dim b As DataRow = CType(y, DataRow)
-        Dim returnVal As Integer
 
-        returnVal = String.Compare(a.Item(columnIndex).ToString(), b.Item(columnIndex).ToString()) * If(sortOrder = ListSortDirection.Ascending, 1, -1)
-        Return returnVal
+        Return String.Compare(a.Item(columnIndex).ToString(), b.Item(columnIndex).ToString()) * If(sortOrder = ListSortDirection.Ascending, 1, -1)
 
     End Function
 End Class
