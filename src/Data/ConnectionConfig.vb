@@ -14,7 +14,7 @@ Namespace ad
         ''' <summary>The account server's connector.</summary>
         Public Shared ReadOnly djo As New DatabaseConnector(ConnectionKind.MySql)
 
-        ''' <summary>The local data file's connector; Connector, Database and djp are this one instance.</summary>
+        ''' <summary>The local data file's connector; Connector and Database are this one instance.</summary>
         Public Shared ReadOnly Connector As New DatabaseConnector(ConnectionKind.Acess)
 
         ''' <summary>Opens the local data file (the path and password ExportApp.ExportForm names).</summary>
@@ -23,12 +23,6 @@ Namespace ad
         End Sub
 
         Public Shared ReadOnly Property Database As DatabaseConnector
-            Get
-                Return Connector
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property djp As DatabaseConnector
             Get
                 Return Connector
             End Get
@@ -48,11 +42,6 @@ Namespace ad
             Return System.IO.File.Exists(path)
         End Function
 
-        ''' <summary>Named the other way round by its caller: True when the file exists.</summary>
-        Public Shared Function IsBlank(ByVal path As String) As Boolean
-            Return FileExists(path)
-        End Function
-
         ''' <summary>Copies the data file; BackupFile, CopyFile and ExportDatabase are the same.</summary>
         Public Shared Sub BackupDatabase(ByVal source As String, ByVal target As String)
             System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(target)))
@@ -70,11 +59,6 @@ Namespace ad
         Public Shared Sub ExportDatabase(ByVal source As String, ByVal target As String)
             BackupDatabase(source, target)
         End Sub
-
-        ''' <summary>Decrypt under the name its caller uses; the second argument is the key.</summary>
-        Public Shared Function AppendText(ByVal cipher As String, ByVal key As String) As String
-            Return Decrypt(cipher, key)
-        End Function
 
         ''' <summary>Inverse of dkj. An empty text, or one that dkj did not make with this key, gives "".</summary>
         Public Shared Function Decrypt(ByVal cipher As String, ByVal key As String) As String

@@ -40,11 +40,11 @@ Friend Class DatabaseConnector
         parameter4 = ""
         parameter5 = ""
 
-        parameter1 = ConnectionConfig.AppendText(parameter1, "")
-        parameter2 = ConnectionConfig.AppendText(parameter2, "")
-        parameter3 = ConnectionConfig.AppendText(parameter3, "")
-        parameter5 = ConnectionConfig.AppendText(parameter5, "")
-        parameter4 = ConnectionConfig.AppendText(parameter4, "")
+        parameter1 = ConnectionConfig.Decrypt(parameter1, "")
+        parameter2 = ConnectionConfig.Decrypt(parameter2, "")
+        parameter3 = ConnectionConfig.Decrypt(parameter3, "")
+        parameter5 = ConnectionConfig.Decrypt(parameter5, "")
+        parameter4 = ConnectionConfig.Decrypt(parameter4, "")
 
         ' Arguments are passed as parameter1 to parameter5 in that order, whatever order the
         ' fields were filled in above.
@@ -54,11 +54,11 @@ Friend Class DatabaseConnector
 #Region "数据库连接、关闭方法集"
 
     ''' <summary>
-    ''' Returns False early when IsBlank reports False for the path, and also for an unmatched
+    ''' Returns False early when the settings file does not exist, and also for an unmatched
     ''' serverType. True means only that settings were stored. Nothing is opened here.
     ''' </summary>
     Public Function ApplySqlSettings(ByVal settingsPath As Object) As Boolean
-        If Not ConnectionConfig.IsBlank(CStr(settingsPath)) Then
+        If Not ConnectionConfig.FileExists(CStr(settingsPath)) Then
             Return False
         End If
 
@@ -69,7 +69,7 @@ Friend Class DatabaseConnector
                 parameter2 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
                 parameter3 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
                 parameter5 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
-                parameter4 = ConnectionConfig.AppendText(IniInterop.ReadValue(CStr(settingsPath), "", "", ""), "")
+                parameter4 = ConnectionConfig.Decrypt(IniInterop.ReadValue(CStr(settingsPath), "", "", ""), "")
                 SqlStore.SetConnectionParameters(parameter1, parameter2, parameter3, parameter4, parameter5)
 
             Case ConnectionKind.MySql
@@ -77,7 +77,7 @@ Friend Class DatabaseConnector
                 parameter2 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
                 parameter3 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
                 parameter5 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
-                parameter4 = ConnectionConfig.AppendText(IniInterop.ReadValue(CStr(settingsPath), "", "", ""), "")
+                parameter4 = ConnectionConfig.Decrypt(IniInterop.ReadValue(CStr(settingsPath), "", "", ""), "")
                 MySqlStore.SetConnectionParameters(parameter1, parameter2, parameter3, parameter4, parameter5)
 
             Case ConnectionKind.Acess

@@ -8,7 +8,7 @@ Class RecordGateway
     ''' <param name="u_XMLPATH_NAME">SQL语句</param>
     Public Overloads Shared Function ReadTable(ByVal u_XMLPATH_NAME As Object) As DataTable
 
-        Dim xmlconn As OleDbConnection = ad.ConnectionConfig.djp.GetOleDbConnection()
+        Dim xmlconn As OleDbConnection = ad.ConnectionConfig.Connector.GetOleDbConnection()
         Dim xmlfilepath As String = CType(u_XMLPATH_NAME, String)
         Dim tableName As String = "XmlTable"
         Dim mydatatable As DataTable
@@ -62,7 +62,7 @@ Class RecordGateway
         Dim mycommand As OleDbCommand
         Dim mydatareader As OleDbDataReader
 
-        mycon = ad.ConnectionConfig.djp.GetOleDbConnection()
+        mycon = ad.ConnectionConfig.Connector.GetOleDbConnection()
         mysql = "select id from b002 where id = ?"
         '用来接收数据的：DataReader
         mycommand = New OleDbCommand(mysql, mycon)
@@ -92,7 +92,7 @@ Class RecordGateway
         Dim 读取器 As OleDbDataReader
 		Dim 行数据 As Boolean
         记录 = New Records.Record
-        连接 = ad.ConnectionConfig.djp.GetOleDbConnection()
+        连接 = ad.ConnectionConfig.Connector.GetOleDbConnection()
 		Sql = "SELECT * FROM 应收款记录  where 单号=?"
         命令 = New OleDbCommand(Sql, 连接)
         命令.Parameters.AddWithValue("单号", CType(e & "", String))
@@ -127,7 +127,7 @@ Class RecordGateway
 		Dim mycommand As OleDbCommand
 		mysql = "insert into b002 (id, mc, xh, bz) values (?, ?, ?, ?)"
 		myparams = New OleDbParameter() {New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar)}
-		mycon = ad.ConnectionConfig.djp.GetOleDbConnection()
+		mycon = ad.ConnectionConfig.Connector.GetOleDbConnection()
 		mycommand = New OleDbCommand(mysql, mycon)
 		If myparams IsNot Nothing Then
 			mycommand.Parameters.AddRange(myparams)
@@ -154,7 +154,7 @@ Class RecordGateway
 		Dim mycommand As OleDbCommand
 		mysql = "update b002 set id = ?, mc = ?, xh = ?, bz = ? where id = ?"
 		myparams = New OleDbParameter() {New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar), New OleDbParameter("", OleDbType.VarChar)}
-		mycon = ad.ConnectionConfig.djp.GetOleDbConnection()
+		mycon = ad.ConnectionConfig.Connector.GetOleDbConnection()
 		mycommand = New OleDbCommand(mysql, mycon)
 		If myparams IsNot Nothing Then
 			mycommand.Parameters.AddRange(myparams)
@@ -180,7 +180,7 @@ Class RecordGateway
 		Dim mycon As OleDbConnection
 		Dim mycommand As OleDbCommand
 		mysql = "delete from b002 where id = ?"
-		mycon = ad.ConnectionConfig.djp.GetOleDbConnection()
+		mycon = ad.ConnectionConfig.Connector.GetOleDbConnection()
 		mycommand = New OleDbCommand(mysql, mycon)
 		mycommand.Parameters.AddWithValue("id", CStr(e))
 		If mycommand.ExecuteNonQuery() > 0 Then
