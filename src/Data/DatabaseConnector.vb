@@ -3,11 +3,11 @@ Imports DataAccess.MySql, DataAccess.SqlServer, Interop, OleDbAccess
 Namespace Data
 Friend Class DatabaseConnector
 
-    Private parameter1 As String
-    Private parameter2 As String
-    Private parameter3 As String
-    Private parameter4 As String
-    Private parameter5 As String
+    Private Host As String
+    Private Port As String
+    Private User As String
+    Private Pwd As String
+    Private Database As String
     Private reserved As String
     Private serverType As Long
     Public SqlStore As SqlServerConnector
@@ -18,12 +18,12 @@ Friend Class DatabaseConnector
     ''' serverType is assigned only here, so one instance serves a single backend for its whole
     ''' life.
     ''' </summary>
-    Public Sub New(Optional ByVal kind As ConnectionKind = 1)
-        parameter1 = ""
-        parameter2 = ""
-        parameter3 = ""
-        parameter4 = ""
-        parameter5 = ""
+    Public Sub New(Optional ByVal kind As ConnectionKind = ConnectionKind.SQLServer)
+        Host = ""
+        Port = ""
+        User = ""
+        Pwd = ""
+        Database = ""
         SqlStore = New SqlServerConnector
         MySqlStore = New MySqlConnector
         OleDbStore = New OleDbConnector
@@ -34,21 +34,21 @@ Friend Class DatabaseConnector
     ''' Whatever serverType is, only MySqlStore receives these values.
     ''' </summary>
     Public Sub LoadSettings()
-        parameter1 = ""
-        parameter2 = ""
-        parameter3 = ""
-        parameter4 = ""
-        parameter5 = ""
+        Host = ""
+        Port = ""
+        User = ""
+        Pwd = ""
+        Database = ""
 
-        parameter1 = ConnectionConfig.Decrypt(parameter1, "")
-        parameter2 = ConnectionConfig.Decrypt(parameter2, "")
-        parameter3 = ConnectionConfig.Decrypt(parameter3, "")
-        parameter5 = ConnectionConfig.Decrypt(parameter5, "")
-        parameter4 = ConnectionConfig.Decrypt(parameter4, "")
+        Host = ConnectionConfig.Decrypt(Host, "")
+        Port = ConnectionConfig.Decrypt(Port, "")
+        User = ConnectionConfig.Decrypt(User, "")
+        Database = ConnectionConfig.Decrypt(Database, "")
+        Pwd = ConnectionConfig.Decrypt(Pwd, "")
 
-        ' Arguments are passed as parameter1 to parameter5 in that order, whatever order the
+        ' Arguments are passed as Host, Port, User, Pwd, Database in that order, whatever order the
         ' fields were filled in above.
-        MySqlStore.SetConnectionParameters(parameter1, parameter2, parameter3, parameter4, parameter5)
+        MySqlStore.SetConnectionParameters(Host, Port, User, Pwd, Database)
     End Sub
 
 #Region "数据库连接、关闭方法集"
@@ -65,20 +65,20 @@ Friend Class DatabaseConnector
         Select Case serverType
 
             Case ConnectionKind.SQLServer
-                parameter1 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
-                parameter2 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
-                parameter3 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
-                parameter5 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
-                parameter4 = ConnectionConfig.Decrypt(IniInterop.ReadValue(CStr(settingsPath), "", "", ""), "")
-                SqlStore.SetConnectionParameters(parameter1, parameter2, parameter3, parameter4, parameter5)
+                Host = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
+                Port = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
+                User = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
+                Database = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
+                Pwd = ConnectionConfig.Decrypt(IniInterop.ReadValue(CStr(settingsPath), "", "", ""), "")
+                SqlStore.SetConnectionParameters(Host, Port, User, Pwd, Database)
 
             Case ConnectionKind.MySql
-                parameter1 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
-                parameter2 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
-                parameter3 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
-                parameter5 = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
-                parameter4 = ConnectionConfig.Decrypt(IniInterop.ReadValue(CStr(settingsPath), "", "", ""), "")
-                MySqlStore.SetConnectionParameters(parameter1, parameter2, parameter3, parameter4, parameter5)
+                Host = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
+                Port = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
+                User = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
+                Database = IniInterop.ReadValue(CStr(settingsPath), "", "", "")
+                Pwd = ConnectionConfig.Decrypt(IniInterop.ReadValue(CStr(settingsPath), "", "", ""), "")
+                MySqlStore.SetConnectionParameters(Host, Port, User, Pwd, Database)
 
             Case ConnectionKind.Acess
                 ' This branch ignores settingsPath and uses the startup folder instead.
@@ -92,10 +92,10 @@ Friend Class DatabaseConnector
     End Function
 
     ''' <summary>
-    ''' path and sheetname affect only the Acess branch. The other backends open with their
+    ''' path and password affect only the Acess branch. The other backends open with their
     ''' previously stored parameters.
     ''' </summary>
-    Public Function TryConnectWith(ByVal path As String, ByVal sheetname As String) As Boolean
+    Public Function TryConnectWith(ByVal path As String, ByVal password As String) As Boolean
         Select Case serverType
             Case ConnectionKind.SQLServer
                 Return SqlStore.TryOpen()
@@ -104,7 +104,7 @@ Friend Class DatabaseConnector
                 Return MySqlStore.TryOpen()
 
             Case ConnectionKind.Acess
-                Return OleDbStore.TryOpenWith(path, sheetname)
+                Return OleDbStore.TryOpenWith(path, password)
         End Select
         Return False
     End Function
@@ -156,17 +156,9 @@ Friend Class DatabaseConnector
     End Function
 
     Public Function GetSqlConnection() As System.Data.SqlClient.SqlConnection
-        Dim flag = False
-
-
         ' Any other serverType gives Nothing. When it matches, the field is returned as is and may
         ' be Nothing or closed.
-        If serverType = 1 Then
-            flag = True
-        End If
-
-
-        If flag Then
+        If serverType = ConnectionKind.SQLServer Then
             Return SqlStore.Connection
         Else
             Return Nothing
@@ -176,16 +168,7 @@ Friend Class DatabaseConnector
     End Function
 
     Public Function GetMySqlConnection() As MySql.Data.MySqlClient.MySqlConnection
-        Dim flag = False
-
-
-        If serverType = 2 Then
-            flag = True
-
-        End If
-
-
-        If flag Then
+        If serverType = ConnectionKind.MySql Then
             Return MySqlStore.Connection
 
         Else
@@ -196,15 +179,7 @@ Friend Class DatabaseConnector
     End Function
 
     Public Function GetOleDbConnection() As System.Data.OleDb.OleDbConnection
-        Dim flag = False
-
-
-        If serverType = 3 Then
-            flag = True
-        End If
-
-
-        If flag Then
+        If serverType = ConnectionKind.Acess Then
             Return OleDbStore.Connection
         Else
             Return Nothing
