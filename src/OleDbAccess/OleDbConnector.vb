@@ -2,13 +2,13 @@ Namespace OleDbAccess
 Friend Class OleDbConnector
     Public Connection As System.Data.OleDb.OleDbConnection
     Private sourcePath As String
-    Private sourceTable As String
+    Private sourcePassword As String
     Private connectionString As String
 
-    Public Sub ConfigureSource(ByVal path As String, ByVal Table As String)
+    Public Sub ConfigureSource(ByVal path As String, ByVal password As String)
         sourcePath = path
-        sourceTable = Table
-        connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sourcePath & ";Jet OLEDB:Database Password=" & sourceTable
+        sourcePassword = password
+        connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sourcePath & ";Jet OLEDB:Database Password=" & sourcePassword
     End Sub
 
     Public Function TryOpen() As Boolean
@@ -30,9 +30,9 @@ Friend Class OleDbConnector
     ''' Builds the string from these arguments and ignores the stored settings. A later TryOpen
     ''' still uses what ConfigureSource stored.
     ''' </summary>
-    Public Function TryOpenWith(ByVal path As String, ByVal sheetname As String) As Boolean
+    Public Function TryOpenWith(ByVal path As String, ByVal password As String) As Boolean
         Dim connectText As String = ""
-        connectText = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path & ";Jet OLEDB:Database Password=" & sheetname
+        connectText = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path & ";Jet OLEDB:Database Password=" & password
 
         Try
             Connection = New System.Data.OleDb.OleDbConnection(connectText)

@@ -166,18 +166,12 @@ Namespace DataAccess.MySql
         ''' <returns></returns>
         ''' <remarks></remarks>
         Public Function IsOpen() As Boolean
-            Dim state As Boolean
-            Dim IfExist As Boolean
-
             ' Before TryOpen has run, Connection is Nothing, so this reports False.
-            IfExist = (Me.Connection IsNot Nothing)
-            If IfExist = False Then
+            If Me.Connection Is Nothing Then
                 Return False
             End If
 
-            state = (Me.Connection.State = ConnectionState.Open)
-
-            If state = True Then
+            If Me.Connection.State = ConnectionState.Open Then
                 Return True
             Else
                 Return False

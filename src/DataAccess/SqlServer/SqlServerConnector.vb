@@ -51,14 +51,10 @@ Class SqlServerConnector
         End If
     End Function
     Public Function IsOpen() As Boolean
-        Dim state As Boolean
-        Dim IfExist As Boolean
-        IfExist = (Me.Connection IsNot Nothing)
-        If (IfExist = False) Then
+        If (Me.Connection Is Nothing) Then
             Return False
         End If
-        state = (Me.Connection.State = ConnectionState.Open)
-        If (state = True) Then
+        If (Me.Connection.State = ConnectionState.Open) Then
             Return True
         Else
             Return False
