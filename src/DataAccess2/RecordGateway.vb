@@ -5,15 +5,13 @@ Class RecordGateway
     ''' <summary>
     ''' 用默认连接根据SQL取得数据表
     ''' </summary>
-    ''' <param name="u_XMLPATH_NAME">SQL语句</param>
-    Public Overloads Shared Function ReadTable(ByVal u_XMLPATH_NAME As Object) As DataTable
+    ''' <param name="u_SQL">SQL语句</param>
+    Public Overloads Shared Function ReadTable(ByVal u_SQL As Object) As DataTable
 
-        Dim xmlconn As OleDbConnection = ad.ConnectionConfig.Connector.GetOleDbConnection()
-        Dim xmlfilepath As String = CType(u_XMLPATH_NAME, String)
+        Dim mycon As OleDbConnection = ad.ConnectionConfig.Connector.GetOleDbConnection()
+        Dim mysql As String = CType(u_SQL, String)
         Dim tableName As String = "XmlTable"
-        Dim mydatatable As DataTable
-        mydatatable = RecordGateway.FillDataTable(xmlfilepath, tableName, xmlconn)
-        Return mydatatable
+        Return RecordGateway.FillDataTable(mysql, tableName, mycon)
 
     End Function
 
@@ -53,10 +51,10 @@ Class RecordGateway
     ''' <summary>
     ''' 根据条件值检查数据是否存在
     ''' </summary>
-    ''' <param name="u_SQL"></param>
+    ''' <param name="id"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function HasRows(ByVal u_SQL As Object) As Boolean
+    Public Shared Function HasRows(ByVal id As Object) As Boolean
         Dim mysql As String
         Dim mycon As OleDbConnection
         Dim mycommand As OleDbCommand
@@ -66,7 +64,7 @@ Class RecordGateway
         mysql = "select id from b002 where id = ?"
         '用来接收数据的：DataReader
         mycommand = New OleDbCommand(mysql, mycon)
-        mycommand.Parameters.AddWithValue("id", CStr(u_SQL))
+        mycommand.Parameters.AddWithValue("id", CStr(id))
         mydatareader = mycommand.ExecuteReader
 
         If mydatareader.Read() Then
@@ -81,26 +79,24 @@ Class RecordGateway
 	''' <summary>
 	''' 取得一行数据记录
 	''' </summary>
-	''' <param name="e"></param>
+	''' <param name="id"></param>
 	''' <returns></returns>
-	Shared Function ReadRecord(ByVal e As Object) As Records.Record
+	Shared Function ReadRecord(ByVal id As Object) As Records.Record
 
 		Dim 记录 As Records.Record
         Dim 连接 As OleDbConnection
 		Dim Sql As String
 		Dim 命令 As OleDbCommand
         Dim 读取器 As OleDbDataReader
-		Dim 行数据 As Boolean
         记录 = New Records.Record
         连接 = ad.ConnectionConfig.Connector.GetOleDbConnection()
 		Sql = "SELECT * FROM 应收款记录  where 单号=?"
         命令 = New OleDbCommand(Sql, 连接)
-        命令.Parameters.AddWithValue("单号", CType(e & "", String))
+        命令.Parameters.AddWithValue("单号", CType(id & "", String))
         读取器 = 命令.ExecuteReader()
 
 
-        行数据 = 读取器.Read()
-        If 行数据 = False Then
+        If 读取器.Read() = False Then
             读取器.Close()
             Return 记录
 		End If
@@ -116,11 +112,11 @@ Class RecordGateway
 	End Function
 
 	''' <summary>
-	''' 保存一行数据记录
+	''' 新增一行数据记录
 	''' </summary>
-	''' <param name="e"></param>
+	''' <param name="record"></param>
 	''' <returns></returns>
-	Public Shared Function SaveRecord(ByVal e As Object) As Boolean
+	Public Shared Function InsertRecord(ByVal record As Object) As Boolean
 		Dim mysql As String
 		Dim myparams As OleDbParameter()
 		Dim mycon As OleDbConnection
@@ -132,10 +128,10 @@ Class RecordGateway
 		If myparams IsNot Nothing Then
 			mycommand.Parameters.AddRange(myparams)
 		End If
-		myparams(0).Value = CType(e, Records.Record).Name
-		myparams(1).Value = CType(e, Records.Record).Title
-		myparams(2).Value = CType(e, Records.Record).Code
-		myparams(3).Value = CType(e, Records.Record).Note
+		myparams(0).Value = CType(record, Records.Record).Name
+		myparams(1).Value = CType(record, Records.Record).Title
+		myparams(2).Value = CType(record, Records.Record).Code
+		myparams(3).Value = CType(record, Records.Record).Note
 		If mycommand.ExecuteNonQuery() > 0 Then
 			Return True
 		End If
@@ -143,11 +139,11 @@ Class RecordGateway
 	End Function
 
 	''' <summary>
-	''' 新增一行数据记录
+	''' 修改一行数据记录
 	''' </summary>
-	''' <param name="e"></param>
+	''' <param name="record"></param>
 	''' <returns></returns>
-	Public Shared Function InsertRecord(ByVal e As Object) As Boolean
+	Public Shared Function UpdateRecord(ByVal record As Object) As Boolean
 		Dim mysql As String
 		Dim myparams As OleDbParameter()
 		Dim mycon As OleDbConnection
@@ -159,11 +155,11 @@ Class RecordGateway
 		If myparams IsNot Nothing Then
 			mycommand.Parameters.AddRange(myparams)
 		End If
-		myparams(0).Value = CType(e, Records.Record).Name
-		myparams(1).Value = CType(e, Records.Record).Title
-		myparams(2).Value = CType(e, Records.Record).Code
-		myparams(3).Value = CType(e, Records.Record).Note
-		myparams(4).Value = CType(e, Records.Record).Name
+		myparams(0).Value = CType(record, Records.Record).Name
+		myparams(1).Value = CType(record, Records.Record).Title
+		myparams(2).Value = CType(record, Records.Record).Code
+		myparams(3).Value = CType(record, Records.Record).Note
+		myparams(4).Value = CType(record, Records.Record).Name
 		If mycommand.ExecuteNonQuery() > 0 Then
 			Return True
 		End If
@@ -173,16 +169,16 @@ Class RecordGateway
 	''' <summary>
 	''' 删除一行数据记录
 	''' </summary>
-	''' <param name="e"></param>
+	''' <param name="id"></param>
 	''' <returns></returns>
-	Public Shared Function RemoveRecord(ByVal e As Object) As Boolean
+	Public Shared Function RemoveRecord(ByVal id As Object) As Boolean
 		Dim mysql As String
 		Dim mycon As OleDbConnection
 		Dim mycommand As OleDbCommand
 		mysql = "delete from b002 where id = ?"
 		mycon = ad.ConnectionConfig.Connector.GetOleDbConnection()
 		mycommand = New OleDbCommand(mysql, mycon)
-		mycommand.Parameters.AddWithValue("id", CStr(e))
+		mycommand.Parameters.AddWithValue("id", CStr(id))
 		If mycommand.ExecuteNonQuery() > 0 Then
 			Return True
 		End If

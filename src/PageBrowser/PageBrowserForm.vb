@@ -185,15 +185,15 @@ Friend Class PageBrowserForm
             dialog2.ShowDialog()
             Exit Sub
         End If
-        ' An existing id goes to InsertRecord and renames the node with that id. A new id goes to
-        ' SaveRecord and is added as a child of the selected node.
+        ' An existing id goes to UpdateRecord and renames the node with that id. A new id goes to
+        ' InsertRecord and is added as a child of the selected node.
         If DataAccess2.RecordGateway.ReadTable("select id from b002 where id='" & Replace(CodeBox.Text, "'", "''") & "'").Rows.Count > 0 Then
             Dim rec1 As Records.Record = New Records.Record
             rec1.Title = NameBox.Text
             rec1.Note = RemarkBox.Text
             rec1.Code = ""
             rec1.Name = CodeBox.Text
-            DataAccess2.RecordGateway.InsertRecord(rec1)
+            DataAccess2.RecordGateway.UpdateRecord(rec1)
             ' After a new child is saved the selected node is still its parent, so the node is
             ' found by its id.
             For Each saved As System.Windows.Forms.TreeNode In TreeView1.Nodes.Find(CodeBox.Text, True)
@@ -205,7 +205,7 @@ Friend Class PageBrowserForm
             rec2.Note = RemarkBox.Text
             rec2.Code = ""
             rec2.Name = CodeBox.Text
-            DataAccess2.RecordGateway.SaveRecord(rec2)
+            DataAccess2.RecordGateway.InsertRecord(rec2)
             Dim newNode As System.Windows.Forms.TreeNode = TreeView1.SelectedNode.Nodes.Add(CodeBox.Text, NameBox.Text)
             ' The selected node now has a child, so it is no longer a leaf that may be deleted.
             ToolStripButton2.Enabled = False
