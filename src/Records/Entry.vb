@@ -18,9 +18,9 @@ End Namespace
 Namespace DataAccess4
 Friend Class RecordRepository
     Public Shared Function LoadTable(sql) As DataTable
-        Dim connection = DirectCast(ConnectionConfig.Connector.GetOleDbConnection(), OleDbConnection)
-        Dim oleDbCommand = DirectCast(sql, String)
-        Return FillTable(oleDbCommand,
+        Dim connection = ConnectionConfig.Connector.GetOleDbConnection()
+        Dim sqlText = DirectCast(sql, String)
+        Return FillTable(sqlText,
                        StringTable.GetString(8968),
                        connection)
     End Function
@@ -40,9 +40,8 @@ Friend Class RecordRepository
             oleDbDataAdapter.SelectCommand = oleDbCommand
             oleDbDataAdapter.Fill(dataSet, DirectCast(table, String))
 
-            Dim dataTableCollection As DataTableCollection = dataSet.Tables
             ' The lookup key must be the same name passed to Fill, or the indexer returns Nothing.
-            datatable = DirectCast(dataTableCollection(DirectCast(table, String)), DataTable)
+            datatable = dataSet.Tables(DirectCast(table, String))
 
             '返回一个DataTable！
             Return datatable
@@ -57,13 +56,13 @@ Friend Class RecordRepository
     End Function
 
     Public Shared Function HasRecord(user As Object) As Boolean
-        Dim connection = DirectCast(ConnectionConfig.Connector.GetOleDbConnection(), OleDbConnection)
+        Dim connection = ConnectionConfig.Connector.GetOleDbConnection()
 
         ' Single quotes in the value are doubled so an embedded quote stays inside the string
         ' literal.
         Dim oleDbCommand = New OleDbCommand(StringTable.GetString(20790) & Replace(DirectCast(user, String), "'", "''") & StringTable.GetString(6766),
             connection)
-        Dim oleDbDataReader = DirectCast(oleDbCommand.ExecuteReader(), OleDbDataReader)
+        Dim oleDbDataReader = oleDbCommand.ExecuteReader()
         If oleDbDataReader.Read() Then
             ' The reader is closed on both paths because a connection with an open reader cannot
             ' run another command.
@@ -78,12 +77,12 @@ Friend Class RecordRepository
     Public Shared Function ReadRecord(user As Object) As Record
         Dim 新增用户表model As New Record
 
-        Dim connection = DirectCast(ConnectionConfig.Connector.GetOleDbConnection(), OleDbConnection)
+        Dim connection = ConnectionConfig.Connector.GetOleDbConnection()
 
         Dim oleDbCommand = New OleDbCommand(StringTable.GetString(20858) & Replace(DirectCast(user, String), "'", "''") & StringTable.GetString(6766),
             connection)
 
-        Dim oleDbDataReader = DirectCast(oleDbCommand.ExecuteReader(), OleDbDataReader)
+        Dim oleDbDataReader = oleDbCommand.ExecuteReader()
         ' Columns are read by position 0 to 4, so the query's select list must keep that order.
         If oleDbDataReader.Read() Then
 
@@ -109,7 +108,7 @@ Friend Class RecordRepository
             New OleDbParameter(StringTable.GetString(18922), OleDbType.VarChar),
             New OleDbParameter(StringTable.GetString(18936), OleDbType.VarChar)}
 
-        Dim connection = DirectCast(ConnectionConfig.Connector.GetOleDbConnection(), OleDbConnection)
+        Dim connection = ConnectionConfig.Connector.GetOleDbConnection()
 
         Dim oleDbCommand = New OleDbCommand(sql, connection)
         If oleDbParameterArray IsNot Nothing Then
@@ -141,7 +140,7 @@ Friend Class RecordRepository
             New OleDbParameter(StringTable.GetString(18922), OleDbType.VarChar),
             New OleDbParameter(StringTable.GetString(18936), OleDbType.VarChar)}
 
-        Dim connection As OleDbConnection = DirectCast(ConnectionConfig.Connector.GetOleDbConnection(), OleDbConnection)
+        Dim connection As OleDbConnection = ConnectionConfig.Connector.GetOleDbConnection()
 
         Dim oleDbCommand = New OleDbCommand(sql,
             connection)
@@ -162,7 +161,7 @@ Friend Class RecordRepository
 
     Public Shared Function DeleteRecord(user As Object) As Boolean
         Dim sql As String = StringTable.GetString(21250) & Replace(DirectCast(user, String), "'", "''") & StringTable.GetString(6766)
-        Dim connection = DirectCast(ConnectionConfig.Connector.GetOleDbConnection(), OleDbConnection)
+        Dim connection = ConnectionConfig.Connector.GetOleDbConnection()
         Dim oleDbCommand = New OleDbCommand(sql, connection)
 
         ' Returns False when no row matched.
