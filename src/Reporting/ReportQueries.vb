@@ -7,14 +7,13 @@ Namespace Reporting
     Friend Class ReportQueries
 
         Public Shared Function SumBetweenDates(开始日期 As Date, 结束日期 As Date) As Double
-            Dim 语句 As String, 命令 As OleDbCommand, 读取器 As OleDbDataReader, 是否已读 As Boolean, 总额 As Double = 0
+            Dim 语句 As String, 命令 As OleDbCommand, 读取器 As OleDbDataReader, 总额 As Double = 0
             Try
                 Dim 当前连接 As OleDbConnection = ConnectionConfig.Connector.GetOleDbConnection()
                 语句 = StringTable.GetString(19162) & Format(开始日期, StringTable.GetString(3940)) & StringTable.GetString(19294) & Format(结束日期, StringTable.GetString(3940)) & StringTable.GetString(19312)
                 命令 = New OleDbCommand(语句, 当前连接)
                 读取器 = 命令.ExecuteReader()
-                是否已读 = 读取器.Read()
-                If 是否已读 Then
+                If 读取器.Read() Then
                     总额 = CDbl(读取器.GetValue(0))
                     读取器.Close()
                     Return 总额
@@ -28,14 +27,13 @@ Namespace Reporting
         End Function
 
         Public Shared Function AbsSumBetweenDates(开始日期 As Date, 结束日期 As Date) As Double
-            Dim 语句 As String, 命令 As OleDbCommand, 读取器 As OleDbDataReader, 是否已读 As Boolean, 总额 As Double = 0
+            Dim 语句 As String, 命令 As OleDbCommand, 读取器 As OleDbDataReader, 总额 As Double = 0
             Try
                 Dim 当前连接 As OleDbConnection = ConnectionConfig.Connector.GetOleDbConnection()
                 语句 = StringTable.GetString(19320) & Format(开始日期, StringTable.GetString(3940)) & StringTable.GetString(19294) & Format(结束日期, StringTable.GetString(3940)) & StringTable.GetString(19312)
                 命令 = New OleDbCommand(语句, 当前连接)
                 读取器 = 命令.ExecuteReader()
-                是否已读 = 读取器.Read()
-                If 是否已读 Then
+                If 读取器.Read() Then
                     总额 = CDbl(读取器.GetValue(0))
                     读取器.Close()
                     Return Math.Abs(总额)
@@ -70,20 +68,20 @@ Namespace Reporting
         End Function
 
         Public Shared Function ExecuteFill(sql As Object, 表名 As Object, 连接 As Object) As DataTable
-            Dim listtable As OleDbDataAdapter
+            Dim adapter As OleDbDataAdapter
             Dim listdataset As DataSet
             Dim datatable As DataTable
             Dim sqlstring As String
             Dim 命令 As OleDbCommand
 
-            listtable = New OleDbDataAdapter()
+            adapter = New OleDbDataAdapter()
             listdataset = New DataSet()
             datatable = New DataTable()
             sqlstring = DirectCast(sql, String)
             命令 = New OleDbCommand(sqlstring, DirectCast(连接, OleDbConnection))
             Try
-                listtable.SelectCommand = 命令
-                listtable.Fill(listdataset, DirectCast(表名, String))
+                adapter.SelectCommand = 命令
+                adapter.Fill(listdataset, DirectCast(表名, String))
                 datatable = listdataset.Tables(DirectCast(表名, String))
             Catch ex As Exception
                 MsgBox(ex.ToString())
@@ -97,8 +95,7 @@ Namespace Reporting
             Dim 语句 As String = StringTable.GetString(19604) & Replace(DirectCast(设备码编号, String), "'", "''") & StringTable.GetString(6766)
             Dim 命令 As New OleDbCommand(语句, 当前连接)
             Dim 读取器 As OleDbDataReader = 命令.ExecuteReader()
-            Dim 是否已读 As Boolean = 读取器.Read()
-            If 是否已读 Then
+            If 读取器.Read() Then
                 读取器.Close()
                 Return True
             Else
@@ -113,8 +110,7 @@ Namespace Reporting
             Dim 语句 As String = StringTable.GetString(19668) & Replace(DirectCast(设备码编号, String), "'", "''") & StringTable.GetString(6766)
             Dim 命令 As New OleDbCommand(语句, 当前连接)
             Dim 读取器 As OleDbDataReader = 命令.ExecuteReader()
-            Dim 是否已读 As Boolean = 读取器.Read()
-            If 是否已读 Then
+            If 读取器.Read() Then
                 记录.Id = CLng(读取器.GetValue(0))
                 记录.CreatedOn = CDate(读取器.GetValue(1))
                 记录.Name = CStr(读取器.GetValue(2) & "")
@@ -139,8 +135,7 @@ Namespace Reporting
             Dim 语句 As String = StringTable.GetString(19804)
             Dim 命令 As New OleDbCommand(语句, 当前连接)
             Dim 读取器 As OleDbDataReader = 命令.ExecuteReader()
-            Dim 是否已读 As Boolean = 读取器.Read()
-            If 是否已读 Then
+            If 读取器.Read() Then
                 总额 = CDbl(读取器.GetValue(0))
                 读取器.Close()
                 Return 总额
