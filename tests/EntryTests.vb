@@ -138,7 +138,7 @@ Public Class EntryTests
     End Sub
 
     Private Shared Function AddOpenItem(ByVal amount As Double) As Models.AuditRecord
-        Dim item As New Models.AuditRecord With {.Name = "0001", .Code = "张三", .Height = amount, .Description = "应收", .Status = ""}
+        Dim item As New Models.AuditRecord With {.Name = "0001", .Code = "张三", .Amount = amount, .Description = "应收", .Status = ""}
         Assert.True(DataAccess3.ReportGateway.InsertRecord(item))
         item.Id = CLng(DataAccess3.ReportGateway.LoadTable("select max(ID) from 收支明细").Rows(0)(0))
         Return item
@@ -160,7 +160,7 @@ Public Class EntryTests
             entry.OK_Button.PerformClick()
             Assert.Equal({"保存成功", "保存成功"}, answers.Shown)
         End Using
-        Assert.Equal(70.0, DataAccess3.ReportGateway.ReadRecord(part.Id.ToString()).Height)
+        Assert.Equal(70.0, DataAccess3.ReportGateway.ReadRecord(part.Id.ToString()).Amount)
         Assert.False(DataAccess3.ReportGateway.RecordExists(full.Id.ToString()))
     End Sub
 End Class

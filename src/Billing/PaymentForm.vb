@@ -197,10 +197,10 @@ Friend Class PaymentForm
         record.CreatedOn = CDate(Format(Me.DateTimePicker1.Value, StringTable.pjp(3940)))
         record.Name = Me.ItemCodeBox.Text
         record.Code = Me.ItemNameBox.Text
-        record.Width = 0
-        ' The amount is stored in Height; Width and Weight stay 0.
-        record.Height = Val(Me.AmountBox.Text)
-        record.Weight = 0
+        record.PreviousBalance = 0
+        ' The amount is stored in Amount; PreviousBalance and Balance stay 0.
+        record.Amount = Val(Me.AmountBox.Text)
+        record.Balance = 0
         record.Remark = ""
         record.Description = StringTable.pjp(21866)
         record.Status = Me.RemarkBox.Text
@@ -250,7 +250,7 @@ Friend Class PaymentForm
         record = New AuditRecord
         record.Name = Me.DataGridView1.Item(StringTable.pjp(21540), Me.DataGridView1.CurrentCellAddress.Y).Value.ToString
         record.Status = Me.DataGridView1.Item(StringTable.pjp(21572), Me.DataGridView1.CurrentCellAddress.Y).Value.ToString
-        record.Height = CDbl(Me.DataGridView1.Item(StringTable.pjp(21564), Me.DataGridView1.CurrentCellAddress.Y).Value.ToString)
+        record.Amount = CDbl(Me.DataGridView1.Item(StringTable.pjp(21564), Me.DataGridView1.CurrentCellAddress.Y).Value.ToString)
         record.Code = Me.DataGridView1.Item(StringTable.pjp(21552), Me.DataGridView1.CurrentCellAddress.Y).Value.ToString
         ' A non-numeric id becomes 0 through Val.
         record.Id = CLng(Val(Me.DataGridView1.Item(StringTable.pjp(8486), Me.DataGridView1.CurrentCellAddress.Y).Value.ToString))

@@ -123,10 +123,10 @@ Partial Class DataFilterForm
             jine.CreatedOn = CDate(Format(Me.DateTimePicker1.Value, "yyyy-MM-dd"))
             jine.Name = Me.Tbh.Text
             jine.Code = Me.Tmc.Text
-            jine.Width = Val(Me.Tyje.Text)
-            jine.Height = Val(Me.Tje.Text)
+            jine.PreviousBalance = Val(Me.Tyje.Text)
+            jine.Amount = Val(Me.Tje.Text)
             ' Stores the current total plus this amount, e.g. 100 shown and 25 entered gives 125.
-            jine.Weight = jine.Width + jine.Height
+            jine.Balance = jine.PreviousBalance + jine.Amount
             jine.Remark = ""
             jine.Description = "支出"
             jine.Status = Me.Tbz.Text

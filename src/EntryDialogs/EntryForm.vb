@@ -21,8 +21,8 @@ Partial Friend Class EntryForm
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
         ItemCodeField.Text = CType(shuj, AuditRecord).Name
         ItemNameField.Text = CType(shuj, AuditRecord).Code
-        TextBox1.Text = CStr(CType(shuj, AuditRecord).Height)
-        AmountField.Text = CStr(CType(shuj, AuditRecord).Height)
+        TextBox1.Text = CStr(CType(shuj, AuditRecord).Amount)
+        AmountField.Text = CStr(CType(shuj, AuditRecord).Amount)
         AmountField.Focus()
     End Sub
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -37,7 +37,7 @@ Partial Friend Class EntryForm
         ' Positive means the amount went down. For example, stored 100 and entered 80 gives 20,
         ' and 20 is what SaveAmount receives. Val reads an empty field as 0, so a blank entry
         ' counts as reducing the whole amount.
-        difference = CType(shuj, AuditRecord).Height - Val(AmountField.Text)
+        difference = CType(shuj, AuditRecord).Amount - Val(AmountField.Text)
         If difference = 0 Then
             ReportGateway.ExecuteCommandText(CType(shuj, AuditRecord).Id.ToString())
             If ReasonField.Text = "" Then
@@ -45,7 +45,7 @@ Partial Friend Class EntryForm
                 statusPrefix = Label6.Text.ToString().Trim("："c) & "无变化"
             End If
         ElseIf difference > 0 Then
-            ReportGateway.SaveAmount(CType(shuj, AuditRecord).Height - Val(AmountField.Text), CType(shuj, AuditRecord).Id)
+            ReportGateway.SaveAmount(CType(shuj, AuditRecord).Amount - Val(AmountField.Text), CType(shuj, AuditRecord).Id)
             statusPrefix = Label6.Text.ToString().Trim("："c) & "减少"
         ElseIf difference < 0 Then
             charuA = New WelcomeDialog("增加会员款", "提交")
@@ -57,10 +57,10 @@ Partial Friend Class EntryForm
         mdshuju.CreatedOn = CDate(Format(DateTimePicker1.Value, "yyyy-MM-dd"))
         mdshuju.Name = ItemCodeField.Text
         mdshuju.Code = ItemNameField.Text
-        mdshuju.Width = total
-        mdshuju.Height = Val(AmountField.Text)
-        ' Weight is the scalar read above plus the new amount, e.g. 50 + 80 = 130.
-        mdshuju.Weight = mdshuju.Width + mdshuju.Height
+        mdshuju.PreviousBalance = total
+        mdshuju.Amount = Val(AmountField.Text)
+        ' Balance is the scalar read above plus the new amount, e.g. 50 + 80 = 130.
+        mdshuju.Balance = mdshuju.PreviousBalance + mdshuju.Amount
         mdshuju.Remark = ""
         mdshuju.Description = "记录修改"
         mdshuju.Status = statusPrefix & "记录被修改了：" & CType(shuj, AuditRecord).Status & "原因:" & ReasonField.Text

@@ -6,9 +6,9 @@ Namespace Models
      Public CreatedOn As DateTime = (Format$(Now, "yyyy-MM-dd HH:mm:ss"))
      Public Name As Object = ""
      Public Code As Object = ""
-     Public Width As Double = 0
-     Public Height As Double = 0
-     Public Weight As Double = 0
+     Public PreviousBalance As Double = 0
+     Public Amount As Double = 0
+     Public Balance As Double = 0
      Public Description As Object = ""
      Public Remark As Object = ""
      Public Status As Object = ""

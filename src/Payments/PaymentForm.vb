@@ -110,9 +110,9 @@ Class PaymentForm
             .CreatedOn = CDate(Format(DateTimePicker1.Value, StringTable.pjp(3940)))
             .Name = ItemCodeBox.Text
             .Code = ItemNameBox.Text
-            .Width = 0
-            .Height = Val(AmountBox.Text)
-            .Weight = 0
+            .PreviousBalance = 0
+            .Amount = Val(AmountBox.Text)
+            .Balance = 0
             .Remark = ""
             .Description = StringTable.pjp(23908)
             .Status = RemarkBox.Text
@@ -195,7 +195,7 @@ Class PaymentForm
         record.Status = DataGridView1("备注", DataGridView1.CurrentCellAddress.Y).Value.ToString
         ' CDbl throws if the amount cell is empty or non-numeric. Val on the next field yields 0
         ' instead.
-        record.Height = CDbl(DataGridView1("金额", DataGridView1.CurrentCellAddress.Y).Value.ToString)
+        record.Amount = CDbl(DataGridView1("金额", DataGridView1.CurrentCellAddress.Y).Value.ToString)
         record.Code = DataGridView1("项目名称", DataGridView1.CurrentCellAddress.Y).Value.ToString
         record.Id = CLng(Val(DataGridView1("序号", DataGridView1.CurrentCellAddress.Y).Value.ToString))
         Dim form As New EntryDialogs.EntryForm(record)

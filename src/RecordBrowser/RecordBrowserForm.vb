@@ -108,14 +108,14 @@ Partial Class RecordBrowserForm
             record.CreatedOn = CDate(Format(Me.DateTimePicker1.Value, eh.StringTable.pjp(3940)))
             record.Name = Me.ItemCodeBox.Text
             record.Code = Me.ItemNameBox.Text
-            ' Width is read back from BalanceBox, which show_Total fills. The balance is therefore
+            ' PreviousBalance is read back from BalanceBox, which show_Total fills. The balance is therefore
             ' only as current as the last show_Total call.
-            record.Width = Val(Me.BalanceBox.Text)
-            ' Height stores the amount negated, so the entry is saved as an expense. Weight is the
-            ' new balance: with BalanceBox showing 500 and an amount of 120, Height is -120 and
-            ' Weight is 380.
-            record.Height = -1 * Val(Me.AmountBox.Text)
-            record.Weight = record.Width + record.Height
+            record.PreviousBalance = Val(Me.BalanceBox.Text)
+            ' Amount stores the amount negated, so the entry is saved as an expense. Balance is the
+            ' new balance: with BalanceBox showing 500 and an amount of 120, Amount is -120 and
+            ' Balance is 380.
+            record.Amount = -1 * Val(Me.AmountBox.Text)
+            record.Balance = record.PreviousBalance + record.Amount
             record.Remark = ""
             record.Description = eh.StringTable.pjp(2880)
             record.Status = Me.RemarkBox.Text
