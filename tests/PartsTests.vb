@@ -163,7 +163,7 @@ Public Class PartsTests
             grid.Rows.Add(row)
         Next
         Dim binder As New DataBinding.DataBinder(grid, "")
-        binder.Sort2(New App.Sorting.CellValueComparer(0, ListSortDirection.Descending))
+        binder.Sort(New App.Sorting.CellValueComparer(0, ListSortDirection.Descending))
         Assert.Equal({"c", "b", "a"}, CType(binder.Collections, ArrayList).Cast(Of Bindings.BoundList)().Select(Function(values) CStr(values(0))))
         group.Collapsed = True
         Assert.False(grid.Rows(1).GetState(1).HasFlag(DataGridViewElementStates.Visible))
@@ -178,7 +178,7 @@ Public Class PartsTests
             table.Rows.Add(name)
         Next
         Dim binder As New DataBinding.DataBinder(table, "")
-        binder.Sort2(New App.Data2.DataRowComparer(0, ListSortDirection.Ascending))
+        binder.Sort(New App.Data2.DataRowComparer(0, ListSortDirection.Ascending))
         Assert.Equal({"a", "b"}, CType(binder.Collections, ArrayList).Cast(Of Bindings.BoundList)().Select(Function(values) CStr(values(0))))
     End Sub
 End Class

@@ -110,7 +110,7 @@ Friend Class DataBinder
         Next
     End Sub
 
-    Public Sub Sort2(ByVal comparer As IComparer)
+    Public Sub Sort(ByVal comparer As IComparer)
         ' Only rows are reordered; ColumnNames stays put, so value positions still match.
         CType(Collections, ArrayList).Sort(New cl.ComparerAdapter(comparer))
     End Sub
