@@ -32,7 +32,6 @@ Partial Friend Class DatabaseHelper
         command1 = New SqlCommand(procedureName, conn)
         command1.CommandType = CommandType.StoredProcedure
 
-        parameter = New SqlParameter()
         parameter = command1.Parameters.Add(StringTable.GetString(36528), SqlDbType.VarChar, 20)
         parameter.Direction = ParameterDirection.Input
         parameter.Value = databaseName
@@ -61,7 +60,6 @@ Partial Friend Class DatabaseHelper
         Try
             affected = command2.ExecuteNonQuery()
         Catch ex As Exception
-            Dim message As String = ex.Message
             conn.Close()
             Return False
         End Try
@@ -74,7 +72,6 @@ Partial Friend Class DatabaseHelper
         Try
             command3.ExecuteNonQuery()
         Catch ex As Exception
-            Dim message As String = ex.Message
             conn.Close()
             Return False
         End Try
@@ -106,7 +103,6 @@ Partial Friend Class DatabaseHelper
         Try
             cmd.ExecuteNonQuery()
         Catch ex As Exception
-            Dim message As String = ex.Message
             conn.Close()
             Return False
         End Try
