@@ -24,7 +24,7 @@ Friend Module TestData
 
     ''' <summary>Types Enter into a control.</summary>
     Public Sub PressEnter(ByVal target As Control)
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(ChrW(13))})
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(ChrW(Keys.Enter))})
     End Sub
 
     ''' <summary>Raises a control's Click event.</summary>
