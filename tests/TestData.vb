@@ -14,9 +14,14 @@ Friend Module TestData
         Return DataFile
     End Function
 
-    ''' <summary>Points the program's data connector at its own data file beside it, made anew.</summary>
+    ''' <summary>
+    ''' Points the program's data connector at its own data file beside it, made anew. The backup
+    ''' folder is made too, so the restore dialog opens there and not in whatever folder a file
+    ''' dialog last used on this machine.
+    ''' </summary>
     Public Sub OpenProgramDataFile()
         DataFile = IO.Path.Combine(Application.StartupPath, "data", "account.db")
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "backup"))
         ad.ConnectionConfig.Connector.CheckConnectionState()
         IO.File.Delete(DataFile)
         Assert.True(ad.ConnectionConfig.Connector.TryConnectWith(DataFile, "<DB_PASSWORD>"))
